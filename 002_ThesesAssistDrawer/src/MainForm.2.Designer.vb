@@ -1,0 +1,50 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmiModiPaperYY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiBiGan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiGoCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiPianDuan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiThesesCheck1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiThesesModify1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiThesesCheck2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiThesesModify2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFieldsHeading As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRefs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsRefTypeLabels As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiMonographTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaperCollTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents timerShowCms As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiCloseRTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReportTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDissertationTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPatentTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiStandardTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiJournalTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiNewspaperTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiArchivesTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAssemblyTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDatabaseTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiProgramTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiElectronicBulletinTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMapTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDataSetTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOtherRefTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsMediaTypeLabels As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiMagneticTapeTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDiskTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCdRomTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOnlineTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiCloseMTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRefFormat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiRefTypeLbl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMediaTypeLbl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiHeaderHeading1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeaderHeadingSwitch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeaderAppendixHead1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeaderAppendixHeadSwitch As System.Windows.Forms.ToolStripMenuItem
+End Class

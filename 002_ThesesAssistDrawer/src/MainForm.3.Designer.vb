@@ -1,0 +1,51 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents timerShowTsmiRecentlyUsedDropDown As System.Windows.Forms.Timer
+    Friend WithEvents tsmiFooterPageNum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFooterPageTotal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectPara As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectParaAndSign As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents timerExecuteRecentCmd As System.Windows.Forms.Timer
+    Friend WithEvents tsmiCopyPara As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCopyParaAndSign As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectParaSimilarStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiContents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiLockRange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertTOC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiNavSelect As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiShowRange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiUnlockRange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiChapNumStartAtOne As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiChapNumContiPrev As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDrawerMat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaint1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaint2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWood As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiGold As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCopper As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSilver As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiSetup2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOpenPhotosDir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDrawPrize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDrawPrizeRules As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiSwitchWord2Wps As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiSwitchWord2Wps2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOpenDrawer2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOpenDrawer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiTab As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiThreeLineTab As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSwitchCell As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSwitchRow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSwitchColumn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMinorFuncs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertCheckBox As System.Windows.Forms.ToolStripMenuItem
+End Class

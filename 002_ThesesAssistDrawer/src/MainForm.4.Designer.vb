@@ -1,0 +1,52 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmiMonograph As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaperCollection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDissertation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPatent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiStandard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMonographSub As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiJournalSub As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiNewspaperSub As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiElectronicResource As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiOtherRef As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiConsecBookmark As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConsecToggleMerge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConsecUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiWildcardSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiStyleManage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAddStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDeleteStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiClearStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiStyleManage2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectAllFigs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectAllTabs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiShowFigBorder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingLvlN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConvert2ThreeLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFieldsShowCode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectAllRefs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDeleteFootNoteSeparator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDelSpaces As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDelConsecSpaces As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDelEmptyParas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDelConsecEmptyParas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiParaPasteAndClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiParaClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertParaSign4Replace As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSysUtils As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFormTopMost As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReturnLocB4Jump As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnEditRefs As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,55 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnInsertFootNote As System.Windows.Forms.Button
+    Friend WithEvents btnRecordLoc As System.Windows.Forms.Button
+    Friend WithEvents btnInsertRef As System.Windows.Forms.Button
+    Friend WithEvents btnRecordRef As System.Windows.Forms.Button
+    Friend WithEvents btnSetUp As System.Windows.Forms.Button
+    Friend WithEvents btnEquCaption As System.Windows.Forms.Button
+    Friend WithEvents btnTabCaption As System.Windows.Forms.Button
+    Friend WithEvents btnFigCaption As System.Windows.Forms.Button
+    Friend WithEvents btnQuickCaption As System.Windows.Forms.Button
+    Friend WithEvents tsmiReg2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAbout2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiToggleIndent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiTabCapConti As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSameRefAddSuffix As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSameRefMerge As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSameRefDelSuffix As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiUpdateTocFormat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiTemplates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConvert2Normal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiHeadingNumLvl9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiConvertAutoNum2Text As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertLOF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertLOT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiClearTextNum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectTextNum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelectTextNumPara As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiLidLogin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFieldsConvert2Text As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelected2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelected1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiSelected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiChatAI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiXiaoWeiAI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRecInsRng As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiRegulateRefCR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiConvertEN2LP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiCircledNum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertCircledNum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiToggleVisible As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiMarkSame As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiNoteJump As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAddInWordRibbon2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiInsertFootnote2 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,51 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents timerActivateWdObj As System.Windows.Forms.Timer
+    Friend WithEvents timerMP As System.Windows.Forms.Timer
+    Friend WithEvents timerRP As System.Windows.Forms.Timer
+    Friend WithEvents tsmiSetup1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPara As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiTopLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiBottomLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiVideos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiUserMannual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFields As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFieldsUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFieldsLock As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFieldsUnlock As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiFieldsAppendixHead As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPasteAndAdjust As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAdjustHeight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAdjustWidth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAdjustSize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiFrequentlyUsed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents timerAutoChangeFigSize As System.Windows.Forms.Timer
+    Friend WithEvents timerImportFigSize As System.Windows.Forms.Timer
+    Friend WithEvents tsmiUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCheckUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiReleaseNote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiThesesCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCnkiCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCnki1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCnki2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCnki3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCnki4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiCnki5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiVipCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiVip1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiVip2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaperTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaperFree As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiPaperPass As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiThesesModify As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiCnki As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiVip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiPaperTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiPaperFree As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiPaperPass As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiModiPaperTest As System.Windows.Forms.ToolStripMenuItem
+End Class

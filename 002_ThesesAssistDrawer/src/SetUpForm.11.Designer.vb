@@ -1,0 +1,57 @@
+Partial Class SetUpForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkLvl4DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents cboLvl4NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl4ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents lblExp43 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents txtLvl3NumDisplay As System.Windows.Forms.TextBox
+    Friend WithEvents txtLvl3RightModi As System.Windows.Forms.TextBox
+    Friend WithEvents txtLvl3LeftModi As System.Windows.Forms.TextBox
+    Friend WithEvents chkLvl3DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLvl3ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents cboLvl3NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents FlowLayoutPanel4 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents grpLvl5Heading As System.Windows.Forms.GroupBox
+    Friend WithEvents lblExp45 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents txtLvl5NumDisplay As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl5LineSpacingUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLvl5RightModi As System.Windows.Forms.TextBox
+    Friend WithEvents nudLvl5LineSpacingValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl5SpaceAfterValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl5SpaceBeforeValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtLvl5LeftModi As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl5SpaceAfterUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl5SpaceBeforeUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl5FontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl5DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents comboLvl5StyleName As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl5FontName As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLvl5NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl5ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents grpLvl6Heading As System.Windows.Forms.GroupBox
+    Friend WithEvents lblExp46 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents txtLvl6NumDisplay As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl6LineSpacingUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLvl6RightModi As System.Windows.Forms.TextBox
+    Friend WithEvents nudLvl6LineSpacingValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl6SpaceAfterValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl6SpaceBeforeValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtLvl6LeftModi As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl6SpaceAfterUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl6SpaceBeforeUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl6FontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl6DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents comboLvl6StyleName As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl6FontName As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLvl6NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl6ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents grpLvl7Heading As System.Windows.Forms.GroupBox
+    Friend WithEvents lblExp47 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents txtLvl7NumDisplay As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl7LineSpacingUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLvl7RightModi As System.Windows.Forms.TextBox
+    Friend WithEvents nudLvl7LineSpacingValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl7SpaceAfterValue As System.Windows.Forms.NumericUpDown
+End Class

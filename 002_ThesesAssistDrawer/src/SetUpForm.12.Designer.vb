@@ -1,0 +1,56 @@
+Partial Class SetUpForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents nudLvl7SpaceBeforeValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtLvl7LeftModi As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl7SpaceAfterUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl7SpaceBeforeUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl7FontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl7DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents comboLvl7StyleName As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl7FontName As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLvl7NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl7ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents grpLvl8Heading As System.Windows.Forms.GroupBox
+    Friend WithEvents lblExp48 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents txtLvl8NumDisplay As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl8LineSpacingUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLvl8RightModi As System.Windows.Forms.TextBox
+    Friend WithEvents nudLvl8LineSpacingValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl8SpaceAfterValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl8SpaceBeforeValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtLvl8LeftModi As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl8SpaceAfterUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl8SpaceBeforeUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl8FontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl8DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents comboLvl8StyleName As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl8FontName As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLvl8NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl8ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents grpLvl9Heading As System.Windows.Forms.GroupBox
+    Friend WithEvents lblExp49 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents txtLvl9NumDisplay As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl9LineSpacingUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLvl9RightModi As System.Windows.Forms.TextBox
+    Friend WithEvents nudLvl9LineSpacingValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl9SpaceAfterValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLvl9SpaceBeforeValue As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtLvl9LeftModi As System.Windows.Forms.TextBox
+    Friend WithEvents comboLvl9SpaceAfterUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl9SpaceBeforeUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl9FontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl9DispOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents comboLvl9StyleName As System.Windows.Forms.ComboBox
+    Friend WithEvents comboLvl9FontName As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLvl9NumStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents chkLvl9ModiOnlySelf As System.Windows.Forms.CheckBox
+    Friend WithEvents lblExp4 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents lblExp5 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents lblExp51 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents lblExp53 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents lblExp52 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents lblExp54 As ThesesAssistDrawer.LabelExpand
+    Friend WithEvents btnDelTemplate As System.Windows.Forms.Button
+    Friend WithEvents btnApplyTemplate As System.Windows.Forms.Button
+End Class
