@@ -1954,9 +1954,23 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property z_equ_cap_32() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("z_equ_cap_32", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
         Friend ReadOnly Property z_fig_cap() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("z_fig_cap", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property z_fig_cap_32() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("z_fig_cap_32", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
@@ -2017,9 +2031,23 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property z_multi_fig_layout_separate_cap_32() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("z_multi_fig_layout_separate_cap_32", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
         Friend ReadOnly Property z_multi_fig_layout_share_cap() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("z_multi_fig_layout_share_cap", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property z_multi_fig_layout_share_cap_32() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("z_multi_fig_layout_share_cap_32", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
