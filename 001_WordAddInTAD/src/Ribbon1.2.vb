@@ -274,7 +274,7 @@ Partial Public Class Ribbon1
         '
         'Tab1
         '
-        Me.Tab1.ControlId.ControlIdType = Microsoft.Office.Tools.Ribbon.RibbonControlIdType.Mso
+        Me.Tab1.ControlId.ControlIdType = Microsoft.Office.Tools.Ribbon.RibbonControlIdType.Office
         Me.Tab1.Groups.Add(Me.Group1)
         resources.ApplyResources(Me.Tab1, "Tab1")
         Me.Tab1.Name = "Tab1"

@@ -34,7 +34,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ''' automatic numbered mark.
         ''' </summary>
         <DispId(4)> _
-        Function Add(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal Range As Range, <[In](), [Optional](), MarshalAs(UnmanagedType.Struct)> ByRef Reference As [Object], <[In](), [Optional](), MarshalAs(UnmanagedType.Struct)> ByRef Text As [Object]) As <MarshalAs(UnmanagedType.Interface)> Footnote
+        Function Add(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal Range As Range, <[In](), MarshalAs(UnmanagedType.Struct)> Optional ByRef Reference As [Object] = Nothing, <[In](), MarshalAs(UnmanagedType.Struct)> Optional ByRef Text As [Object] = Nothing) As <MarshalAs(UnmanagedType.Interface)> Footnote
         ''' <summary>
         ''' Restores Word's default separator after it has been changed through Separator.
         ''' </summary>
