@@ -816,6 +816,36 @@ Namespace My.Resources
             End Get
         End Property
 
+        Public ReadOnly Property msgCopyBMs() As String
+            Get
+                Return ResourceManager.GetString("msgCopyBMs", resourceCulture)
+            End Get
+        End Property
+        Public ReadOnly Property msgCopyBMs2() As String
+            Get
+                Return ResourceManager.GetString("msgCopyBMs2", resourceCulture)
+            End Get
+        End Property
+        Public ReadOnly Property msgCopyBMs4() As String
+            Get
+                Return ResourceManager.GetString("msgCopyBMs4", resourceCulture)
+            End Get
+        End Property
+        Public ReadOnly Property msgCopyBMsAll() As String
+            Get
+                Return ResourceManager.GetString("msgCopyBMsAll", resourceCulture)
+            End Get
+        End Property
+        Public ReadOnly Property msgCopyBMsAll2() As String
+            Get
+                Return ResourceManager.GetString("msgCopyBMsAll2", resourceCulture)
+            End Get
+        End Property
+        Public ReadOnly Property msgCopyBMsAll4() As String
+            Get
+                Return ResourceManager.GetString("msgCopyBMsAll4", resourceCulture)
+            End Get
+        End Property
         Public ReadOnly Property msgCopyBMs3() As String
             Get
                 Return ResourceManager.GetString("msgCopyBMs3", resourceCulture)
