@@ -25,7 +25,6 @@ Partial Public Class MainForm
     Private refType As CrossRefType
     Private acPrepStat As AutoCapPrepStat
 
-    Public Const GWL_EXSTYLE As Integer = (-20)
 
 
     Private Sub RecordRef()

@@ -19,7 +19,6 @@ Partial Public Class MainForm
 
 #Region "自定义消息常量"
 
-    Public Const WM_PAINT As Integer = 15
 
 #End Region
 

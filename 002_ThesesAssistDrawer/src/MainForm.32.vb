@@ -108,7 +108,7 @@ Partial Public Class MainForm
         prcRunProgramEXE.StartInfo.FileName = vstoInstallerPath
         ' Produces /u "<curDir>\WordRibbon\WordAddIn_TAD.vsto" /s. The quotes keep a path with
         ' spaces as one argument.
-        prcRunProgramEXE.StartInfo.Arguments = "/u" & ControlChars.Space & ControlChars.Quote & curDir & "\WordRibbon\WordAddIn_TAD.vsto" & ControlChars.Quote & ControlChars.Space & "/s"
+        prcRunProgramEXE.StartInfo.Arguments = "/u" & " " & ControlChars.Quote & curDir & "\WordRibbon\WordAddIn_TAD.vsto" & ControlChars.Quote & " " & "/s"
         prcRunProgramEXE.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         ' Exited is raised only when EnableRaisingEvents is True. Start does not wait, so the
         ' result is handled in Process4UninstallVsto_Exited.
@@ -119,7 +119,7 @@ Partial Public Class MainForm
     Private Sub InstallVstoWordAddin(ByVal vstoInstallerPath As String)
         Dim prcRunProgramEXE As New Process
         prcRunProgramEXE.StartInfo.FileName = vstoInstallerPath
-        prcRunProgramEXE.StartInfo.Arguments = "/i" & ControlChars.Space & ControlChars.Quote & curDir & "\WordRibbon\WordAddIn_TAD.vsto" & ControlChars.Quote & ControlChars.Space & "/s"
+        prcRunProgramEXE.StartInfo.Arguments = "/i" & " " & ControlChars.Quote & curDir & "\WordRibbon\WordAddIn_TAD.vsto" & ControlChars.Quote & " " & "/s"
         prcRunProgramEXE.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         prcRunProgramEXE.EnableRaisingEvents = True
         ' Start does not wait here either, so the result is handled in Process4InstallVsto_Exited.

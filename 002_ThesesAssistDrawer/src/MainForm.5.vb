@@ -413,7 +413,7 @@ Partial Public Class MainForm
         End Try
     End Function
 
-    Private Sub MpWdObj(strs As String())
+    Private Sub MpWdObj(ParamArray strs As String())
         Dim snCode = strs(0)
         Dim snType = strs(1)
         Dim wordTversion = strs(2)

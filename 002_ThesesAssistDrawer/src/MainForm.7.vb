@@ -21,7 +21,6 @@ Partial Public Class MainForm
     Private moreThan2RefsMerged As Boolean
     Private addEN94mNormal As Boolean
     Private curENrefEndInENlist As Integer
-    Private Const MOUSEEVENTF_XDOWN As Integer = 128
 #End Region
 
 #Region "Methods"

@@ -5,7 +5,6 @@ Imports Word = Microsoft.Office.Interop.Word
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Const MOUSEEVENTF_XDOWN As Integer = &H80
 
 
     ''' <summary>

@@ -9,7 +9,6 @@ Imports System.Security.Permissions
 
 Partial Public Class MainForm
 
-    Public Const WM_PAINT As Integer = 15
 
 #Region "论文格式定义"
     Private Sub BatSelHeadingLvlNword(ByVal N As Integer, ByVal bSelPara As Boolean)

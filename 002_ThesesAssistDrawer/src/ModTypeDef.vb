@@ -6,6 +6,50 @@ Imports System.Runtime.InteropServices
 Public Module ModTypeDef
 
     ''' <summary>
+    ''' 段落对齐方式，顺序同对齐方式下拉框（左、中、右、两端、分散）
+    ''' </summary>
+    Public Enum TextAlignment
+        ALIGN_LEFT = 0
+        ALIGN_CENTER = 1
+        ALIGN_RIGHT = 2
+        ALIGN_JUSTIFY = 3
+        ALIGN_DISTRIBUTE = 4
+    End Enum
+
+    ''' <summary>
+    ''' 版式设置里可选的段落，顺序同样式下拉框；TOC1 至 TOC9 必须连续
+    ''' </summary>
+    Public Enum WhichPara
+        Heading1
+        Heading2
+        Heading3
+        Heading4
+        Heading5
+        Heading6
+        Heading7
+        Heading8
+        Heading9
+        TOC1
+        TOC2
+        TOC3
+        TOC4
+        TOC5
+        TOC6
+        TOC7
+        TOC8
+        TOC9
+        normal
+        header
+        footer
+        refs
+        fig_label
+        fig_explain
+        tab_label
+        tab_explain
+        equ_label
+    End Enum
+
+    ''' <summary>
     ''' 段落页边距
     ''' </summary>
     ''' <remarks></remarks>

@@ -82,7 +82,7 @@ Public Class BookMarkAddForm
             Catch ex As Exception
                 TAD.mf.TadShowMsg(ex.Message, promptStr,
                                   MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
-                .postTadNoSetPopUpAllowed(TadIsDebugging:=False)
+                .postTadNoSetPopUpAllowed(activate:=False)
                 Return False
 
             End Try
@@ -122,7 +122,7 @@ Public Class BookMarkAddForm
             Catch ex As Exception
                 TAD.mf.TadShowMsg(ex.Message, promptStr,
                                   MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
-                .postTadNoSetPopUpAllowed(TadIsDebugging:=False)
+                .postTadNoSetPopUpAllowed(activate:=False)
                 Return False
 
             End Try
