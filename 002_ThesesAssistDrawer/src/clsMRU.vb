@@ -179,20 +179,20 @@ Public Class clsMRU
                                 ByVal popUpDrawer As Boolean, _
                                 ByVal popUpDrawerSCKeys As Integer, ByVal regSCKeys As Boolean, _
                                 ByVal capParsForFigCur As Integer, ByVal capParsForTabCur As Integer, _
-                                ByVal CapParsForFig() As MainForm.CaptionParamsForFigAndTab, _
-                                ByVal CapParsForTab() As MainForm.CaptionParamsForFigAndTab, _
-                                ByVal CapParsForEqu As MainForm.CaptionParamsForEqu, _
-                                ByVal BilinForFig As MainForm.BilinForFigAndTab, _
-                                ByVal BilinForTab As MainForm.BilinForFigAndTab, _
-                                ByVal PicSize As MainForm.PictureSize, _
-                                ByVal SCKeysForBtns As MainForm.ShortCutKeysForBtns, _
-                                ByVal Margins As MainForm.ThesisMargins, _
+                                ByVal CapParsForFig() As ModTypeDef.CaptionParamsForFigAndTab, _
+                                ByVal CapParsForTab() As ModTypeDef.CaptionParamsForFigAndTab, _
+                                ByVal CapParsForEqu As ModTypeDef.CaptionParamsForEqu, _
+                                ByVal BilinForFig As ModTypeDef.BilinForFigAndTab, _
+                                ByVal BilinForTab As ModTypeDef.BilinForFigAndTab, _
+                                ByVal PicSize As ModTypeDef.PictureSize, _
+                                ByVal SCKeysForBtns As ModTypeDef.ShortCutKeysForBtns, _
+                                ByVal Margins As ModTypeDef.ThesisMargins, _
                                 ByVal LevelOneHeading As MainForm.ThesisStyles, _
                                 ByVal LevelTwoHeading As MainForm.ThesisStyles, _
                                 ByVal LevelThreeHeading As MainForm.ThesisStyles, _
                                 ByVal LevelFourHeading As MainForm.ThesisStyles, _
                                 ByVal NormalText As MainForm.ThesisStyles, _
-                                ByVal PageLayout As MainForm.ThesisPageLayout, _
+                                ByVal PageLayout As ModTypeDef.ThesisPageLayout, _
                                 ByVal ThesisType As Integer)
 
         'Update Content for MruQue items
