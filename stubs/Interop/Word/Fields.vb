@@ -45,6 +45,7 @@ Namespace Global.Microsoft.Office.Interop.Word
     Public Interface Bookmark
         ReadOnly Property Name As String
         ReadOnly Property Range As Range
+        Sub Delete()
         Sub [Select]()
         Property Start As Integer
     End Interface
