@@ -7,6 +7,16 @@ Imports System.Threading
 Public Class StandInServer
     Private ReadOnly listener As New HttpListener
     Private ReadOnly root As String
+    Private count As Integer
+
+    ''' <summary>
+    ''' 已答复的请求数。
+    ''' </summary>
+    Public ReadOnly Property Requests As Integer
+        Get
+            Return count
+        End Get
+    End Property
 
     ''' <summary>
     ''' root 为 www 文件夹：GetTadSettingsList.asp 列出其 prod_tad/ch/settings，其余 GET 取其中的文件。
@@ -34,6 +44,7 @@ Public Class StandInServer
             Catch ex As Exception
                 Exit While
             End Try
+            Interlocked.Increment(count)
             Try
                 Answer(ctx)
             Catch ex As Exception

@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports ThesesAssistDrawer
+Imports ThesesAssistDrawer.ModTypeDef
+Imports Xunit
+Imports TadStrings = ThesesAssistDrawer.My.Resources.TadStrings
+
+''' <summary>
+''' The licence gate against the stand-in server (stubs/Server), which refuses every check.
+''' </summary>
+Public Class LicenceTests
+    Implements IDisposable
+
+    Private Const PurchSN As String = "0A1B2C-3D4E5F-6G7H8I-9J0K1L-2M3N4O"
+    Private Const TrialSN As String = "T1A2B-3C4D5-6E7F8-9G0H1-2I3J4"
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "tad_licence_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly server As TadServer.StandInServer
+    Private ReadOnly mf As MainForm
+
+    Public Sub New()
+        Directory.CreateDirectory(dir)
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        server = New TadServer.StandInServer(port, dir)
+        server.Start()
+        MainForm.urlHome2 = "http://127.0.0.1:" & port
+        mf = New MainForm()
+        mf.mruDir = dir
+    End Sub
+
+    Private Sub UseStore(ByVal serialNumber As String)
+        Dim xml = <mru><SerialNumber><%= serialNumber %></SerialNumber><Miscellaneous>1</Miscellaneous>
+                      <FnSBW>1</FnSBW><FnSBX>1</FnSBX><SuppressTrialNotify>False</SuppressTrialNotify>
+                      <PurchPeriod>0</PurchPeriod><RegTime/><EmailRC/><EmailTC/></mru>
+        Dim p As String = Path.Combine(dir, "mru_tad.xdat")
+        File.WriteAllText(p, RijndaelSimple.Encrypt(xml.ToString, "PASSPHRASE_PLACEHOLDER", "SALT_PLACEHOLDER", 1, "IV_PLACEHOLDER16", 256))
+        mf.mruObj = New Mru(p, 10)
+    End Sub
+
+    ''' <summary>
+    ''' Runs action while a timer closes every message box it opens; returns their captions and texts (Mono keeps the text in a field).
+    ''' </summary>
+    Private Function WithMessages(ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If f IsNot mf Then
+                                           Dim strs = f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly) _
+                                                       .Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
+                                           texts.Add(f.Text & " " & String.Join(" ", strs))
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return texts
+    End Function
+
+    <Fact>
+    Public Sub FreshMachineIsUnregisteredAndMayUseTheFreeFunctions()
+        UseStore("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX")
+        Assert.False(mf.ChkPattern4PurchSN("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX"))
+        Assert.False(mf.ChkPattern4TrialSN("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX"))
+        Assert.Empty(WithMessages(AddressOf mf.RegTryAddin))
+        Assert.True(mf.ribbonUseAllowed)
+        Assert.False(mf.Registered OrElse mf.TryIt OrElse mf.RegWhileTryIt)
+        Assert.True(mf.bUnreged)
+        Assert.Equal(0, server.Requests)
+    End Sub
+
+    <Fact>
+    Public Sub ServerRefusesPurchaseAndTrialSerials()
+        UseStore("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX")
+        Assert.False(mf.CheckData4Purch(PurchSN, "S", "T", "1", mf.xmlCt))
+        Assert.True(mf.chkDataRefused)
+        Assert.False(mf.CheckData4Trial(TrialSN, "T", "1"))
+        Assert.True(mf.chkDataRefused)
+        Assert.Equal(2, server.Requests)
+        Assert.Equal("l", mf.mruObj.mruXElem.Element("FnSBW").Value)
+    End Sub
+
+    <Fact>
+    Public Sub StoredSerialIsRefusedAndTheNextStartIsBlocked()
+        UseStore(PurchSN)
+        Dim msgs = WithMessages(AddressOf mf.RegTryAddin)
+        Assert.True(msgs.Any(Function(m) m.Contains(TadStrings.msg4ChkData4PurchFailNormal)), String.Join("|", msgs))
+        Assert.False(mf.Registered OrElse mf.TryIt OrElse mf.RegWhileTryIt)
+        Assert.True(mf.ribbonUseAllowed)
+
+        msgs = WithMessages(AddressOf mf.RegTryAddin)
+        Assert.True(msgs.Any(Function(m) m.Contains(TadStrings.msg4PieryDectected)), String.Join("|", msgs))
+        Assert.False(mf.ribbonUseAllowed)
+        Assert.False(mf.Registered OrElse mf.TryIt)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Stop()
+        mf.Dispose()
+        Directory.Delete(dir, True)
+    End Sub
+End Class
