@@ -597,6 +597,171 @@ Partial Public Class RegulateStylesForm
 
     End Sub
 
+    ''' <summary>
+    ''' The two marks split the input into three parts; the output is written at the selection in
+    ''' docExport, from its start.
+    ''' </summary>
+    Private Sub RegulateStylesPrepare()
+        Dim pos1 As Integer = docImport.Bookmarks("_BmLoc1").Range.Paragraphs(1).Range.Start
+        Dim pos2 As Integer = docImport.Bookmarks("_BmLoc2").Range.Paragraphs(1).Range.Start
+        unregPart2Rng = docImport.Range(pos1, pos2)
+        unregPart3Rng = docImport.Range(pos2, docImport.Content.End)
+        unregPart2ParaCnt = 0
+        unregPart3ParaCnt = 0
+        docExport.Range(0, 0).Select()
+    End Sub
+
+    ''' <summary>
+    ''' Part one (no page numbers, e.g. the cover) replaces the template's first part as it is.
+    ''' </summary>
+    Private Sub RegulateStylesPart1()
+        SelDelUntilBreak()
+        If unregPart2Rng.Start > 0 Then PutRng(docImport.Range(0, unregPart2Rng.Start))
+        wdObj.Selection.MoveRight(WdUnits.wdCharacter, 1)
+    End Sub
+
+    ''' <summary>
+    ''' Part two (Roman page numbers): each first-level heading name starts a page; the contents,
+    ''' figure and table lists are built anew and the old lists under them are dropped.
+    ''' </summary>
+    Private Sub RegulateStylesPart2()
+        Dim total As Integer = unregPart2Rng.Paragraphs.Count
+        Dim skipList As Boolean = False
+        Dim started As Boolean = False
+        SelDelUntilBreak()
+        For Each para As Paragraph In unregPart2Rng.Paragraphs
+            unregPart2ParaCnt += 1
+            ShowPartPrgs(2, unregPart2ParaCnt, total)
+            Dim hnType As HeadingNameType = GetParaHNtype(para)
+            If hnType = HeadingNameType.None Then
+                If skipList OrElse (bAutoDeleteEmptyParas AndAlso IsEmptyPara(para.Range)) Then Continue For
+                PutRng(para.Range, "Normal")
+            Else
+                If started Then InsertPageBreak()
+                PutHeading(ParaText(para.Range), 1)
+                skipList = (hnType <> HeadingNameType.Other)
+                Select Case hnType
+                    Case HeadingNameType.TOC
+                        InsertTOC()
+                    Case HeadingNameType.LOF
+                        InsertLOF()
+                    Case HeadingNameType.LOT
+                        InsertLOT()
+                        wdObj.Selection.TypeParagraph()
+                End Select
+            End If
+            started = True
+        Next
+        wdObj.Selection.MoveRight(WdUnits.wdCharacter, 1)
+    End Sub
+
+    ''' <summary>
+    ''' Part three (Arabic page numbers) replaces the rest of the template: headings get the
+    ''' heading styles of their level, captions are rebuilt with a SEQ number, tables and figures
+    ''' are copied whole, other paragraphs get the body style.
+    ''' </summary>
+    Private Sub RegulateStylesPart3()
+        Dim total As Integer = unregPart3Rng.Paragraphs.Count
+        Dim tabEnd As Integer = -1
+        docExport.Range(wdObj.Selection.Start, docExport.Content.End).Delete()
+        For Each para As Paragraph In unregPart3Rng.Paragraphs
+            unregPart3ParaCnt += 1
+            ShowPartPrgs(3, unregPart3ParaCnt, total)
+            Dim rng As Range = para.Range
+            If rng.Start < tabEnd Then Continue For
+            Dim rt As RangeType = GetRangeType(rng)
+            Select Case rt
+                Case RangeType.RangeOfTab
+                    Dim tabRng As Range = rng.Tables(1).Range
+                    tabEnd = tabRng.End
+                    PutRng(tabRng)
+                Case RangeType.RangeOfFig
+                    PutRng(rng, "Normal")
+                    wdObj.Selection.Previous(WdUnits.wdParagraph, 1).ParagraphFormat.Alignment = WdParagraphAlignment.wdAlignParagraphCenter
+                Case RangeType.RangeOfCaption
+                    PutCaption()
+                Case RangeType.RangeOfNormal
+                    If bAutoDeleteEmptyParas AndAlso IsEmptyPara(rng) Then Continue For
+                    PutRng(rng, "Normal")
+                Case Else
+                    PutHeading(headingText, CInt(rt) + 1)
+            End Select
+        Next
+    End Sub
+
+    Private Sub ShowPartPrgs(ByVal part As Integer, ByVal cnt As Integer, ByVal total As Integer)
+        prgs.CustomText = "第 " & part & " 部分：" & cnt & "/" & total
+        prgs.Refresh()
+    End Sub
+
+    Private Function ParaText(ByVal rng As Range) As String
+        Return rng.Text.TrimEnd(ChrW(13), ChrW(7))
+    End Function
+
+    Private Function IsEmptyPara(ByVal rng As Range) As Boolean
+        Return ParaText(rng).Trim(" "c, ChrW(&H3000), ChrW(9), ChrW(&HA0)) = ""
+    End Function
+
+    ''' <summary>
+    ''' Copies src with its formatting to the selection and leaves the selection after it; with a
+    ''' style name the copied paragraphs take that style.
+    ''' </summary>
+    Private Sub PutRng(ByVal src As Range, Optional ByVal styleName As String = "")
+        Dim pos As Integer = wdObj.Selection.Start
+        Dim oldEnd As Integer = docExport.Content.End
+        wdObj.Selection.Range.FormattedText = src.FormattedText
+        Dim newPos As Integer = pos + docExport.Content.End - oldEnd
+        If styleName <> "" Then docExport.Range(pos, newPos).Style = styleName
+        docExport.Range(newPos, newPos).Select()
+    End Sub
+
+    Private Sub PutHeading(ByVal text As String, ByVal lvl As Integer)
+        With wdObj.Selection
+            .Style = "Heading " & lvl
+            .TypeText(text.Trim)
+            .TypeParagraph()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Writes the caption found by GetCaptionType (capType, capText) as label, SEQ number and
+    ''' text, in the caption style.
+    ''' </summary>
+    Private Sub PutCaption()
+        Dim lbl As String
+        With MainForm
+            Select Case capType
+                Case CaptionType.Fig0 : lbl = .CapParsForFig(0).lbl
+                Case CaptionType.Fig1 : lbl = .CapParsForFig(1).lbl
+                Case CaptionType.Tab0 : lbl = .CapParsForTab(0).lbl
+                Case Else : lbl = .CapParsForTab(1).lbl
+            End Select
+        End With
+        With wdObj.Selection
+            .Style = "Caption"
+            .ParagraphFormat.Alignment = WdParagraphAlignment.wdAlignParagraphCenter
+            .TypeText(lbl)
+            docExport.Fields.Add(.Range, WdFieldType.wdFieldEmpty, "SEQ " & lbl & " \* ARABIC", False)
+            .EndKey(WdUnits.wdLine)
+            .TypeText(" " & capText.Trim)
+            .TypeParagraph()
+        End With
+    End Sub
+
+    ''' <summary>The marked paragraph's text, shown in the mark button's tooltip.</summary>
+    Private Function GetRngText4mBM(ByVal bmName As String) As String
+        Try
+            Dim txt As String = ParaText(docImport.Bookmarks(bmName).Range.Paragraphs(1).Range)
+            Return IIf(txt.Length > 40, txt.Substring(0, 40) & "...", txt)
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
+    Private Sub Jump2BM(ByVal bmName As String)
+        docImport.Bookmarks(bmName).Select()
+    End Sub
+
     Private Function CheckUniqueHN(ByVal hn As String) As Boolean
         Dim theHN As String
         For Each theHN In RSHeadingNames

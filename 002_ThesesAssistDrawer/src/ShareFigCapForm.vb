@@ -647,6 +647,21 @@ Public Class ShareFigCapForm
         End Select
     End Sub
     ''' <summary>
+    ''' Numbers the selection's paragraph as a list, e.g. "(a)": the number gallery's first template
+    ''' gets the modifiers and style; updateList continues the previous figure's list.
+    ''' </summary>
+    Private Sub InsertListNum4MultiFig(ByVal leftModi As String, ByVal rightModi As String,
+                                       ByVal numStyle As Word.WdListNumberStyle, ByVal updateList As Boolean)
+        With TAD.mf.wdObj
+            Dim lt As Word.ListTemplate = .ListGalleries(Word.WdListGalleryType.wdNumberGallery).ListTemplates(1)
+            With lt.ListLevels(1)
+                .NumberFormat = leftModi & "%1" & rightModi
+                .NumberStyle = numStyle
+            End With
+            .Selection.Range.ListFormat.ApplyListTemplateWithLevel(lt, updateList)
+        End With
+    End Sub
+    ''' <summary>
     ''' Reads this form's control state, so it must run after OK and before the form is disposed.
     ''' InlineShapes4MultiFigCap is cleared whether or not the layout succeeds.
     ''' </summary>
