@@ -127,7 +127,7 @@ Public Class WildcardSearchForm
         Dim bmPrefix As String = IIf(chkAddBm.Checked, txtBmPrefix.Text.Trim, "")
         Dim res() As Integer
         With mf
-            .preTad("TAD_WildcardSearch")
+            If .created4mRibbon Then .AddinPreTad("TAD_WildcardSearch") Else .preTad("TAD_WildcardSearch")
             Try
                 If .wpsVersion Then
                     res = .BatSelByWildcardWps(srchTxt, cboParaAlign.SelectedIndex, cboOutlineLvl.SelectedIndex, txtStyleName.Text.Trim,
@@ -152,7 +152,7 @@ Public Class WildcardSearchForm
                 .TadShowMsg(ex.Message, IIf(.wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord),
                             MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
             Finally
-                .postTad(True)
+                If .created4mRibbon Then .AddinPostTad(True) Else .postTad(True)
             End Try
         End With
         UpdateCtrls()
