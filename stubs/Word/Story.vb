@@ -1,0 +1,440 @@
+' Word stand-in: one story (main text, notes, a header ...) held as characters with formatting, tags and live spans.
+Imports System.Text
+
+''' <summary>A live position pair in a story; it shifts when text before it changes.</summary>
+Public Class Span
+    Friend St As WdStory
+    Friend S As Integer
+    Friend E As Integer
+
+    Friend Sub Attach(story As WdStory, s0 As Integer, e0 As Integer)
+        If story IsNot St Then
+            St = story
+            story.Register(Me)
+        End If
+        SetPos(s0, e0)
+    End Sub
+
+    Friend Sub SetPos(s0 As Integer, e0 As Integer)
+        Dim n = St.Length
+        S = Math.Max(0, Math.Min(s0, n))
+        E = Math.Max(0, Math.Min(e0, n))
+        If E < S Then
+            Dim t = S : S = E : E = t
+        End If
+    End Sub
+End Class
+
+Public Class FieldInfo
+    Public ShowCodes As Boolean
+    Public Locked As Boolean
+    Public TabLeader As Integer = 1
+    Public Function Clone() As FieldInfo
+        Return New FieldInfo With {.ShowCodes = ShowCodes, .Locked = Locked, .TabLeader = TabLeader}
+    End Function
+End Class
+
+Public Class FieldSpan
+    Public S As Integer
+    Public Sep As Integer = -1
+    Public E As Integer
+    Public Info As FieldInfo
+    Public Parent As FieldSpan
+    Public ReadOnly Property CodeStart As Integer
+        Get
+            Return S + 1
+        End Get
+    End Property
+    Public ReadOnly Property CodeEnd As Integer
+        Get
+            Return If(Sep >= 0, Sep, E)
+        End Get
+    End Property
+    Public ReadOnly Property ResultStart As Integer
+        Get
+            Return If(Sep >= 0, Sep + 1, E)
+        End Get
+    End Property
+End Class
+
+''' <summary>Text taken out of a story with its formatting and tags, for copy and paste.</summary>
+Public Class Fragment
+    Public Text As String = ""
+    Public Fmt As New List(Of FmtBag)
+    Public Par As New List(Of FmtBag)
+    Public Tag As New List(Of Object)
+End Class
+
+Public Class WdStory
+    Public Const CR As Char = ChrW(13)
+    Public Const CellMark As Char = ChrW(7)
+    Public ReadOnly Doc As WdDocument
+    Public ReadOnly Kind As Integer
+    Friend Txt As New StringBuilder
+    Friend Fmt As New List(Of FmtBag)
+    Friend Par As New List(Of FmtBag)
+    Friend Tag As New List(Of Object)
+    Friend Version As Integer
+    Private ReadOnly spans As New List(Of WeakReference)
+    Private fieldCache As List(Of FieldSpan)
+    Private fieldCacheVersion As Integer = -1
+
+    Public Sub New(doc As WdDocument, kind As Integer)
+        Me.Doc = doc
+        Me.Kind = kind
+        Txt.Append(CR)
+        Fmt.Add(FmtBag.Empty)
+        Par.Add(FmtBag.Empty)
+        Tag.Add(Nothing)
+    End Sub
+
+    Public ReadOnly Property Length As Integer
+        Get
+            Return Txt.Length
+        End Get
+    End Property
+
+    Public Function Ch(i As Integer) As Char
+        If i < 0 OrElse i >= Txt.Length Then Return ChrW(0)
+        Return Txt(i)
+    End Function
+
+    Friend Sub Register(sp As Span)
+        If spans.Count > 256 AndAlso spans.Count Mod 256 = 0 Then spans.RemoveAll(Function(w) Not w.IsAlive)
+        spans.Add(New WeakReference(sp))
+    End Sub
+
+    Private Iterator Function LiveSpans() As IEnumerable(Of Span)
+        For Each w In spans.ToArray
+            Dim sp = TryCast(w.Target, Span)
+            If sp IsNot Nothing AndAlso sp.St Is Me Then Yield sp
+        Next
+    End Function
+
+#Region "Editing"
+    Public Shared Function IsParEnd(c As Char) As Boolean
+        Return c = CR OrElse c = CellMark
+    End Function
+
+    ''' <summary>Inserts text at p. Formatting is taken from the text around p unless given.</summary>
+    Friend Sub Insert(p As Integer, text As String, Optional fmt0 As FmtBag = Nothing)
+        If String.IsNullOrEmpty(text) Then Return
+        Dim frag As New Fragment With {.Text = text}
+        Dim f = If(fmt0, FormatAt(p))
+        Dim pf = Par(ParEndAt(p))
+        For Each c In text
+            frag.Fmt.Add(f)
+            frag.Par.Add(If(IsParEnd(c), pf, FmtBag.Empty))
+            frag.Tag.Add(Nothing)
+        Next
+        InsertFragment(p, frag)
+    End Sub
+
+    Friend Function FormatAt(p As Integer) As FmtBag
+        If p > 0 AndAlso p <= Txt.Length AndAlso Not IsParEnd(Txt(p - 1)) Then Return Fmt(p - 1)
+        If p < Txt.Length AndAlso Not IsParEnd(Txt(p)) Then Return Fmt(p)
+        If p > 0 AndAlso p <= Txt.Length Then Return Fmt(p - 1)
+        If p < Txt.Length Then Return Fmt(p)
+        Return FmtBag.Empty
+    End Function
+
+    Friend Sub InsertFragment(p As Integer, frag As Fragment)
+        Dim n = frag.Text.Length
+        If n = 0 Then Return
+        p = Math.Max(0, Math.Min(p, Txt.Length))
+        Dim tags As New List(Of Object)
+        For Each t In frag.Tag
+            tags.Add(Doc.CloneTag(t))
+        Next
+        Txt.Insert(p, frag.Text)
+        Fmt.InsertRange(p, frag.Fmt)
+        Par.InsertRange(p, frag.Par)
+        Tag.InsertRange(p, tags)
+        Version += 1
+        For Each sp In LiveSpans()
+            Dim wasCollapsed = sp.S = sp.E
+            If sp.S >= p Then sp.S += n
+            If sp.E > p OrElse (sp.E = p AndAlso wasCollapsed) Then sp.E += n
+            If sp.E < sp.S Then sp.E = sp.S
+        Next
+        For i = p To p + n - 1
+            If Tag(i) IsNot Nothing Then Doc.TagInserted(Me, i, Tag(i))
+        Next
+    End Sub
+
+    ''' <summary>Deletes [a, b). The story's last paragraph mark and table cell marks stay.</summary>
+    Friend Sub Delete(a As Integer, b As Integer)
+        a = Math.Max(0, a)
+        b = Math.Min(b, Txt.Length - 1)
+        If b <= a Then Return
+        Dim tables = Doc.TablesIn(Me, a, b, True)
+        For i = b - 1 To a Step -1
+            Dim t = Tag(i)
+            If Txt(i) = CellMark AndAlso Not tables.Contains(TryCast(t, CellTag)?.Table) Then Continue For
+            RemoveAt(i)
+        Next
+    End Sub
+
+    Private Sub RemoveAt(i As Integer)
+        Dim t = Tag(i)
+        Txt.Remove(i, 1)
+        Fmt.RemoveAt(i)
+        Par.RemoveAt(i)
+        Tag.RemoveAt(i)
+        Version += 1
+        For Each sp In LiveSpans()
+            If sp.S > i Then sp.S -= 1
+            If sp.E > i Then sp.E -= 1
+        Next
+        If t IsNot Nothing Then Doc.TagRemoved(Me, t)
+    End Sub
+
+    Friend Function Copy(a As Integer, b As Integer) As Fragment
+        a = Math.Max(0, a) : b = Math.Min(b, Txt.Length)
+        Dim f As New Fragment
+        If b <= a Then Return f
+        f.Text = Txt.ToString(a, b - a)
+        f.Fmt.AddRange(Fmt.GetRange(a, b - a))
+        f.Par.AddRange(Par.GetRange(a, b - a))
+        f.Tag.AddRange(Tag.GetRange(a, b - a))
+        Return f
+    End Function
+
+    ''' <summary>Replaces [a, b) with text; the new text takes the formatting of the first replaced character.</summary>
+    Friend Sub Replace(a As Integer, b As Integer, text As String)
+        Dim f = If(b > a AndAlso a < Txt.Length AndAlso Not IsParEnd(Txt(a)), Fmt(a), FormatAt(a))
+        Delete(a, b)
+        Insert(a, text, f)
+    End Sub
+
+    Friend Sub SetCharProp(a As Integer, b As Integer, k As String, v As Object)
+        Dim cache As New Dictionary(Of FmtBag, FmtBag)
+        For i = a To Math.Min(b, Txt.Length) - 1
+            Dim nb As FmtBag = Nothing
+            If Not cache.TryGetValue(Fmt(i), nb) Then
+                nb = Fmt(i).With(k, v)
+                cache(Fmt(i)) = nb
+            End If
+            Fmt(i) = nb
+        Next
+        Version += 1
+    End Sub
+
+    Friend Sub SetParProp(a As Integer, b As Integer, k As String, v As Object)
+        For Each m In ParMarks(a, b)
+            Par(m) = Par(m).With(k, v)
+        Next
+        Version += 1
+    End Sub
+#End Region
+
+#Region "Paragraphs"
+    Public Function ParEndAt(i As Integer) As Integer
+        i = Math.Max(0, i)
+        For j = i To Txt.Length - 1
+            If IsParEnd(Txt(j)) Then Return j
+        Next
+        Return Txt.Length - 1
+    End Function
+
+    Public Function ParStartAt(i As Integer) As Integer
+        i = Math.Min(i, Txt.Length)
+        For j = i - 1 To 0 Step -1
+            If IsParEnd(Txt(j)) Then Return j + 1
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>Paragraph mark positions of the paragraphs touched by [a, b).</summary>
+    Public Function ParMarks(a As Integer, b As Integer) As List(Of Integer)
+        Dim r As New List(Of Integer)
+        Dim m = ParEndAt(a)
+        r.Add(m)
+        While m + 1 < b AndAlso m + 1 < Txt.Length
+            m = ParEndAt(m + 1)
+            r.Add(m)
+        End While
+        Return r
+    End Function
+
+    Public Function AllParMarks() As List(Of Integer)
+        Dim r As New List(Of Integer)
+        For j = 0 To Txt.Length - 1
+            If IsParEnd(Txt(j)) Then r.Add(j)
+        Next
+        Return r
+    End Function
+
+    Public Function ParStyleName(i As Integer) As String
+        Dim s = Par(ParEndAt(i)).Get("Style")
+        Return If(s Is Nothing, Doc.NormalStyleName, CStr(s))
+    End Function
+
+    Public Function ParProp(i As Integer, k As String) As Object
+        Dim v = Par(ParEndAt(i)).Get(k)
+        If v IsNot Nothing Then Return v
+        Return Doc.StyleParProp(ParStyleName(i), k)
+    End Function
+
+    Public Function OutlineLevel(i As Integer) As Integer
+        Return CInt(ParProp(i, "OutlineLevel"))
+    End Function
+
+    Public Function CharProp(i As Integer, k As String) As Object
+        If i >= Txt.Length Then i = Txt.Length - 1
+        Dim v = Fmt(i).Get(k)
+        If v IsNot Nothing Then Return v
+        Dim cs = Fmt(i).Get("CharStyle")
+        If cs IsNot Nothing Then
+            v = Doc.StyleFontProp(CStr(cs), k, False)
+            If v IsNot Nothing Then Return v
+        End If
+        Return Doc.StyleFontProp(ParStyleName(i), k, True)
+    End Function
+#End Region
+
+#Region "Fields and visible text"
+    Public Function Fields() As List(Of FieldSpan)
+        If fieldCacheVersion = Version AndAlso fieldCache IsNot Nothing Then Return fieldCache
+        Dim r As New List(Of FieldSpan)
+        Dim stack As New Stack(Of FieldSpan)
+        For i = 0 To Txt.Length - 1
+            Select Case Txt(i)
+                Case ChrW(19)
+                    Dim info = TryCast(Tag(i), FieldInfo)
+                    If info Is Nothing Then
+                        info = New FieldInfo
+                        Tag(i) = info
+                    End If
+                    stack.Push(New FieldSpan With {.S = i, .Info = info, .Parent = If(stack.Count > 0, stack.Peek, Nothing)})
+                Case ChrW(20)
+                    If stack.Count > 0 AndAlso stack.Peek.Sep < 0 Then stack.Peek.Sep = i
+                Case ChrW(21)
+                    If stack.Count > 0 Then
+                        Dim f = stack.Pop
+                        f.E = i
+                        r.Add(f)
+                    End If
+            End Select
+        Next
+        r.Sort(Function(x, y) x.S.CompareTo(y.S))
+        fieldCache = r
+        fieldCacheVersion = Version
+        Return r
+    End Function
+
+    Private Sub HideField(f As FieldSpan, hid() As Boolean, offset As Integer)
+        Dim a As Integer, b As Integer
+        If f.Info.ShowCodes Then
+            If f.Sep < 0 Then Return
+            a = f.Sep : b = f.E - 1
+        Else
+            a = f.S : b = If(f.Sep >= 0, f.Sep, f.E)
+            Mark(hid, f.E, f.E, offset)
+        End If
+        Mark(hid, a, b, offset)
+    End Sub
+
+    Private Shared Sub Mark(hid() As Boolean, a As Integer, b As Integer, offset As Integer)
+        For i = Math.Max(a - offset, 0) To Math.Min(b - offset, hid.Length - 1)
+            hid(i) = True
+        Next
+    End Sub
+
+    ''' <summary>What is shown on screen: hidden positions of the whole story.</summary>
+    Public Function HiddenMap() As Boolean()
+        Dim hid(Txt.Length - 1) As Boolean
+        For Each f In Fields()
+            HideField(f, hid, 0)
+        Next
+        Return hid
+    End Function
+
+    ''' <summary>Range.Text: fields wholly inside [a, b) show their result (or code when shown); cell marks read as CR + BEL.</summary>
+    Public Function TextOf(a As Integer, b As Integer) As String
+        a = Math.Max(0, a) : b = Math.Min(b, Txt.Length)
+        If b <= a Then Return ""
+        Dim hid(b - a - 1) As Boolean
+        For Each f In Fields()
+            If f.S >= a AndAlso f.E < b Then HideField(f, hid, a)
+        Next
+        Dim sb As New StringBuilder
+        For i = a To b - 1
+            If hid(i - a) Then Continue For
+            If Txt(i) = CellMark Then sb.Append(CR)
+            sb.Append(Txt(i))
+        Next
+        Return sb.ToString
+    End Function
+
+    Public Function RawText(a As Integer, b As Integer) As String
+        a = Math.Max(0, a) : b = Math.Min(b, Txt.Length)
+        If b <= a Then Return ""
+        Return Txt.ToString(a, b - a)
+    End Function
+
+    ''' <summary>Moves a caret position by n visible characters; returns the count actually moved.</summary>
+    Public Function StepVisible(ByRef p As Integer, n As Integer) As Integer
+        Dim hid = HiddenMap()
+        Dim moved = 0
+        While moved < Math.Abs(n)
+            If n > 0 Then
+                Dim q = p
+                While q < Txt.Length AndAlso hid(q)
+                    q += 1
+                End While
+                If q >= Txt.Length Then Exit While
+                p = q + 1
+            Else
+                Dim q = p - 1
+                While q >= 0 AndAlso hid(q)
+                    q -= 1
+                End While
+                If q < 0 Then Exit While
+                p = q
+            End If
+            moved += 1
+        End While
+        Return If(n < 0, -moved, moved)
+    End Function
+#End Region
+
+#Region "Words"
+    Public Shared Function WordClass(c As Char) As Integer
+        If c = " "c OrElse c = ChrW(&H3000) OrElse c = ChrW(&HA0) OrElse c = vbTab Then Return 0
+        If Char.IsLetterOrDigit(c) AndAlso AscW(c) < &H2E80 Then Return 1
+        If IsParEnd(c) Then Return 3
+        Return 2
+    End Function
+
+    ''' <summary>Word boundaries: a run of letters/digits (or one other character) plus trailing spaces.</summary>
+    Public Function WordEnd(i As Integer) As Integer
+        If i >= Txt.Length Then Return Txt.Length
+        Dim c = WordClass(Txt(i))
+        Dim j = i + 1
+        If c = 1 Then
+            While j < Txt.Length AndAlso WordClass(Txt(j)) = 1
+                j += 1
+            End While
+        End If
+        If c <> 3 Then
+            While j < Txt.Length AndAlso WordClass(Txt(j)) = 0
+                j += 1
+            End While
+        End If
+        Return j
+    End Function
+
+    Public Function WordStart(i As Integer) As Integer
+        If i <= 0 Then Return 0
+        Dim p = ParStartAt(i)
+        Dim j = p
+        While j < Txt.Length
+            Dim k = WordEnd(j)
+            If k > i Then Return j
+            j = k
+        End While
+        Return p
+    End Function
+#End Region
+End Class
