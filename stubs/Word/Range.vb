@@ -31,11 +31,12 @@ Public Class WdRange
 
     Friend Sub SetText(value As String)
         value = If(value, "").Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)
-        Dim a = S
-        If E >= St.Length AndAlso S >= St.Length Then a = St.Length - 1
-        Dim oldLen = St.Length
-        St.Replace(a, E, value)
-        Dim removed = oldLen + value.Length - St.Length
+        Dim a = S, b = E
+        If b >= St.Length AndAlso a >= St.Length Then a = St.Length - 1
+        While b > a AndAlso St.Ch(b - 1) = WdStory.CellMark
+            b -= 1
+        End While
+        St.Replace(a, b, value)
         SetPos(a, a + value.Length)
     End Sub
 

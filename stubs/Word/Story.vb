@@ -6,6 +6,8 @@ Public Class Span
     Friend St As WdStory
     Friend S As Integer
     Friend E As Integer
+    ''' <summary>Text inserted exactly at Start goes inside (a table's start is inside its first cell).</summary>
+    Friend Sticky As Boolean
 
     Friend Sub Attach(story As WdStory, s0 As Integer, e0 As Integer)
         If story IsNot St Then
@@ -153,7 +155,7 @@ Public Class WdStory
         Version += 1
         For Each sp In LiveSpans()
             Dim wasCollapsed = sp.S = sp.E
-            If sp.S >= p Then sp.S += n
+            If sp.S > p OrElse (sp.S = p AndAlso Not (sp.Sticky AndAlso Not wasCollapsed)) Then sp.S += n
             If sp.E > p OrElse (sp.E = p AndAlso wasCollapsed) Then sp.E += n
             If sp.E < sp.S Then sp.E = sp.S
         Next

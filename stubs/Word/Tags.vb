@@ -26,7 +26,7 @@ Public Class NoteBackTag
 End Class
 
 Public Class TableData
-    Public Anchor As New Span
+    Public Anchor As New Span With {.Sticky = True}
     Public Props As New FmtBag
     Public Borders As New Dictionary(Of Integer, Integer())
 End Class
