@@ -154,9 +154,9 @@ Partial Public Class WdDocument
         If TypeOf t Is InlineShapeData Then Return DirectCast(t, InlineShapeData).Clone
         If TypeOf t Is NoteTag Then
             Dim n = DirectCast(t, NoteTag)
-            Dim body As Fragment = Nothing
+            Dim body = n.PendingText
             If n.Body IsNot Nothing AndAlso n.Body.St IsNot Nothing Then body = n.Body.St.Copy(n.Body.S + 1, n.Body.E - 1)
-            Return New NoteTag With {.IsEndnote = n.IsEndnote, .PendingText = If(body, New Fragment)}
+            Return New NoteTag With {.IsEndnote = n.IsEndnote, .CustomMark = n.CustomMark, .PendingText = If(body, New Fragment)}
         End If
         If TypeOf t Is NoteBackTag Then Return New NoteBackTag With {.Note = DirectCast(t, NoteBackTag).Note}
         If TypeOf t Is BreakTag Then

@@ -51,6 +51,7 @@ Public Module FieldEngine
     Public Function Update(st As WdStory, info As FieldInfo) As Boolean
         Dim f = FindSpan(st, info)
         If f Is Nothing OrElse info.Locked Then Return False
+        info.ShowCodes = False
         For Each x In st.Fields().Where(Function(y) y.Parent Is f).Select(Function(y) y.Info).ToList
             Update(st, x)
         Next
@@ -190,7 +191,9 @@ Public Module FieldEngine
             Case "DATE", "TIME", "CREATEDATE", "SAVEDATE", "PRINTDATE"
                 Dim pic = SwitchArg(t, "\@")
                 Return Date.Now.ToString(If(pic, If(kw = "TIME", "H:mm", "yyyy/M/d")))
-            Case "HYPERLINK", "MACROBUTTON", "ADDIN", "XE", "TC", "INCLUDEPICTURE"
+            Case "MACROBUTTON"
+                Return String.Join(" ", t.Skip(2))
+            Case "HYPERLINK", "ADDIN", "XE", "TC", "INCLUDEPICTURE"
                 Return Nothing
             Case Else
                 If doc.FindBookmark(t(0)) IsNot Nothing Then Return RefValue(doc, st, f, t, 0)
@@ -300,7 +303,9 @@ Public Module FieldEngine
         End If
         If found < 0 Then Return "错误!文档中没有指定样式的文字。"
         If HasSwitch(t, "\n") OrElse HasSwitch(t, "\s") OrElse HasSwitch(t, "\r") OrElse HasSwitch(t, "\w") Then
-            Return doc.ListString(main, found)
+            Dim ls = doc.ListString(main, found)
+            If HasSwitch(t, "\s") Then ls = Regex.Replace(ls, "[^0-9.\-:]", "")
+            Return ls
         End If
         Return main.TextOf(main.ParStartAt(found), found)
     End Function

@@ -12,6 +12,7 @@
 '   {SEQ 图 \* ARABIC|1}   a field: code | result (fields nest: {IF {PAGE|2} ...|...})
 '   {bm name}..{/bm name}   a bookmark ({bm name/} when empty);  {math}..{/math} an equation
 '   {fn text} {en text}     a footnote / endnote with its text;  {br} a line break
+'   {p} or {p 样式名}  a paragraph mark inside a field or note (a TOC's lines)
 '   {{ and }}         literal braces
 Imports System.Text
 
@@ -66,6 +67,9 @@ Partial Public Class WdDocument
                     Dim w = Single.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
                     Dim h = Single.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)
                     Add(ChrW(1), New InlineShapeData With {.Width = w, .Height = h, .OrigWidth = w, .OrigHeight = h})
+                    i = j + 1
+                ElseIf head = "p" OrElse head.StartsWith("p ") Then
+                    Add(WdStory.CR, Nothing, If(head = "p", FmtBag.Empty, FmtBag.Empty.With("Style", head.Substring(2))))
                     i = j + 1
                 ElseIf head = "br" Then
                     Add(ChrW(11)) : i = j + 1
@@ -247,6 +251,9 @@ Partial Public Class WdDocument
                         sb.Append(If(n.IsEndnote, "{en ", "{fn ") & Inline(n.Body.St, r.Start, r.End).Replace(vbCr, " ") & "}")
                     End If
                 Case ChrW(11) : sb.Append("{br}")
+                Case WdStory.CR
+                    Dim sn = st.ParStyleName(i)
+                    sb.Append(If(sn = NormalStyleName, "{p}", "{p " & sn & "}"))
                 Case ChrW(12)
                     Dim bt = TryCast(st.Tag(i), BreakTag)
                     sb.Append(If(bt Is Nothing OrElse bt.Kind = 7, "{page}", "{section}"))
@@ -314,6 +321,9 @@ Partial Public Class WdDocument
                 p = q
                 Continue While
             End If
+            For Each f In Main.Fields()
+                If f.S >= p AndAlso f.S < m AndAlso f.E > m Then m = Main.ParEndAt(f.E)
+            Next
             Dim text = Inline(Main, p, m)
             If text = "{section}" Then
                 sb.AppendLine("---section---")
