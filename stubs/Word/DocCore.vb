@@ -287,16 +287,18 @@ Partial Public Class WdDocument
         Dim ns = NoteStory(n.IsEndnote)
         Dim refs = NoteRefs(n.IsEndnote)
         Dim insertAt = -1
+        Dim follower As NoteTag = Nothing
         For Each kv In refs
             If kv.Key > refPos AndAlso kv.Value.Body IsNot Nothing AndAlso kv.Value.Body.St Is ns Then
                 insertAt = kv.Value.Body.S
+                follower = kv.Value
                 Exit For
             End If
         Next
         Dim isFirst = refs.All(Function(kv) kv.Value Is n OrElse kv.Value.Body Is Nothing OrElse kv.Value.Body.St Is Nothing)
         Dim styleName = If(n.IsEndnote, "尾注文本", "脚注文本")
         Dim refStyle = If(n.IsEndnote, "尾注引用", "脚注引用")
-        n.Body = New Span
+        n.Body = New Span With {.Sticky = True}
         If isFirst Then
             ns.Delete(0, ns.Length)
             ns.Insert(0, ChrW(2), FmtBag.Empty.With("CharStyle", refStyle))
@@ -311,6 +313,7 @@ Partial Public Class WdDocument
         frag.Par.Add(FmtBag.Empty) : frag.Par.Add(FmtBag.Empty.With("Style", styleName))
         frag.Tag.Add(New NoteBackTag With {.Note = n}) : frag.Tag.Add(Nothing)
         ns.InsertFragment(insertAt, frag)
+        If follower IsNot Nothing Then follower.Body.SetPos(insertAt + 2, follower.Body.E)
         n.Body.Attach(ns, insertAt, insertAt + 2)
     End Sub
 

@@ -312,7 +312,7 @@ Public Class WdRange
 
     Public ReadOnly Property ShapeRange As Word.ShapeRange Implements Word.Range.ShapeRange
         Get
-            Return New WdShapeRange(Doc.ShapeList.Where(Function(x) x.Anchor.St Is St AndAlso x.Anchor.S >= S AndAlso x.Anchor.S <= E).ToList)
+            Return New WdShapeRange(Doc.ShapeList.Where(Function(x) x.Anchor.St Is St AndAlso x.Anchor.S >= S AndAlso x.Anchor.S < E).ToList)
         End Get
     End Property
 

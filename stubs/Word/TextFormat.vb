@@ -8,7 +8,7 @@
 '   @list 标题 1=第%1章;标题 2=%1.%2   a multilevel list linked to styles (level = position; "!n" after a
 '                     format sets the WdListNumberStyle, e.g. %1!38)
 ' Inside a line:
-'   {pic 120x80}      an inline picture of 120 x 80 points
+'   {pic 120x80}      an inline picture of 120 x 80 points; {textbox 100x50 text} a floating text box anchored here
 '   {SEQ 图 \* ARABIC|1}   a field: code | result (fields nest: {IF {PAGE|2} ...|...})
 '   {bm name}..{/bm name}   a bookmark ({bm name/} when empty);  {math}..{/math} an equation
 '   {fn text} {en text}     a footnote / endnote with its text;  {br} a line break
@@ -20,6 +20,7 @@ Partial Public Class WdDocument
     Private Class Builder
         Public Frag As New Fragment
         Public Marks As New List(Of Tuple(Of String, Integer, Integer, Integer))
+        Public Boxes As New List(Of Tuple(Of Integer, Single, Single, Fragment))
         Private ReadOnly open As New Dictionary(Of String, Integer)
 
         Public ReadOnly Property Pos As Integer
@@ -63,7 +64,15 @@ Partial Public Class WdDocument
                 Dim j = s.IndexOf("}"c, i)
                 Dim head = If(j < 0, "", s.Substring(i + 1, j - i - 1))
                 Dim m = RegularExpressions.Regex.Match(head, "^pic (\d+(?:\.\d+)?)x(\d+(?:\.\d+)?)$")
-                If m.Success Then
+                Dim tb = RegularExpressions.Regex.Match(s.Substring(i + 1), "^textbox (\d+(?:\.\d+)?)x(\d+(?:\.\d+)?) ?")
+                If tb.Success Then
+                    Dim sub0 As New Builder
+                    i += 1 + tb.Length
+                    sub0.Inline(s, i, "}")
+                    i += 1
+                    Boxes.Add(Tuple.Create(Pos, Single.Parse(tb.Groups(1).Value, Globalization.CultureInfo.InvariantCulture),
+                                           Single.Parse(tb.Groups(2).Value, Globalization.CultureInfo.InvariantCulture), sub0.Frag))
+                ElseIf m.Success Then
                     Dim w = Single.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
                     Dim h = Single.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)
                     Add(ChrW(1), New InlineShapeData With {.Width = w, .Height = h, .OrigWidth = w, .OrigHeight = h})
@@ -175,6 +184,11 @@ Partial Public Class WdDocument
                 Maths.Add(ns)
             End If
         Next
+        For Each bx In b.Boxes
+            Dim sh As New WdShape(Me, Main, bx.Item1, True) With {.W = bx.Item2, .H = bx.Item3, .OrigW = bx.Item2, .OrigH = bx.Item3}
+            sh.Story.InsertFragment(0, bx.Item4)
+            ShapeList.Add(sh)
+        Next
         Dim secs = SectionSpans()
         For Each h In hf
             Dim sec = secs(Math.Min(h.Item1, secs.Count - 1)).Item1
@@ -229,6 +243,11 @@ Partial Public Class WdDocument
             For Each x In mths.Where(Function(y) y.S = i AndAlso y.E > i)
                 sb.Append("{math}")
             Next
+            If st Is Main Then
+                For Each sh In ShapeList.Where(Function(y) y.Anchor.St Is st AndAlso y.Anchor.S = i AndAlso y.Story IsNot Nothing)
+                    sb.Append(String.Format(Globalization.CultureInfo.InvariantCulture, "{{textbox {0:0.##}x{1:0.##} ", sh.W, sh.H) & Inline(sh.Story, 0, sh.Story.Length - 1) & "}")
+                Next
+            End If
             Dim c = st.Txt(i)
             Select Case c
                 Case ChrW(19)
