@@ -68,7 +68,7 @@ Public Class WdRange
 
     Public Function MoveStart(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Range.MoveStart
         Dim p = S
-        Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, -1), False)
+        Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, 1), False)
         S = p
         If E < S Then E = S
         Return n

@@ -79,8 +79,16 @@ Public Class WdSelection
         SetRange(R.St, p + Text.Length, p + Text.Length)
     End Sub
 
+    ''' <summary>A new paragraph after a heading or caption gets 正文, as Word's next-paragraph style does.</summary>
     Public Sub TypeParagraph() Implements Word.Selection.TypeParagraph
+        Dim st = R.St
+        Dim atEnd = R.E >= st.Length - 1 OrElse WdStory.IsParEnd(st.Ch(R.E))
+        Dim sn = st.ParStyleName(R.E)
         TypeText(vbCr)
+        If atEnd AndAlso (sn.StartsWith("标题 ") OrElse sn = "题注") Then
+            Dim m = st.ParEndAt(R.S)
+            st.Par(m) = st.Par(m).With("Style", WdDocument.NormalStyleName).With("OutlineLevel", Nothing)
+        End If
     End Sub
 
     Public Sub TypeBackspace() Implements Word.Selection.TypeBackspace

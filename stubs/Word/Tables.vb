@@ -454,8 +454,7 @@ Public Class WdRow
 
     Friend Shared Sub RemoveAll(st As WdStory, a As Integer, b As Integer)
         For i = b - 1 To a Step -1
-            st.Tag(i) = Nothing
-            st.Txt(i) = "x"c
+            If st.Txt(i) = WdStory.CellMark Then st.Txt(i) = "x"c
         Next
         st.Delete(a, b)
     End Sub

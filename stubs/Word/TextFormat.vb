@@ -117,10 +117,16 @@ Partial Public Class WdDocument
         End Function
     End Class
 
+    ''' <summary>Reads a file of the text format; a binary file (a real .docx) gives an empty document of that name.</summary>
     Public Shared Function LoadFromText(app As WdApplication, path As String) As WdDocument
         Dim d As New WdDocument(app)
         d.FilePath = IO.Path.GetFullPath(path)
-        d.LoadText(IO.File.ReadAllLines(path, Encoding.UTF8))
+        Dim head = New Byte(4095) {}
+        Dim n As Integer
+        Using fs = IO.File.OpenRead(path)
+            n = fs.Read(head, 0, head.Length)
+        End Using
+        If Not head.Take(n).Contains(CByte(0)) Then d.LoadText(IO.File.ReadAllLines(path, Encoding.UTF8))
         Return d
     End Function
 

@@ -106,7 +106,7 @@ Public Class WdWindow
                 If refs.Count = 0 Then Throw New Runtime.InteropServices.COMException("请求的对象不可用。")
                 Dim n = refs.Where(Function(kv) kv.Key >= sel.MainPos).Select(Function(kv) kv.Value).FirstOrDefault
                 If n Is Nothing Then n = refs.Last.Value
-                Dim p = n.Body.S + 1
+                Dim p = New WdNote(Doc, n).Range.Start
                 sel.SetRange(st, p, p)
         End Select
     End Sub
