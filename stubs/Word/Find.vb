@@ -90,6 +90,16 @@ Public Class WdFind
         End Set
     End Property
 
+    ''' <summary>Style criterion (a name or a Style), for a declaration of Find.Style when the code needs one.</summary>
+    Public Property Style As Object
+        Get
+            Return Spec.StyleCrit
+        End Get
+        Set(value As Object)
+            Spec.StyleCrit = If(TypeOf value Is WdStyle, DirectCast(value, WdStyle).Data.Name, CStr(value))
+        End Set
+    End Property
+
     Public ReadOnly Property Replacement As Word.Replacement Implements Word.Find.Replacement
         Get
             Return repl

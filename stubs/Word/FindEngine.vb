@@ -294,19 +294,13 @@ Public Class FindSpec
         found = New List(Of Match)
         If Text = "" Then
             If Not HasCriteria Then Return r
-            Dim runStart = -1, runEnd = -1
             For Each m In st.ParMarks(a, b)
                 Dim ps = Math.Max(a, st.ParStartAt(m)), pe = Math.Min(b, m + 1)
-                If pe <= ps Then Continue For
-                If ParOk(st, m) AndAlso Enumerable.Range(ps, pe - ps).All(Function(i) CharOk(st, i)) Then
-                    If runStart < 0 Then runStart = ps
-                    runEnd = pe
-                ElseIf runStart >= 0 Then
-                    r.Add(Tuple.Create(runStart, runEnd)) : found.Add(Match.Empty)
-                    runStart = -1
+                If pe > ps AndAlso ParOk(st, m) AndAlso Enumerable.Range(ps, pe - ps).All(Function(i) CharOk(st, i)) Then
+                    r.Add(Tuple.Create(ps, pe))
+                    found.Add(Match.Empty)
                 End If
             Next
-            If runStart >= 0 Then r.Add(Tuple.Create(runStart, runEnd)) : found.Add(Match.Empty)
             Return r
         End If
         Dim map As List(Of Integer) = Nothing
