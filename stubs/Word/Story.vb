@@ -170,25 +170,31 @@ Public Class WdStory
         b = Math.Min(b, Txt.Length - 1)
         If b <= a Then Return
         Dim tables = Doc.TablesIn(Me, a, b, True)
-        For i = b - 1 To a Step -1
-            Dim t = Tag(i)
-            If Txt(i) = CellMark AndAlso Not tables.Contains(TryCast(t, CellTag)?.Table) Then Continue For
-            RemoveAt(i)
+        Dim runEnd = b
+        For i = b - 1 To a - 1 Step -1
+            Dim keep = i < a OrElse (Txt(i) = CellMark AndAlso Not tables.Contains(TryCast(Tag(i), CellTag)?.Table))
+            If keep Then
+                If runEnd > i + 1 Then RemoveRun(i + 1, runEnd)
+                runEnd = i
+            End If
         Next
     End Sub
 
-    Private Sub RemoveAt(i As Integer)
-        Dim t = Tag(i)
-        Txt.Remove(i, 1)
-        Fmt.RemoveAt(i)
-        Par.RemoveAt(i)
-        Tag.RemoveAt(i)
+    Private Sub RemoveRun(a As Integer, b As Integer)
+        Dim n = b - a
+        Dim removed = Tag.GetRange(a, n).Where(Function(t) t IsNot Nothing).ToList
+        Txt.Remove(a, n)
+        Fmt.RemoveRange(a, n)
+        Par.RemoveRange(a, n)
+        Tag.RemoveRange(a, n)
         Version += 1
         For Each sp In LiveSpans()
-            If sp.S > i Then sp.S -= 1
-            If sp.E > i Then sp.E -= 1
+            If sp.S > a Then sp.S = If(sp.S >= b, sp.S - n, a)
+            If sp.E > a Then sp.E = If(sp.E >= b, sp.E - n, a)
         Next
-        If t IsNot Nothing Then Doc.TagRemoved(Me, t)
+        For Each t In removed
+            Doc.TagRemoved(Me, t)
+        Next
     End Sub
 
     Friend Function Copy(a As Integer, b As Integer) As Fragment
