@@ -254,6 +254,11 @@ Public Class WdBookmark
         B.St.Doc.App.Sel.SetRange(B.St, B.S, B.E)
     End Sub
 
+    Public Sub Delete() Implements Word.Bookmark.Delete
+        If B.St IsNot Nothing Then B.St.Doc.BookmarkList.Remove(B)
+        B.St = Nothing
+    End Sub
+
     Public Property Start As Integer Implements Word.Bookmark.Start
         Get
             Return B.S
