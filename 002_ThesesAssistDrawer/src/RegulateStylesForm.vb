@@ -602,8 +602,8 @@ Partial Public Class RegulateStylesForm
     ''' docExport, from its start.
     ''' </summary>
     Private Sub RegulateStylesPrepare()
-        Dim pos1 As Integer = docImport.Bookmarks("_BmLoc1").Range.Paragraphs(1).Range.Start
-        Dim pos2 As Integer = docImport.Bookmarks("_BmLoc2").Range.Paragraphs(1).Range.Start
+        Dim pos1 As Integer = BmRng("_BmLoc1").Paragraphs(1).Range.Start
+        Dim pos2 As Integer = BmRng("_BmLoc2").Paragraphs(1).Range.Start
         unregPart2Rng = docImport.Range(pos1, pos2)
         unregPart3Rng = docImport.Range(pos2, docImport.Content.End)
         unregPart2ParaCnt = 0
@@ -720,6 +720,7 @@ Partial Public Class RegulateStylesForm
             .Style = "Heading " & lvl
             .TypeText(text.Trim)
             .TypeParagraph()
+            .Style = "Normal"
         End With
     End Sub
 
@@ -751,16 +752,22 @@ Partial Public Class RegulateStylesForm
     ''' <summary>The marked paragraph's text, shown in the mark button's tooltip.</summary>
     Private Function GetRngText4mBM(ByVal bmName As String) As String
         Try
-            Dim txt As String = ParaText(docImport.Bookmarks(bmName).Range.Paragraphs(1).Range)
-            Return IIf(txt.Length > 40, txt.Substring(0, 40) & "...", txt)
+            Dim txt As String = ParaText(BmRng(bmName).Paragraphs(1).Range)
+            Return If(txt.Length > 40, txt.Substring(0, 40) & "...", txt)
         Catch ex As Exception
             Return ""
         End Try
     End Function
 
     Private Sub Jump2BM(ByVal bmName As String)
-        docImport.Bookmarks(bmName).Select()
+        BmRng(bmName).Select()
     End Sub
+
+    ''' <summary>The marks' names start with "_": Word reaches such hidden bookmarks only with ShowHidden.</summary>
+    Private Function BmRng(ByVal bmName As String) As Range
+        docImport.Bookmarks.ShowHidden = True
+        Return docImport.Bookmarks(bmName).Range
+    End Function
 
     Private Function CheckUniqueHN(ByVal hn As String) As Boolean
         Dim theHN As String
