@@ -13,7 +13,7 @@ Public Class PrizeRulesForm
         Dim cur As Integer = mf.PrizeType
         txtRules.Text = "1. 奖项：" & String.Join("、", prizeNames, 1, prizeNames.Length - 1) & "。" & vbCrLf &
                         "2. 每次只显示一个奖项，本次奖项：" &
-                        IIf(cur > 0 AndAlso cur < prizeNames.Length, prizeNames(cur), "无") & "。" & vbCrLf &
+                        If(cur > 0 AndAlso cur < prizeNames.Length, prizeNames(cur), "无") & "。" & vbCrLf &
                         "3. 打开抽屉时显示中奖提示；关闭抽屉或右键单击提示选择""关闭""可将其隐藏。"
         txtRules.Select(0, 0)
     End Sub
