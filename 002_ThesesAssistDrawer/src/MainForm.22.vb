@@ -236,8 +236,31 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Citations of list entries are set to show the entry number, in superscript unless
+    ''' RefStyleNormal, and updated. Merged runs keep their own codes.
+    ''' </summary>
     Private Sub CommitRegulateRefCRs()
-
+        If IsWdObjActive() = False Then Exit Sub
+        If IsNothing(GetRngRefs()) Then
+            TadShowMsg(My.Resources.TadStrings.msgWrongPlaceRefsEndLoc, If(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
+            Exit Sub
+        End If
+        preTad("TAD_RegulateRefCRs")
+        Try
+            For Each fld As Word.Field In wdObj.ActiveDocument.Fields
+                Dim bmName As String = GetBmName4Fld(fld)
+                If fld.Type = Word.WdFieldType.wdFieldRef AndAlso bmName.StartsWith("_TadItm") AndAlso Not bmName.StartsWith("_TadItms") Then
+                    If Not fld.Code.Text.Contains("\#") Then fld.Code.Text = " REF " & bmName & " \n \h "
+                    fld.Update()
+                    Dim r As Word.Range = fld.Result
+                    SetOrUnsetFontSuperscript(r)
+                End If
+            Next
+        Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
+        End Try
+        postTad(True)
     End Sub
 #End Region '调整文献列表
 
