@@ -577,12 +577,12 @@ Partial Public Class MainForm
                 Dim src As Word.Range = doc.Bookmarks(order(i)).Range.Paragraphs(1).Range
                 Dim here As Word.Range = doc.Bookmarks(curOrder(i)).Range
                 Dim p As Integer = here.Paragraphs(1).Range.Start
-                Dim len As Integer = src.End - src.Start
+                Dim srcLen As Integer = src.End - src.Start
                 Dim hereSt As Integer = here.Start - p, hereLen As Integer = here.End - here.Start
                 doc.Range(p, p).FormattedText = src.FormattedText
                 ' Both names are set again: one that began where the copy went in may have taken it in.
-                doc.Bookmarks.Add(order(i), doc.Range(p, p + len - 1))
-                doc.Bookmarks.Add(curOrder(i), doc.Range(p + len + hereSt, p + len + hereSt + hereLen))
+                doc.Bookmarks.Add(order(i), doc.Range(p, p + srcLen - 1))
+                doc.Bookmarks.Add(curOrder(i), doc.Range(p + srcLen + hereSt, p + srcLen + hereSt + hereLen))
                 src.Delete()
                 curOrder.Remove(order(i))
                 curOrder.Insert(i, order(i))
@@ -953,7 +953,7 @@ Partial Public Class MainForm
     Private Sub SortSeqCircledNumbers()
         Dim seqs As New List(Of Word.Field)
         For Each fld As Word.Field In wdObj.ActiveDocument.Fields
-            If fld.Code.Text.Trim().StartsWith("SEQ " & CircleNum.seqName, StringComparison.OrdinalIgnoreCase) Then seqs.Add(fld)
+            If Regex.IsMatch(fld.Code.Text, "^\s*SEQ\s+" & Regex.Escape(CircleNum.seqName) & "(\s|$)", RegexOptions.IgnoreCase) Then seqs.Add(fld)
         Next
         ShowPrgsForm(My.Resources.TadStrings.msgBatInsCircledNumbersOn, Math.Max(seqs.Count, 1))
         ToggleFields2Results()
