@@ -406,7 +406,7 @@ Partial Public Class MainForm
         Dim bmName As String = ""
         para.Bookmarks.ShowHidden = True
         For Each bm As Word.Bookmark In para.Bookmarks
-            If (bm.Name.StartsWith("_TadItm") AndAlso Not bm.Name.StartsWith("_TadItms")) OrElse bm.Name.StartsWith("_TadApa") Then
+            If (bm.Name.StartsWith("_TadItm") AndAlso Not bm.Name.StartsWith("_TadItms")) OrElse bm.Name.StartsWith("_TadApa") OrElse bm.Name.StartsWith("_TadTxt") Then
                 bmName = bm.Name
                 Exit For
             End If
@@ -675,7 +675,7 @@ Partial Public Class MainForm
             If Not IsNothing(refCappedRng) Then Exit For
         Next
         If IsNothing(refCappedRng) Then
-            For st As Integer = Math.Max(0, pos - 3) To pos
+            For st As Integer = Math.Max(0, pos - 3) To Math.Min(pos, doc.Content.End - 3)
                 Dim r As Word.Range = doc.Range(st, st + 3)
                 If r.Endnotes.Count = 1 AndAlso r.Text = "[" & ChrW(2) & "]" Then
                     refCappedRng = r
