@@ -48,9 +48,9 @@ Partial Public Class MainForm
                 End If
             End If
             TypeCaption(cp, "", "", GetTrailing(cp.numTrailing))
-            Dim capPara As Word.Paragraph = .Paragraphs(1)
+            Dim capStart As Integer = .Paragraphs(1).Range.Start
             If splitNext Then .TypeParagraph()
-            FormatCaptionPara(capPara, cp.styleName)
+            FormatCaptionPara(doc.Range(capStart, capStart).Paragraphs(1), cp.styleName)
         End With
     End Sub
 
