@@ -226,6 +226,7 @@ Partial Public Class MainForm
                 For k As Integer = 0 To regs.Count - 1
                     For Each rs As String In regs(k)
                         If Not IsRegMatch(rng, rs) Then Continue For
+                        If science AndAlso k = 3 AndAlso Not Regex.IsMatch(txt, "^[0-9一二三四五六七八九十零〇]{1,3}[\s、.．]") Then Continue For
                         If Not science Then
                             styleName = hs(k).styleName
                         ElseIf k = 0 Then
