@@ -199,6 +199,9 @@ Partial Public Class MainForm
         FormatCaptionPara(tbl.Cell(1, 3).Range.Paragraphs(1), capPars.styleName)
         tbl.Cell(1, 3).Range.ParagraphFormat.Alignment = Word.WdParagraphAlignment.wdAlignParagraphRight
         doc.Range(tbl.Range.End, tbl.Range.End).Select()
+        ' An empty paragraph kept between this table and a following one is the separator
+        ' InsertEquCaption added and deletes afterwards; a second one keeps the tables apart.
+        If CheckEmptyPara(wdObj.Selection.Paragraphs(1)) AndAlso CheckNextParaInTbl() Then wdObj.Selection.TypeParagraph()
     End Sub
 
     ''' <summary>
