@@ -11,6 +11,7 @@ Partial Public Class WdDocument
     Public ReadOnly Maths As New List(Of NamedSpan)
     Public ReadOnly Controls As New List(Of NamedSpan)
     Public ReadOnly ShapeList As New List(Of WdShape)
+    Public ReadOnly ListTemplateList As New List(Of ListTemplateData)
     Public LastSection As New SectionData
     Public FootOpts As New Dictionary(Of String, Object) From {{"NumberStyle", 0}, {"NumberingRule", 0}, {"StartingNumber", 1}}
     Public EndOpts As New Dictionary(Of String, Object) From {{"NumberStyle", 2}, {"NumberingRule", 0}, {"StartingNumber", 1}}
@@ -378,28 +379,28 @@ Partial Public Class WdDocument
 
     ''' <summary>The number Word shows before the paragraph ending at mark ("" when it has none).</summary>
     Friend Function ListString(st As WdStory, mark As Integer) As String
-        Dim counters As New Dictionary(Of ListTemplateData, Integer())
+        Dim counters As New Dictionary(Of ListTemplateData, Integer?())
         For Each m In st.AllParMarks()
             If m > mark Then Exit For
             Dim lvl = 1
             Dim t = ListOf(st, m, lvl)
             If t Is Nothing Then Continue For
             lvl = Math.Max(1, Math.Min(9, lvl))
-            Dim arr As Integer() = Nothing
+            Dim arr As Integer?() = Nothing
             If Not counters.TryGetValue(t, arr) OrElse st.Par(m).Get("ListRestart") IsNot Nothing Then
-                arr = New Integer(9) {}
+                arr = New Integer?(9) {}
                 counters(t) = arr
             End If
-            arr(lvl) = If(arr(lvl) = 0, t.Levels(lvl).StartAt, arr(lvl) + 1)
+            arr(lvl) = If(arr(lvl).HasValue, arr(lvl) + 1, t.Levels(lvl).StartAt)
             For k = lvl + 1 To 9
-                If t.Levels(k).ResetOnHigher > 0 AndAlso t.Levels(k).ResetOnHigher <= lvl Then arr(k) = 0
+                If t.Levels(k).ResetOnHigher > 0 AndAlso lvl <= t.Levels(k).ResetOnHigher Then arr(k) = Nothing
             Next
             If m = mark Then
                 Dim legal = t.Levels(lvl).NumberStyle = 253 OrElse t.Levels(lvl).NumberStyle = 254
                 Dim s = t.Levels(lvl).NumberFormat
                 For k = 9 To 1 Step -1
                     If s.Contains("%" & k) Then
-                        Dim v = If(arr(k) = 0, t.Levels(k).StartAt, arr(k))
+                        Dim v = If(arr(k), Math.Max(0, t.Levels(k).StartAt - 1))
                         Dim ns = If(legal OrElse t.Levels(k).NumberStyle >= 253, 0, t.Levels(k).NumberStyle)
                         s = s.Replace("%" & k, NumFmt.ByListStyle(v, ns))
                     End If

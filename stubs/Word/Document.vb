@@ -129,6 +129,12 @@ Partial Public Class WdDocument
         End Get
     End Property
 
+    Public ReadOnly Property ListTemplates As Word.ListTemplates Implements Word.Document.ListTemplates
+        Get
+            Return New WdListTemplates(Me)
+        End Get
+    End Property
+
     Public ReadOnly Property Shapes As Word.Shapes Implements Word.Document.Shapes
         Get
             Return New WdShapes(Me)

@@ -90,8 +90,8 @@ Public Class WdFind
         End Set
     End Property
 
-    ''' <summary>Style criterion (a name or a Style), for a declaration of Find.Style when the code needs one.</summary>
-    Public Property Style As Object
+    ''' <summary>Style criterion: a name or a Style.</summary>
+    Public Property Style As Object Implements Word.Find.Style
         Get
             Return Spec.StyleCrit
         End Get

@@ -5,6 +5,7 @@ Public Class WdShape
     Friend Anchor As New Span
     Friend Story As WdStory
     Friend W As Single = 100, H As Single = 50, OrigW As Single = 100, OrigH As Single = 50
+    Friend X As Single, Y As Single
     Friend Lock As Integer
     Friend FillRgb As Integer = &HFFFFFF
     Friend LineVisible As Integer = -1
@@ -20,6 +21,32 @@ Public Class WdShape
         Anchor.Attach(st, pos, pos)
         If withText Then Story = New WdStory(doc, 5)
     End Sub
+
+    ''' <summary>The first character of the paragraph the shape is anchored to.</summary>
+    Public ReadOnly Property Anchor0 As Word.Range Implements Word.Shape.Anchor
+        Get
+            Dim st = Anchor.St
+            Return New WdRange(st, Anchor.S, Math.Min(Anchor.S + 1, st.ParEndAt(Anchor.S) + 1))
+        End Get
+    End Property
+
+    Public Property Left As Single Implements Word.Shape.Left
+        Get
+            Return X
+        End Get
+        Set(value As Single)
+            X = value
+        End Set
+    End Property
+
+    Public Property Top As Single Implements Word.Shape.Top
+        Get
+            Return Y
+        End Get
+        Set(value As Single)
+            Y = value
+        End Set
+    End Property
 
     Public ReadOnly Property Fill As Word.FillFormat Implements Word.Shape.Fill
         Get
@@ -222,6 +249,20 @@ Public Class WdShapes
         Me.Doc = doc
     End Sub
 
+    ''' <summary>A text box with its own text story, anchored at the start of Anchor's first paragraph (else the selection's).</summary>
+    Public Function AddTextbox(Orientation As Microsoft.Office.Core.MsoTextOrientation, Left As Single, Top As Single, Width As Single, Height As Single, Optional ByRef Anchor As Object = Nothing) As Word.Shape Implements Word.Shapes.AddTextbox
+        Dim sp = If(Has(Anchor), AsSpan(Anchor), Nothing)
+        If sp Is Nothing Then
+            Dim r = Doc.App.Sel.R
+            sp = If(r.St Is Doc.Main, r, New Span With {.St = Doc.Main})
+        End If
+        If sp.St.Kind = 5 Then Throw New Runtime.InteropServices.COMException("无法将文本框定位在此处。")
+        Dim sh As New WdShape(Doc, sp.St, sp.St.ParStartAt(sp.S), True) With {.X = Left, .Y = Top, .W = Width, .H = Height, .OrigW = Width, .OrigH = Height}
+        Doc.ShapeList.Add(sh)
+        sp.St.Version += 1
+        Return sh
+    End Function
+
     Public Function GetEnumerator() As IEnumerator Implements Word.Shapes.GetEnumerator, IEnumerable.GetEnumerator
         Return Doc.ShapeList.Where(Function(s) s.Anchor.St IsNot Nothing).ToList.GetEnumerator
     End Function
@@ -250,6 +291,7 @@ Public Class WdShapeRange
         g.W = items.Max(Function(s) s.W)
         g.H = items.Sum(Function(s) s.H)
         g.OrigW = g.W : g.OrigH = g.H
+        g.X = items.Min(Function(s) s.X) : g.Y = items.Min(Function(s) s.Y)
         For Each s In items
             first.Doc.ShapeList.Remove(s)
         Next

@@ -32,7 +32,7 @@ Public Class WdStyle
 
     Public ReadOnly Property ListTemplate As Word.ListTemplate Implements Word.Style.ListTemplate
         Get
-            Return If(Data.ListTemplate Is Nothing, Nothing, New WdListTemplate(Data.ListTemplate))
+            Return If(Data.ListTemplate Is Nothing, Nothing, New WdListTemplate(Doc, Data.ListTemplate))
         End Get
     End Property
 
@@ -46,6 +46,7 @@ Public Class WdStyle
                     If Equals(st.Par(i).Get("Style"), Data.Name) Then st.Par(i) = st.Par(i).With("Style", value)
                 Next
             Next
+            If Data.ListTemplate IsNot Nothing Then Data.ListTemplate.Levels(Data.ListLevel).LinkedStyle = value
             Data.Name = value
         End Set
     End Property
@@ -95,11 +96,71 @@ Public Class WdStyles
     End Function
 End Class
 
+''' <summary>The document's list templates: those added, then those its styles and paragraphs use.</summary>
+Public Class WdListTemplates
+    Implements Word.ListTemplates
+    Private ReadOnly Doc As WdDocument
+
+    Public Sub New(doc As WdDocument)
+        Me.Doc = doc
+    End Sub
+
+    Private Function Items() As List(Of ListTemplateData)
+        Dim r As New List(Of ListTemplateData)(Doc.ListTemplateList)
+        r.AddRange(Doc.StyleList.Select(Function(s) s.ListTemplate))
+        For Each st In Doc.AllStories()
+            For Each m In st.AllParMarks()
+                r.Add(TryCast(st.Par(m).Get("ListTemplate"), ListTemplateData))
+            Next
+        Next
+        Return r.Where(Function(t) t IsNot Nothing).Distinct.ToList
+    End Function
+
+    Public ReadOnly Property Count As Integer Implements Word.ListTemplates.Count
+        Get
+            Return Items().Count
+        End Get
+    End Property
+
+    Default Public ReadOnly Property Item(Index As Object) As Word.ListTemplate Implements Word.ListTemplates.Item
+        Get
+            Dim l = Items()
+            Dim t As ListTemplateData
+            If TypeOf Index Is String Then
+                t = l.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
+            Else
+                Dim i = CInt(Index)
+                t = If(i >= 1 AndAlso i <= l.Count, l(i - 1), Nothing)
+            End If
+            If t Is Nothing Then Throw Missing()
+            Return New WdListTemplate(Doc, t)
+        End Get
+    End Property
+
+    ''' <summary>A new template of nine levels; an outline one numbers "%1.%2..." and restarts each level after the one above.</summary>
+    Public Function Add(Optional ByRef OutlineNumbered As Object = Nothing, Optional ByRef Name As Object = Nothing) As Word.ListTemplate Implements Word.ListTemplates.Add
+        Dim t As New ListTemplateData With {.Name = If(Has(Name), CStr(Name), "")}
+        If Not (Has(OutlineNumbered) AndAlso CBool(OutlineNumbered)) Then
+            For i = 1 To 9
+                t.Levels(i).NumberFormat = "%" & i & "."
+            Next
+        End If
+        Doc.ListTemplateList.Add(t)
+        Return New WdListTemplate(Doc, t)
+    End Function
+
+    Public Function GetEnumerator() As IEnumerator Implements Word.ListTemplates.GetEnumerator, IEnumerable.GetEnumerator
+        Return Items().Select(Function(t) New WdListTemplate(Doc, t)).ToList.GetEnumerator
+    End Function
+End Class
+
 Public Class WdListTemplate
     Implements Word.ListTemplate
     Friend ReadOnly Data As ListTemplateData
+    Private ReadOnly Doc As WdDocument
 
-    Public Sub New(d As ListTemplateData)
+    Public Sub New(doc As WdDocument, d As ListTemplateData)
+        Me.Doc = doc
         Data = d
     End Sub
 
@@ -114,7 +175,7 @@ Public Class WdListTemplate
 
     Public ReadOnly Property ListLevels As Word.ListLevels Implements Word.ListTemplate.ListLevels
         Get
-            Return New WdListLevels(Data)
+            Return New WdListLevels(Doc, Data)
         End Get
     End Property
 End Class
@@ -122,29 +183,37 @@ End Class
 Public Class WdListLevels
     Implements Word.ListLevels
     Private ReadOnly Data As ListTemplateData
+    Private ReadOnly Doc As WdDocument
 
-    Public Sub New(d As ListTemplateData)
+    Public Sub New(doc As WdDocument, d As ListTemplateData)
+        Me.Doc = doc
         Data = d
     End Sub
 
     Default Public ReadOnly Property Item(Index As Integer) As Word.ListLevel Implements Word.ListLevels.Item
         Get
             If Index < 1 OrElse Index > 9 Then Throw Missing()
-            Return New WdListLevel(Data.Levels(Index))
+            Return New WdListLevel(Doc, Data, Index)
         End Get
     End Property
 
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return Enumerable.Range(1, 9).Select(Function(i) New WdListLevel(Data.Levels(i))).ToList.GetEnumerator
+        Return Enumerable.Range(1, 9).Select(Function(i) New WdListLevel(Doc, Data, i)).ToList.GetEnumerator
     End Function
 End Class
 
 Public Class WdListLevel
     Implements Word.ListLevel
     Private ReadOnly L As ListLevelData
+    Private ReadOnly Doc As WdDocument
+    Private ReadOnly T As ListTemplateData
+    Private ReadOnly Idx As Integer
 
-    Public Sub New(l As ListLevelData)
-        Me.L = l
+    Public Sub New(doc As WdDocument, t As ListTemplateData, idx As Integer)
+        Me.Doc = doc
+        Me.T = t
+        Me.Idx = idx
+        L = t.Levels(idx)
     End Sub
 
     Public Property NumberFormat As String Implements Word.ListLevel.NumberFormat
@@ -224,7 +293,17 @@ Public Class WdListLevel
             Return L.LinkedStyle
         End Get
         Set(value As String)
-            L.LinkedStyle = value
+            Dim sd = If(String.IsNullOrEmpty(value), Nothing, Doc.StyleByName(value))
+            If sd Is Nothing AndAlso Not String.IsNullOrEmpty(value) Then Throw New Runtime.InteropServices.COMException("指定的样式不存在。")
+            Dim old = Doc.StyleByName(L.LinkedStyle)
+            If old IsNot Nothing AndAlso old.ListTemplate Is T AndAlso old.ListLevel = Idx Then old.ListTemplate = Nothing
+            If sd IsNot Nothing Then
+                If sd.ListTemplate IsNot Nothing Then sd.ListTemplate.Levels(sd.ListLevel).LinkedStyle = ""
+                sd.ListTemplate = T
+                sd.ListLevel = Idx
+            End If
+            L.LinkedStyle = If(sd Is Nothing, "", sd.Name)
+            Doc.Main.Version += 1
         End Set
     End Property
 

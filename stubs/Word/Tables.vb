@@ -343,6 +343,45 @@ Public Class WdCell
         End Set
     End Property
 
+    Public ReadOnly Property Borders As Word.Borders Implements Word.Cell.Borders
+        Get
+            Return New WdBorders(New CellBorderTarget(Me))
+        End Get
+    End Property
+
+    ''' <summary>Cell borders sit on the cell mark as "Cell" + border key; an unset one shows the table's border on that edge.</summary>
+    Private Class CellBorderTarget
+        Inherits PropTarget
+        Private ReadOnly C As WdCell
+
+        Public Sub New(c As WdCell)
+            Me.C = c
+        End Sub
+
+        Public Overrides Function GetProp(k As String) As Object
+            Dim st = C.T.Anchor.St
+            Dim v = st.Par(C.Info().E).Get("Cell" & k)
+            If v IsNot Nothing Then Return v
+            Dim n = If(k.StartsWith("BorderW"), "BorderW", "Border")
+            Dim edge = CInt(k.Substring(n.Length))
+            Dim cells = WdTable.CellsOf(C.T)
+            Select Case edge
+                Case -1 : edge = If(C.RowIdx = 1, -1, -5)
+                Case -3 : edge = If(C.RowIdx = cells.Max(Function(x) x.Row), -3, -5)
+                Case -2 : edge = If(C.ColIdx = 1, -2, -6)
+                Case -4 : edge = If(C.ColIdx = cells.Where(Function(x) x.Row = C.RowIdx).Max(Function(x) x.Col), -4, -6)
+                Case Else : Return Nothing
+            End Select
+            Return C.T.Props.Get(n & edge)
+        End Function
+
+        Public Overrides Sub SetProp(k As String, v As Object)
+            Dim st = C.T.Anchor.St
+            Dim m = C.Info().E
+            st.Par(m) = st.Par(m).With("Cell" & k, v)
+        End Sub
+    End Class
+
     Public ReadOnly Property ColumnIndex As Integer Implements Word.Cell.ColumnIndex
         Get
             Return ColIdx

@@ -29,6 +29,14 @@ Namespace Global.Microsoft.Office.Core
         msoScaleFromTopLeft = 0
     End Enum
 
+    Public Enum MsoTextOrientation
+        msoTextOrientationHorizontal = 1
+        msoTextOrientationUpward = 2
+        msoTextOrientationDownward = 3
+        msoTextOrientationVerticalFarEast = 4
+        msoTextOrientationVertical = 5
+    End Enum
+
     Public Enum MsoVerticalAnchor
         msoAnchorBottom = 4
     End Enum

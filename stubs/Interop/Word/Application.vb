@@ -48,6 +48,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ReadOnly Property Fields As Fields
         ReadOnly Property Footnotes As Footnotes
         ReadOnly Property FullName As String
+        ReadOnly Property ListTemplates As ListTemplates
         ReadOnly Property Name As String
         Property PageSetup As PageSetup
         ReadOnly Property Path As String

@@ -29,6 +29,8 @@ Namespace Global.Microsoft.Office.Interop.Word
     End Enum
 
     Public Enum WdCellVerticalAlignment
+        wdCellAlignVerticalTop = 0
+        wdCellAlignVerticalCenter = 1
         wdCellAlignVerticalBottom = 3
     End Enum
 
@@ -177,6 +179,7 @@ Namespace Global.Microsoft.Office.Interop.Word
     End Enum
 
     Public Enum WdPageNumberStyle
+        wdPageNumberStyleArabic = 0
         wdPageNumberStyleUppercaseRoman = 1
         wdPageNumberStyleLowercaseRoman = 2
     End Enum

@@ -112,6 +112,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         Property MatchWildcards As Boolean
         Property ParagraphFormat As ParagraphFormat
         ReadOnly Property Replacement As Replacement
+        Property Style As Object
         Property Text As String
         Property Wrap As WdFindWrap
     End Interface
@@ -225,6 +226,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         <DispId(-4)> Shadows Function GetEnumerator() As IEnumerator
         ReadOnly Property Count As Integer
         <DispId(0)> Default ReadOnly Property Item(Index As Object) As ListTemplate
+        Function Add(Optional ByRef OutlineNumbered As Object = Nothing, Optional ByRef Name As Object = Nothing) As ListTemplate
     End Interface
 
     <ComImport(), Guid("0002093C-0000-0000-C000-000000000046")>

@@ -8,6 +8,7 @@ Namespace Global.Microsoft.Office.Interop.Word
     Public Interface Shapes
         Inherits IEnumerable
         <DispId(-4)> Shadows Function GetEnumerator() As IEnumerator
+        Function AddTextbox(Orientation As Microsoft.Office.Core.MsoTextOrientation, Left As Single, Top As Single, Width As Single, Height As Single, Optional ByRef Anchor As Object = Nothing) As Shape
     End Interface
 
     <ComImport(), Guid("000209B5-0000-0000-C000-000000000046")>
@@ -20,14 +21,17 @@ Namespace Global.Microsoft.Office.Interop.Word
 
     <ComImport(), Guid("000209A0-0000-0000-C000-000000000046")>
     Public Interface Shape
+        ReadOnly Property Anchor As Range
         ReadOnly Property Fill As FillFormat
         Property Height As Single
+        Property Left As Single
         ReadOnly Property Line As LineFormat
         Property LockAspectRatio As Microsoft.Office.Core.MsoTriState
         Sub ScaleHeight(Factor As Single, RelativeToOriginalSize As Microsoft.Office.Core.MsoTriState, Optional Scale As Microsoft.Office.Core.MsoScaleFrom = Microsoft.Office.Core.MsoScaleFrom.msoScaleFromTopLeft)
         Sub ScaleWidth(Factor As Single, RelativeToOriginalSize As Microsoft.Office.Core.MsoTriState, Optional Scale As Microsoft.Office.Core.MsoScaleFrom = Microsoft.Office.Core.MsoScaleFrom.msoScaleFromTopLeft)
         Sub [Select](Optional ByRef Replace As Object = Nothing)
         ReadOnly Property TextFrame As TextFrame
+        Property Top As Single
         Property Width As Single
         ReadOnly Property WrapFormat As WrapFormat
     End Interface

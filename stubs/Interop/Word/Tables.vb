@@ -72,6 +72,7 @@ Namespace Global.Microsoft.Office.Interop.Word
 
     <ComImport(), Guid("0002094E-0000-0000-C000-000000000046")>
     Public Interface Cell
+        ReadOnly Property Borders As Borders
         ReadOnly Property Column As Column
         ReadOnly Property ColumnIndex As Integer
         ReadOnly Property [Next] As Cell
