@@ -158,6 +158,12 @@ Public Class WdApplication
         End Get
     End Property
 
+    Public ReadOnly Property ListGalleries As Word.ListGalleries Implements Word.Application.ListGalleries
+        Get
+            Return New WdListGalleries(Me)
+        End Get
+    End Property
+
     Public ReadOnly Property FontNames As Word.FontNames Implements Word.Application.FontNames
         Get
             Return New WdFontNames(Me)

@@ -100,12 +100,15 @@ End Class
 Public Class WdListTemplates
     Implements Word.ListTemplates
     Private ReadOnly Doc As WdDocument
+    Private ReadOnly Gallery As List(Of ListTemplateData)
 
-    Public Sub New(doc As WdDocument)
+    Public Sub New(doc As WdDocument, Optional gallery As List(Of ListTemplateData) = Nothing)
         Me.Doc = doc
+        Me.Gallery = gallery
     End Sub
 
     Private Function Items() As List(Of ListTemplateData)
+        If Gallery IsNot Nothing Then Return Gallery
         Dim r As New List(Of ListTemplateData)(Doc.ListTemplateList)
         r.AddRange(Doc.StyleList.Select(Function(s) s.ListTemplate))
         For Each st In Doc.AllStories()
@@ -480,4 +483,58 @@ Public Class WdTocs
     Public Function GetEnumerator() As IEnumerator Implements Word.TablesOfContents.GetEnumerator, Word.TablesOfFigures.GetEnumerator, IEnumerable.GetEnumerator
         Return Items().Select(Function(i) New WdToc(Doc.Main, i)).ToList.GetEnumerator
     End Function
+End Class
+
+''' <summary>Word's list galleries: seven templates each, kept by the application; the number gallery's first levels are "1.", "1)", "I.", "A.", "a)", "a.", "i.".</summary>
+Public Class WdListGalleries
+    Implements Word.ListGalleries
+    Private Shared ReadOnly Galleries As New Dictionary(Of Word.WdListGalleryType, List(Of ListTemplateData))
+    Private ReadOnly App As WdApplication
+
+    Public Sub New(app As WdApplication)
+        Me.App = app
+    End Sub
+
+    Default Public ReadOnly Property Item(Index As Word.WdListGalleryType) As Word.ListGallery Implements Word.ListGalleries.Item
+        Get
+            SyncLock Galleries
+                If Not Galleries.ContainsKey(Index) Then
+                    Dim l As New List(Of ListTemplateData)
+                    Dim fmts = {"%1.", "%1)", "%1.", "%1.", "%1)", "%1.", "%1."}
+                    Dim styles = {0, 0, 1, 3, 4, 4, 2}
+                    For i = 0 To 6
+                        Dim t As New ListTemplateData
+                        If Index = Word.WdListGalleryType.wdNumberGallery Then
+                            t.Levels(1).NumberFormat = fmts(i)
+                            t.Levels(1).NumberStyle = styles(i)
+                        End If
+                        l.Add(t)
+                    Next
+                    Galleries(Index) = l
+                End If
+                Return New WdListGallery(CType(App.ActiveDocument, WdDocument), Galleries(Index))
+            End SyncLock
+        End Get
+    End Property
+
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return [Enum].GetValues(GetType(Word.WdListGalleryType)).Cast(Of Word.WdListGalleryType).Select(Function(g) Item(g)).GetEnumerator
+    End Function
+End Class
+
+Public Class WdListGallery
+    Implements Word.ListGallery
+    Private ReadOnly Doc As WdDocument
+    Private ReadOnly Templates As List(Of ListTemplateData)
+
+    Public Sub New(doc As WdDocument, templates As List(Of ListTemplateData))
+        Me.Doc = doc
+        Me.Templates = templates
+    End Sub
+
+    Public ReadOnly Property ListTemplates As Word.ListTemplates Implements Word.ListGallery.ListTemplates
+        Get
+            Return New WdListTemplates(Doc, Templates)
+        End Get
+    End Property
 End Class

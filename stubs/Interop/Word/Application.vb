@@ -11,6 +11,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ReadOnly Property ActiveWindow As Window
         Function CentimetersToPoints(Centimeters As Single) As Single
         ReadOnly Property Documents As Documents
+        ReadOnly Property ListGalleries As ListGalleries
         ReadOnly Property FontNames As FontNames
         Function InchesToPoints(Inches As Single) As Single
         ReadOnly Property Language As Microsoft.Office.Core.MsoLanguageID
