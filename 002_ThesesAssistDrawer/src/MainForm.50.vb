@@ -44,9 +44,8 @@ Partial Public Class MainForm
         If rc = "" Then rc = GenerateRC()
 
         Dim sn As String = NormalizeSN(mruObj.mruXElem.Element("SerialNumber").Value)
-        Dim misc As String = mruObj.mruXElem.Element("Miscellaneous").Value
         If ChkPattern4PurchSN(sn) Then
-            Registered = CheckData4Purch(sn, IIf(enVersion, "E", "S"), GetWordTWpsF(), misc, xmlCt)
+            Registered = CheckData4Purch(sn, IIf(enVersion, "E", "S"), GetWordTWpsF(), GetMisc(), xmlCt)
             If Registered Then
                 onLine = True
                 If Not IsNothing(timerCheckData4Purch) Then timerCheckData4Purch.Start()
@@ -60,7 +59,7 @@ Partial Public Class MainForm
                     TadShowDialog(frm, Nothing, True)
                 End Using
             Else
-                TryIt = CheckData4Trial(sn, GetWordTWpsF(), misc)
+                TryIt = CheckData4Trial(sn, GetWordTWpsF(), GetMisc())
                 If TryIt Then
                     onLine = True
                     If Not IsNothing(timerCheckData4Trial) Then timerCheckData4Trial.Start()
@@ -80,6 +79,10 @@ Partial Public Class MainForm
             TadShowDialog(frm, Nothing, True)
         End Using
     End Sub
+
+    Friend Function GetMisc() As String
+        Return mruObj.mruXElem.Element("Miscellaneous").Value
+    End Function
 
     Friend Function GetWordTWpsF() As String
         Return IIf(wpsVersion, "F", "T")

@@ -25,10 +25,6 @@ Public Class RegistrationTrialForm
         If info0 <> "" Then lblInfo.Text = info0
     End Sub
 
-    Private Function GetMisc() As String
-        Return mf.mruObj.mruXElem.Element("Miscellaneous").Value
-    End Function
-
     Private Sub Accepted(ByVal sn As String)
         With mf
             .UpdateMruXmlFileSerialNum(sn)
@@ -44,7 +40,7 @@ Public Class RegistrationTrialForm
         With mf
             If Not .ChkPattern4PurchSN(sn) Then
                 .ShowMsg4ChkData4PurchFailNormal()
-            ElseIf .CheckData4Purch(sn, IIf(MainForm.enVersion, "E", "S"), .GetWordTWpsF(), GetMisc(), .xmlCt) Then
+            ElseIf .CheckData4Purch(sn, IIf(MainForm.enVersion, "E", "S"), .GetWordTWpsF(), .GetMisc(), .xmlCt) Then
                 If txtEmail.Text.Trim <> "" Then .mruObj.UpdateMruXmlFileEmailRC(txtEmail.Text.Trim)
                 If .registeringWhileTry AndAlso .TryIt Then .RegWhileTryIt = True Else .Registered = True
                 Accepted(sn)
@@ -61,7 +57,7 @@ Public Class RegistrationTrialForm
                 .ShowMsg4ChkData4TrialFailSN()
             ElseIf .IsTrialExpired(sn) Then
                 .ShowMsg4ChkData4TrialFailEndTime()
-            ElseIf .CheckData4Trial(sn, .GetWordTWpsF(), GetMisc()) Then
+            ElseIf .CheckData4Trial(sn, .GetWordTWpsF(), .GetMisc()) Then
                 If txtEmail.Text.Trim <> "" Then .mruObj.UpdateMruXmlFileEmailTC(txtEmail.Text.Trim)
                 .TryIt = True
                 Accepted(sn)
