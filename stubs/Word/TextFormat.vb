@@ -127,6 +127,7 @@ Partial Public Class WdDocument
             n = fs.Read(head, 0, head.Length)
         End Using
         If Not head.Take(n).Contains(CByte(0)) Then d.LoadText(IO.File.ReadAllLines(path, Encoding.UTF8))
+        d.Window.Selection.SetRange(d.Main, 0, 0)
         Return d
     End Function
 
@@ -301,13 +302,18 @@ Partial Public Class WdDocument
         Return x.S = x.E
     End Function
 
-    Public Function ToText() As String
+    ''' <summary>The document in the text format; starts gets, per line, where its paragraph starts in the main story (-1: none).</summary>
+    Public Function ToText(Optional starts As List(Of Integer) = Nothing) As String
         Dim sb As New StringBuilder
+        Dim line = Sub(t As String, pos As Integer)
+                       sb.AppendLine(t)
+                       If starts IsNot Nothing Then starts.Add(pos)
+                   End Sub
         Dim lists = StyleList.Where(Function(s) s.ListTemplate IsNot Nothing).GroupBy(Function(s) s.ListTemplate)
         For Each g In lists
             Dim parts = g.OrderBy(Function(s) s.ListLevel).Select(Function(s) s.Name & "=" & g.Key.Levels(s.ListLevel).NumberFormat &
                                                                  If(g.Key.Levels(s.ListLevel).NumberStyle <> 0, "!" & g.Key.Levels(s.ListLevel).NumberStyle, ""))
-            sb.AppendLine("@list " & String.Join(";", parts))
+            line("@list " & String.Join(";", parts), -1)
         Next
         Dim secs = SectionSpans()
         Dim secNo = 0
@@ -317,7 +323,7 @@ Partial Public Class WdDocument
                               Dim hfd = HeaderFooterOf(sec, isH, 1)
                               If hfd.LinkToPrevious OrElse hfd.Story Is Nothing Then Continue For
                               Dim t = Inline(hfd.Story, 0, hfd.Story.Length - 1).Replace(vbCr, " ")
-                              sb.AppendLine(If(isH, "@header ", "@footer ") & t)
+                              line(If(isH, "@header ", "@footer ") & t, -1)
                           Next
                       End Sub
         writeHf()
@@ -342,7 +348,7 @@ Partial Public Class WdDocument
                     row.Append(" " & Inline(Main, q, mm).Replace(vbCr, " ").Replace("|", "/") & " |")
                     q = mm + 1
                 End While
-                sb.AppendLine(row.ToString)
+                line(row.ToString, p)
                 p = q
                 Continue While
             End If
@@ -351,14 +357,14 @@ Partial Public Class WdDocument
             Next
             Dim text = Inline(Main, p, m)
             If text = "{section}" Then
-                sb.AppendLine("---section---")
+                line("---section---", p)
                 secNo = Math.Min(secNo + 1, secs.Count - 1)
                 writeHf()
             ElseIf text = "{page}" Then
-                sb.AppendLine("---page---")
+                line("---page---", p)
             Else
                 Dim sn = Main.ParStyleName(m)
-                sb.AppendLine(If(sn = NormalStyleName, If(text.StartsWith("["), "[" & NormalStyleName & "]", ""), "[" & sn & "]") & text)
+                line(If(sn = NormalStyleName, If(text.StartsWith("["), "[" & NormalStyleName & "]", ""), "[" & sn & "]") & text, p)
             End If
             p = m + 1
         End While

@@ -1,0 +1,242 @@
+' Word stand-in: loads the VSTO add-in (ThisAddIn, Globals, Ribbon1) and shows its ribbons as plain buttons and menus.
+Imports System.Reflection
+Imports Microsoft.Office.Tools.Ribbon
+
+Public Class VstoHost
+    Implements IHostedAddIn
+    Private ReadOnly form As HostForm
+    Private addin As Object
+    Private ribbons As RibbonBase() = {}
+    Private Const All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Public Sub New(form As HostForm)
+        Me.form = form
+    End Sub
+
+    ''' <summary>What VSTO does: Globals set, ThisAddIn's start-up, the ribbons created and loaded.</summary>
+    Public Sub Start() Implements IHostedAddIn.Start
+        Dim asm = Assembly.LoadFrom(HostForm.Beside("WordAddIn_TAD_Vsto.dll"))
+        Dim t = asm.GetType("WordAddIn_TAD.ThisAddIn", True)
+        Dim factory As New Microsoft.Office.Tools.Word.ApplicationFactory
+        Dim ctor = t.GetConstructor({GetType(Microsoft.Office.Tools.Word.ApplicationFactory), GetType(Word.Application)})
+        If ctor IsNot Nothing Then
+            addin = ctor.Invoke({factory, form.App})
+        Else
+            addin = Activator.CreateInstance(t, True)
+            Dim g = asm.GetType("WordAddIn_TAD.Globals", True)
+            SetMember(g, Nothing, "Factory", factory)
+            SetMember(g, Nothing, "ThisAddIn", addin)
+            SetMember(t, addin, "Application", form.App)
+        End If
+        If Not CallIf("OnStartup") Then CallIf("ThisAddIn_Startup", addin, EventArgs.Empty)
+        Dim create = t.GetMethod("CreateRibbonObjects", All)
+        If create IsNot Nothing Then
+            ribbons = DirectCast(create.Invoke(addin, Nothing), RibbonBase())
+        Else
+            ribbons = {DirectCast(Activator.CreateInstance(asm.GetType("WordAddIn_TAD.Ribbon1", True)), RibbonBase)}
+        End If
+        Dim ui As New HostRibbonUI(Sub(id) Sync())
+        For Each r In ribbons
+            form.RunCommand("Load", Sub() r.PerformLoad(ui))
+            Build(r)
+        Next
+        Sync()
+    End Sub
+
+    Private Shared Sub SetMember(t As Type, obj As Object, name As String, value As Object)
+        Dim p = t.GetProperty(name, All)
+        If p IsNot Nothing Then
+            p.SetValue(obj, value)
+        Else
+            Dim f = t.GetField(name, All)
+            If f IsNot Nothing Then f.SetValue(obj, value)
+        End If
+    End Sub
+
+    Private Function CallIf(name As String, ParamArray args As Object()) As Boolean
+        Dim m = addin.GetType.GetMethod(name, All)
+        If m Is Nothing Then Return False
+        m.Invoke(addin, args)
+        Return True
+    End Function
+
+    Public Sub [Stop]() Implements IHostedAddIn.Stop
+        If addin Is Nothing Then Return
+        If Not CallIf("OnShutdown") Then CallIf("ThisAddIn_Shutdown", addin, EventArgs.Empty)
+    End Sub
+
+    Private Sub Build(r As RibbonBase)
+        For Each rt In r.Tabs
+            Dim panel = form.AddTab(If(String.IsNullOrEmpty(rt.Label), If(rt.ControlId.ControlIdType = RibbonControlIdType.Office, "加载项", rt.Name), rt.Label))
+            For Each grp In rt.Groups
+                Dim strip = form.AddGroup(panel, If(grp.Label, grp.Name))
+                strip.Tag = grp
+                For Each c In grp.Items
+                    Add(strip.Items, c, False)
+                Next
+                If grp.DialogLauncher IsNot Nothing Then
+                    Dim g = grp
+                    Dim b As New ToolStripButton("↘") With {.Tag = grp.DialogLauncher}
+                    AddHandler b.Click, Sub() Raise(g.Name, Sub() g.PerformDialogLauncherClick())
+                    strip.Items.Add(b)
+                End If
+            Next
+        Next
+    End Sub
+
+    Private Sub Raise(name As String, ev As Action)
+        form.RunCommand(name, ev)
+    End Sub
+
+    Private Shared Function ChildrenOf(c As RibbonControl) As IEnumerable(Of RibbonControl)
+        If TypeOf c Is RibbonSplitButton Then Return DirectCast(c, RibbonSplitButton).Items
+        If TypeOf c Is RibbonMenu Then Return DirectCast(c, RibbonMenu).Items
+        If TypeOf c Is RibbonGallery Then Return DirectCast(c, RibbonGallery).Items
+        If TypeOf c Is RibbonGroup Then Return DirectCast(c, RibbonGroup).Items
+        Return {}
+    End Function
+
+    Private Sub Add(items As ToolStripItemCollection, c As RibbonControl, inMenu As Boolean)
+        If TypeOf c Is RibbonSeparator Then
+            items.Add(New ToolStripSeparator With {.Tag = c})
+        ElseIf TypeOf c Is RibbonSplitButton Then
+            Dim sb = DirectCast(c, RibbonSplitButton)
+            Dim dd As ToolStripDropDownItem
+            If inMenu Then
+                dd = New ToolStripMenuItem
+                Dim self As New ToolStripMenuItem With {.Tag = c}
+                AddHandler self.Click, Sub() Raise(c.Name, AddressOf sb.PerformClick)
+                dd.DropDownItems.Add(self)
+                dd.DropDownItems.Add(New ToolStripSeparator)
+            Else
+                dd = New ToolStripSplitButton
+                AddHandler DirectCast(dd, ToolStripSplitButton).ButtonClick, Sub() Raise(c.Name, AddressOf sb.PerformClick)
+            End If
+            dd.Tag = c
+            For Each x In sb.Items
+                Add(dd.DropDownItems, x, True)
+            Next
+            items.Add(dd)
+        ElseIf TypeOf c Is RibbonMenu OrElse TypeOf c Is RibbonGallery Then
+            Dim dd As ToolStripDropDownItem = If(inMenu, New ToolStripMenuItem, CType(New ToolStripDropDownButton, ToolStripDropDownItem))
+            dd.Tag = c
+            dd.DropDownItems.Add("…")
+            AddHandler dd.DropDownOpening, Sub() Fill(dd, c)
+            items.Add(dd)
+        Else
+            Dim item As ToolStripItem = If(inMenu, New ToolStripMenuItem, CType(New ToolStripButton, ToolStripItem))
+            item.Tag = c
+            AddHandler item.Click, Sub() Raise(c.Name, Sub() Perform(c))
+            items.Add(item)
+        End If
+    End Sub
+
+    ''' <summary>A menu or gallery lists its items as they are when it opens; a dynamic one raises ItemsLoading first.</summary>
+    Private Sub Fill(dd As ToolStripDropDownItem, c As RibbonControl)
+        Dim m = TryCast(c, RibbonMenu)
+        If m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
+        Dim g = TryCast(c, RibbonGallery)
+        If g IsNot Nothing Then Raise(c.Name, AddressOf g.PerformItemsLoading)
+        dd.DropDownItems.Clear()
+        If g IsNot Nothing Then
+            For i = 0 To g.Items.Count - 1
+                Dim item = g.Items(i)
+                Dim mi As New ToolStripMenuItem With {.Tag = item}
+                AddHandler mi.Click, Sub() Raise(g.Name, Sub() Choose(g, item))
+                dd.DropDownItems.Add(mi)
+            Next
+        Else
+            For Each x In m.Items
+                Add(dd.DropDownItems, x, True)
+            Next
+        End If
+        If dd.DropDownItems.Count = 0 Then dd.DropDownItems.Add("（空）").Enabled = False
+        Sync()
+    End Sub
+
+    Private Shared Sub Choose(g As RibbonGallery, item As RibbonDropDownItem)
+        g.SelectedItem = item
+        Dim p = g.GetType.GetProperty("SelectedItemIndex")
+        If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(g, g.Items.IndexOf(item))
+        g.PerformClick()
+    End Sub
+
+    Private Shared Sub Perform(c As RibbonControl)
+        Dim m = c.GetType.GetMethod("PerformClick")
+        If m IsNot Nothing Then m.Invoke(c, Nothing)
+    End Sub
+
+    ''' <summary>Each shown item takes its control's label, image, tip, state again.</summary>
+    Public Sub Sync() Implements IHostedAddIn.Sync
+        For Each page As TabPage In form.Tabs.TabPages
+            For Each strip As ToolStrip In page.Controls(0).Controls
+                Dim grp = TryCast(strip.Tag, RibbonGroup)
+                If grp IsNot Nothing Then strip.Visible = grp.Visible
+            Next
+        Next
+        For Each t In form.AllItems.ToList
+            Dim c = TryCast(t.Tag, RibbonControl)
+            If c Is Nothing OrElse TypeOf c Is RibbonSeparator Then Continue For
+            If TypeOf c Is RibbonDialogLauncher Then
+                t.ToolTipText = c.ScreenTip
+                Continue For
+            End If
+            t.Text = If(String.IsNullOrEmpty(c.Label), c.Name, c.Label)
+            t.Enabled = c.Enabled
+            t.Visible = c.Visible
+            t.ToolTipText = String.Join(vbLf, {c.ScreenTip, c.SuperTip}.Where(Function(x) Not String.IsNullOrEmpty(x)))
+            If c.Image IsNot Nothing AndAlso (c.ShowImage OrElse c.ControlSize = Microsoft.Office.Core.RibbonControlSize.RibbonControlSizeLarge) Then
+                t.Image = HostForm.Scaled(c.Image)
+                t.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
+            End If
+            Dim sb = TryCast(c, RibbonSplitButton)
+            If sb IsNot Nothing AndAlso sb.ButtonType = RibbonButtonType.ToggleButton Then
+                If TypeOf t Is ToolStripMenuItem Then DirectCast(t, ToolStripMenuItem).Checked = sb.Checked Else t.BackColor = If(sb.Checked, Color.LightSteelBlue, SystemColors.Control)
+            End If
+            Dim p = c.GetType.GetProperty("Checked")
+            If sb Is Nothing AndAlso p IsNot Nothing Then
+                If TypeOf t Is ToolStripButton Then DirectCast(t, ToolStripButton).Checked = CBool(p.GetValue(c))
+                If TypeOf t Is ToolStripMenuItem Then DirectCast(t, ToolStripMenuItem).Checked = CBool(p.GetValue(c))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The control of that name anywhere in the ribbons (a group's name raises its dialog launcher).</summary>
+    Public Function Click(id As String) As Boolean Implements IHostedAddIn.Click
+        Dim found As RibbonControl = Nothing
+        For pass = 0 To 1
+            For Each r In ribbons
+                For Each grp In r.Tabs.SelectMany(Function(x) x.Groups)
+                    found = If(found, Find(grp, id, pass = 1))
+                Next
+            Next
+            If found IsNot Nothing Then Exit For
+        Next
+        If found Is Nothing Then Return False
+        If Not found.Enabled Then
+            form.Log("控件不可用: " & id)
+            Return True
+        End If
+        Dim g = TryCast(found, RibbonGroup)
+        If g IsNot Nothing Then
+            Raise(id, AddressOf g.PerformDialogLauncherClick)
+        ElseIf TypeOf found Is RibbonGallery Then
+            Dim gal = DirectCast(found, RibbonGallery)
+            If gal.Items.Count > 0 Then Raise(id, Sub() Choose(gal, gal.Items(0)))
+        Else
+            Raise(id, Sub() Perform(found))
+        End If
+        Return True
+    End Function
+
+    Private Function Find(c As RibbonControl, id As String, loadDynamic As Boolean) As RibbonControl
+        If c.Name = id Then Return c
+        Dim m = TryCast(c, RibbonMenu)
+        If loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
+        For Each x In ChildrenOf(c).ToList
+            Dim f = Find(x, id, loadDynamic)
+            If f IsNot Nothing Then Return f
+        Next
+        Return Nothing
+    End Function
+End Class
