@@ -199,7 +199,12 @@ Public Class ComHost
         Dim get0 = Attr(n.El, "getContent")
         If get0 Is Nothing Then Return
         Dim dd = DirectCast(n.Item, ToolStripDropDownItem)
-        Dim xml = TryCast(CallBack(get0, n.Ctrl), String)
+        Dim xml As String = Nothing
+        Try
+            xml = TryCast(CallBack(get0, n.Ctrl), String)
+        Catch ex As Exception
+            form.Log(get0 & "(" & n.Ctrl.Id & "): " & If(ex.InnerException, ex).Message)
+        End Try
         Unregister(n)
         dd.DropDownItems.Clear()
         If Not String.IsNullOrEmpty(xml) Then

@@ -30,7 +30,6 @@ Public Class HostForm
         Me.App = app
         doc = app.ActiveDoc
         savedText = doc.ToText
-        Text = doc.Name & " - Word 替身"
         Size = New Size(1100, 750)
         For Each n In {"Microsoft YaHei", "SimSun", "WenQuanYi Micro Hei", "Noto Sans CJK SC"}
             Using f As New Font(n, 9)
@@ -66,7 +65,7 @@ Public Class HostForm
 
     Public Sub Log(msg As String)
         Console.Error.WriteLine(msg)
-        statusText.Text = msg
+        statusText.Text = msg.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault
     End Sub
 
     Public Sub StartAddIn()
@@ -141,6 +140,7 @@ Public Class HostForm
             view.Text = ""
             Return
         End If
+        Text = d.Window.Caption
         Dim st As New List(Of Integer)
         Dim t = d.ToText(st)
         If t <> view.Text Then

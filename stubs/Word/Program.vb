@@ -33,6 +33,7 @@ Module Program
                 RunDrawer(form, rest.ToArray)
                 Return
         End Select
+        AddHandler Application.ThreadException, Sub(s, e) form.Log(e.Exception.ToString)
         If form.AddIn IsNot Nothing Then form.StartAddIn()
         Application.Run(form)
         form.Finish()
