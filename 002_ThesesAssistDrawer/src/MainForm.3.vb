@@ -97,13 +97,13 @@ Partial Public Class MainForm
     If (wpsVersion = True) Then
       'WPS version
       Try
-        wdObj = Marshal.GetActiveObject("KWPS.Application")
+        wdObj = GetActiveWdObj("KWPS.Application")
         wdObj.ScreenUpdating = True
         wdDocsOBJ = wdObj.Documents
       Catch ex As COMException
         Try
           'KWPS.Application, WPS.Application
-          wdObj = Marshal.GetActiveObject("WPS.Application")
+          wdObj = GetActiveWdObj("WPS.Application")
           wdObj.ScreenUpdating = True
           wdDocsOBJ = wdObj.Documents
         Catch cex As COMException
@@ -126,13 +126,13 @@ Partial Public Class MainForm
     Else
       'Word version
       Try
-        wdObj = Marshal.GetActiveObject("Word.Application")
+        wdObj = GetActiveWdObj("Word.Application")
         wdObj.ScreenUpdating = True
         wdDocsOBJ = wdObj.Documents
       Catch ex As COMException
         Try
           'WORD.Application.16
-          wdObj = Marshal.GetActiveObject("Word.Application.16")
+          wdObj = GetActiveWdObj("Word.Application.16")
           wdObj.ScreenUpdating = True
           wdDocsOBJ = wdObj.Documents
         Catch cex As COMException
