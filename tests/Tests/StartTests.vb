@@ -1,0 +1,59 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' 抽屉的启动：首次运行的默认设置经 InitProps 读入、保存后再读仍在；启动后连上 Word 替身。
+''' </summary>
+Public Class StartTests
+
+    ''' <summary>
+    ''' 首次运行会扫描数据文件夹的同级文件夹以迁移旧设置，故每次用新的两级目录。
+    ''' </summary>
+    Private Shared Function NewDataDir() As String
+        Return Path.Combine(Path.GetTempPath(), "tad_start_" & Guid.NewGuid().ToString("N"), "ThesesAssistDrawer", "1.0")
+    End Function
+
+    Private Shared Function Field(ByVal mf As ThesesAssistDrawer.MainForm, ByVal name As String) As Object
+        Return GetType(ThesesAssistDrawer.MainForm).GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(mf)
+    End Function
+
+    <Fact>
+    Public Sub FirstRunDefaultsLoadAndSurviveSaveAndReload()
+        Dim dir = NewDataDir()
+        Using mf As New ThesesAssistDrawer.MainForm(dir, dir, False, Nothing, Nothing)
+            Assert.True(File.Exists(Path.Combine(dir, "mru_tad.xdat")))
+            Assert.Equal(12D, mf.PicSize.width)
+            Assert.True(mf.LockAspectOn)
+            Assert.Equal(4, CType(Field(mf, "ThesisTemplateSetups"), IList).Count)
+            Assert.Equal(5, CType(Field(mf, "PlanetWheelSetups"), IList).Count)
+            mf.PicSize.width = 15.5D
+            mf.DrawerMat = 3
+            mf.LockAspectOn = False
+            mf.DisposeAddin()
+        End Using
+        Using mf As New ThesesAssistDrawer.MainForm(dir, dir, False, Nothing, Nothing)
+            Assert.Equal(15.5D, mf.PicSize.width)
+            Assert.Equal(3, mf.DrawerMat)
+            Assert.False(mf.LockAspectOn)
+            Assert.Equal("学位论文（理工类）", CType(Field(mf, "ThesisTemplateSetups"), IList)(0).caption)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartAttachesToStandInWord()
+        Dim doc = Path.Combine(Path.GetTempPath(), "tad_start_" & Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(doc, "绪论" & vbLf & "正文。" & vbLf)
+        Dim app As New WordStandIn.WdApplication
+        app.Documents.Open(CObj(doc))
+        Dim dir = NewDataDir()
+        Using mf As New ThesesAssistDrawer.MainForm(dir, dir, False, app, Nothing)
+            mf.PrepareAddin()
+            Assert.Same(app, Field(mf, "_wdObj"))
+            Assert.Equal("标题 1", CType(Field(mf, "snHeading"), String())(0))
+            Assert.Equal("正文", Field(mf, "snNormalUser"))
+            Assert.NotNull(Field(mf, "setUpForm"))
+            mf.DisposeAddin()
+        End Using
+    End Sub
+End Class
