@@ -12,7 +12,6 @@ Partial Public Class MainForm
     Private Const patTrialSN As String = "^T[0-9A-Z]{4}(-[0-9A-Z]{5}){4}$"
     '试用期与 InitTimer 的续期检查一致：设置文件建立后 20 天
     Private Const trialDays As Integer = 20
-    Private Const mruFileName As String = "mru_tad.xdat"
 
     ''' <summary>
     ''' 最近一次 CheckData4Trial/CheckData4Purch 是服务器拒绝（而非网络出错）时为 True。
@@ -177,7 +176,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function GetXmlCreationTime() As Date
         If mruDir <> "" Then
-            Dim p As String = Path.Combine(mruDir, mruFileName)
+            Dim p As String = Path.Combine(mruDir, MruFileName)
             If File.Exists(p) Then Return File.GetCreationTime(p)
         End If
         Return DateTime.Now
@@ -205,26 +204,8 @@ Partial Public Class MainForm
                   MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
-    Public Sub AddinRegisterTAD()
-        ShowRegistrationTrialForm(Nothing)
-    End Sub
-
     Private Sub tsmiReg_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiReg.Click, tsmiReg2.Click
-        ShowRegistrationTrialForm(Me)
-    End Sub
-
-    Private Sub ShowRegistrationTrialForm(ByVal owner As IWin32Window)
-        Dim titleText = IIf(wpsVersion, My.Resources.TadStrings.msgInfoWPS, My.Resources.TadStrings.msgInfoWord)
-        If Registered OrElse RegWhileTryIt Then
-            TadShowMsg(My.Resources.TadStrings.msgAlreadyReged, titleText, MessageBoxButtons.OK, MessageBoxIcon.Information, owner)
-        ElseIf Not IsNothing(regTryForm) Then
-            TadShowMsg(My.Resources.TadStrings.msgRegistrationTrialFormAlreadyOpened, titleText, MessageBoxButtons.OK, MessageBoxIcon.Information, owner)
-        Else
-            registeringWhileTry = True
-            regTryForm = New RegistrationTrialForm("", "", "")
-            TadShowDialog(regTryForm, owner, True)
-            DisposeFormAndEmptySpace(regTryForm)
-        End If
+        AddinRegisterTAD()
     End Sub
 #End Region
 

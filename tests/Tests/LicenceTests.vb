@@ -27,9 +27,9 @@ Public Class LicenceTests
         l.Stop()
         server = New TadServer.StandInServer(port, dir)
         server.Start()
-        MainForm.urlHome2 = "http://127.0.0.1:" & port
         mf = New MainForm()
         mf.mruDir = dir
+        MainForm.urlHome2 = "http://127.0.0.1:" & port
     End Sub
 
     Private Sub UseStore(ByVal serialNumber As String)
