@@ -355,19 +355,19 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub tsmiMakeSameHeight_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMakeSameHeight_Click(sender As Object, e As EventArgs) Handles tsmiMakeSameHeight.Click
         MakeSameDimension4(sender, MakeSameDimension.MakeSameHeight)
     End Sub
-    Private Sub tsmiMakeSameWidth_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMakeSameWidth_Click(sender As Object, e As EventArgs) Handles tsmiMakeSameWidth.Click
         MakeSameDimension4(sender, MakeSameDimension.MakeSameWidth)
     End Sub
-    Private Sub tsmiMakeSameSize_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMakeSameSize_Click(sender As Object, e As EventArgs) Handles tsmiMakeSameSize.Click
         MakeSameDimension4(sender, MakeSameDimension.MakeSameSize)
     End Sub
-    Private Sub tsmiMakeSameScale_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMakeSameScale_Click(sender As Object, e As EventArgs) Handles tsmiMakeSameScale.Click
         MakeSameDimension4(sender, MakeSameDimension.MakeSameScale)
     End Sub
-    Private Sub tsmiShareFigCap_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiShareFigCap_Click(sender As Object, e As EventArgs) Handles tsmiShareFigCap.Click
         '04202015
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
@@ -378,7 +378,7 @@ Partial Public Class MainForm
         MFLShareFigCap()
         OleMessageFilter.Revoke()
     End Sub
-    Private Sub tsmiSeparateFigCap_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiSeparateFigCap_Click(sender As Object, e As EventArgs) Handles tsmiSeparateFigCap.Click
         '04202015
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)

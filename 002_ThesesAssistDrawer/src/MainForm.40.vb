@@ -574,7 +574,7 @@ Partial Public Class MainForm
         End If
     End Function
 
-    Private Sub tsmiCapNumUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiCapNumUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiCapNumUpdate.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
@@ -585,7 +585,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiCapNumLock_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiCapNumLock_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiCapNumLock.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
@@ -596,7 +596,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiCapNumUnlock_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiCapNumUnlock_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiCapNumUnlock.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
@@ -683,7 +683,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiSaveTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiSaveTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiSaveTemplate.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
@@ -693,7 +693,7 @@ Partial Public Class MainForm
         SaveTemplate()
     End Sub
 
-    Private Sub tsmiOpenTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiOpenTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiOpenTemplate.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)

@@ -95,7 +95,7 @@ Partial Public Class MainForm
         End If
         mySel = Nothing
     End Sub
-    Private Sub timerCheckData4Trial_Tick(sender As Object, e As EventArgs)
+    Private Sub timerCheckData4Trial_Tick(sender As Object, e As EventArgs) Handles timerCheckData4Trial.Tick
         ' Both SerialNumber and Miscellaneous must exist in the MRU XML. A missing element makes
         ' .Value throw before the trial check runs.
         Dim serialNumber As String = mruObj.mruXElem.Element("SerialNumber").Value
@@ -109,7 +109,7 @@ Partial Public Class MainForm
             End If
         End If
     End Sub
-    Private Sub timerCheckData4Purch_Tick(sender As Object, e As EventArgs)
+    Private Sub timerCheckData4Purch_Tick(sender As Object, e As EventArgs) Handles timerCheckData4Purch.Tick
         Dim serialNumber As String = mruObj.mruXElem.Element("SerialNumber").Value
         If Registered Or RegWhileTryIt Then   '已注册或仍处于试用时才检查
             Dim timerTick As String = mruObj.mruXElem.Element("Miscellaneous").Value
@@ -121,7 +121,7 @@ Partial Public Class MainForm
             End If
         End If
     End Sub
-    Private Sub timerExecuteRecentMainFuncCmd_Tick(sender As Object, e As EventArgs)
+    Private Sub timerExecuteRecentMainFuncCmd_Tick(sender As Object, e As EventArgs) Handles timerExecuteRecentMainFuncCmd.Tick
         ' One-shot timer, stopped at once so the command runs a single time per Start. Register
         ' and Revoke bracket only the Word calls, so the custom message filter is active just
         ' while they run.
@@ -168,7 +168,7 @@ Partial Public Class MainForm
     End Sub
 
     '单击缩放当前图片
-    Private Sub timerTadScalePic_Tick(sender As Object, e As EventArgs)
+    Private Sub timerTadScalePic_Tick(sender As Object, e As EventArgs) Handles timerTadScalePic.Tick
 
         ' Debounce: each tick compares the wheel count with the value from the previous tick. Only
         ' when it has not changed since then is the wheel taken as stopped, and the whole count is
@@ -190,7 +190,7 @@ Partial Public Class MainForm
     End Sub
 
     '按规定大小滚动文档
-    Private Sub timerTadScrollDocByLarge_Tick(sender As Object, e As EventArgs)
+    Private Sub timerTadScrollDocByLarge_Tick(sender As Object, e As EventArgs) Handles timerTadScrollDocByLarge.Tick
         ' Same debounce as picture scaling, with its own counters. The page-scroll timer reads and
         ' resets these same counters.
         mmbCounting4Scroll = IIf(Not mmbCounter4Scroll = mmbCounterPre4Scroll, True, False)
@@ -204,7 +204,7 @@ Partial Public Class MainForm
     End Sub
 
     '按页滚动文档
-    Private Sub timerTadScrollDocByPage_Tick(sender As Object, e As EventArgs)
+    Private Sub timerTadScrollDocByPage_Tick(sender As Object, e As EventArgs) Handles timerTadScrollDocByPage.Tick
         ' Shares mmbCounter4Scroll and mmbCounterPre4Scroll with the large-scroll timer.
         mmbCounting4Scroll = IIf(Not mmbCounter4Scroll = mmbCounterPre4Scroll, True, False)
         mmbCounterPre4Scroll = mmbCounter4Scroll
@@ -245,7 +245,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "tsmiMainFuncs: Interactions between tsmiMainFuncs and most of other tsmi"
-    Private Sub cmsFunctions_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmsFunctions_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cmsFunctions.Opening
         ' An empty submenu is disabled so it cannot open as a blank list. This is recomputed each
         ' time the menu opens.
         If tsmiRecentlyUsed.DropDownItems.Count = 0 Then
@@ -259,9 +259,9 @@ Partial Public Class MainForm
             tsmiFrequentlyUsed.Enabled = True
         End If
     End Sub
-    Private Sub cmsFunctions_Closing(sender As Object, e As ToolStripDropDownClosingEventArgs)
+    Private Sub cmsFunctions_Closing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles cmsFunctions.Closing
     End Sub
-    Private Sub tsmiMainFuncs_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub tsmiMainFuncs_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles tsmiMainFuncs.DropDownItemClicked
         If TypeOf e.ClickedItem Is ToolStripMenuItem Then
             ' Set for any menu item clicked in the main function menu. Group headers that are not
             ' ToolStripMenuItem leave the flag as it is.
@@ -289,13 +289,13 @@ Partial Public Class MainForm
             End If
         End If
     End Sub
-    Private Sub cmsFunctions_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub cmsFunctions_VisibleChanged(sender As Object, e As EventArgs) Handles cmsFunctions.VisibleChanged
     End Sub
 #End Region
 
 #Region "tsmiPara"
     Private Sub tsmiChapNumStyleChinese_Click(sender As Object, _
-                                              e As EventArgs)
+                                              e As EventArgs) Handles tsmiChapNumStyleChinese.Click
         ' Common order for menu actions: check mark first, then the recent and frequent lists are
         ' updated from the sender, then the document action runs.
         ClearAndCheckMenuItem(sender)
@@ -312,7 +312,7 @@ Partial Public Class MainForm
         postTad(True)
     End Sub
     Private Sub tsmiChapNumStyleArabic_Click(sender As Object, _
-                                              e As EventArgs)
+                                              e As EventArgs) Handles tsmiChapNumStyleArabic.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
@@ -459,7 +459,7 @@ Partial Public Class MainForm
             If .autoIncre AndAlso .num < 999 Then .num += 1
         End With
     End Sub
-    Private Sub tsmiInsertEndnote2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiInsertEndnote2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiInsertEndnote2.Click
         ClearAndCheckMenuItem(sender)
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
@@ -471,7 +471,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Others"
-    Private Sub tsmiAddInWordRibbon_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAddInWordRibbon_Click(sender As Object, e As EventArgs) Handles tsmiAddInWordRibbon.Click
         ' Same toggle as tsmiAddInWordRibbon2_Click; the WPS flag picks which host is hooked.
         If wpsVersion Then
             ToggleAddinHook2Wps()

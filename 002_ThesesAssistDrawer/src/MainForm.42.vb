@@ -183,7 +183,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiIntroPWS_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiIntroPWS_Click(sender As Object, e As EventArgs) Handles tsmiIntroPWS.Click
 
         Try
             Process.Start(urlHome & "/prod_nic/ch/resources/intro_pws.asp")
@@ -196,7 +196,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiIntroTMK_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiIntroTMK_Click(sender As Object, e As EventArgs) Handles tsmiIntroTMK.Click
 
         Try
             Process.Start(urlHome & "/prod_nic/ch/resources/intro_tmk.asp")
@@ -507,7 +507,7 @@ Partial Public Class MainForm
     '选择编号章节
     '=====================================================================
     '这种事件处理方式无法阻止子菜单收起
-    Private Sub tsmiChapSec_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
+    Private Sub tsmiChapSec_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles tsmiChapSec.DropDownClosing
 
         ' The flag is cleared after the first cancel, so only one close attempt per mouse-down is
         ' blocked.
@@ -522,7 +522,7 @@ Partial Public Class MainForm
     End Sub
 
     '选择图片
-    Private Sub tsmiFig_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
+    Private Sub tsmiFig_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles tsmiFig.DropDownClosing
 
         ' Same one-shot rule as tsmiChapSec_DropDownClosing: one blocked close per mouse-down.
         If isMouseDownOnLockAspect Then
@@ -537,7 +537,7 @@ Partial Public Class MainForm
 
     '=====================================================================
     '功能菜单
-    Private Sub tsmiMainFuncs_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
+    Private Sub tsmiMainFuncs_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles tsmiMainFuncs.DropDownClosing
 
         ' These flags are not reset here, so the main menu keeps refusing to close for as long as
         ' either one stays set.

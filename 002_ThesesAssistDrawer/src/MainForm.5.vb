@@ -53,7 +53,7 @@ Partial Public Class MainForm
         Handles Me.Paint
     End Sub
 
-    Private Sub tsmiBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiBrowse.Click
         Dim filePath As String, fileName As String, titleText As Object
         With OpenFileDialog1
             .FileName = ""
@@ -95,7 +95,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub tsmiFavorites_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiFavorites_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiFavorites.Click
         Dim filePath As String, fileName As String, titleText As Object
         With OpenFileDialog1
             .FileName = ""
@@ -236,58 +236,58 @@ Partial Public Class MainForm
 
     End Function
 
-    Private Sub PicItem0ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem0ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem0ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem1ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem1ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem1ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem2ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem2ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem2ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem3ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem3ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem3ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem4ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem4ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem4ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem5ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem5ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem5ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem6ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem6ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem6ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem7ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem7ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem7ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem8ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem8ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem8ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub PicItem9ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PicItem9ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicItem9ToolStripMenuItem.Click
         MruPicsDropDownItemsClickHandler(sender)
     End Sub
 
-    Private Sub tsmiExit1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExit1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiExit1.Click
         Me.Close()
     End Sub
 
-    Private Sub tsmiAction_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiAction_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiAction.Click
         If DrawerAudio Then
             My.Computer.Audio.Play(My.Resources.audioShake, AudioPlayMode.Background)
         End If
         DrawerShowHideSwitch(isDrawerGuiVisible)
     End Sub
 
-    Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDoubleClick
         If IsDrawerShowHideSwitchAllowed() Then
             If e.Button.Equals(MouseButtons.Left) Then
                 If DrawerAudio Then
@@ -298,7 +298,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub cmsNotifyIcon_Opened(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmsNotifyIcon_Opened(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmsNotifyIcon.Opened
         If isDrawerGuiVisible Then
             tsmiAction.Text = My.Resources.TadStrings.tsmiTextHide2Tray
         Else
