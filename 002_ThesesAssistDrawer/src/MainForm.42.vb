@@ -507,7 +507,7 @@ Partial Public Class MainForm
     '选择编号章节
     '=====================================================================
     '这种事件处理方式无法阻止子菜单收起
-    Private Sub tsmiChapSec_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles tsmiChapSec.DropDownClosing
+    Private Sub tsmiChapSec_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
 
         ' The flag is cleared after the first cancel, so only one close attempt per mouse-down is
         ' blocked.
@@ -522,7 +522,7 @@ Partial Public Class MainForm
     End Sub
 
     '选择图片
-    Private Sub tsmiFig_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles tsmiFig.DropDownClosing
+    Private Sub tsmiFig_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
 
         ' Same one-shot rule as tsmiChapSec_DropDownClosing: one blocked close per mouse-down.
         If isMouseDownOnLockAspect Then
@@ -537,7 +537,7 @@ Partial Public Class MainForm
 
     '=====================================================================
     '功能菜单
-    Private Sub tsmiMainFuncs_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles tsmiMainFuncs.DropDownClosing
+    Private Sub tsmiMainFuncs_DropDownClosing(sender As Object, e As ToolStripDropDownClosingEventArgs)
 
         ' These flags are not reset here, so the main menu keeps refusing to close for as long as
         ' either one stays set.
