@@ -670,7 +670,7 @@ Partial Public Class MainForm
         ' taken over on the third consecutive click.
         If prevTsmiCnt > 1 Then
             'Copy the pop-up list from tsmiRecentlyUsed to tsmiFrequentlyUsed
-            Dim tsmp As ToolStripDropDown = DirectCast(tsmi.GetCurrentParent(), ToolStripDropDown)
+            Dim tsmp As ToolStripDropDown = DirectCast(If(tsmi.GetCurrentParent(), tsmi.Owner), ToolStripDropDown)
             ' The drop-down object itself is assigned, not duplicated item by item.
             tsmiFrequentlyUsed.DropDown = tsmp
         End If
@@ -679,7 +679,7 @@ Partial Public Class MainForm
 
     Private Sub UpdateDropDown4tsmiRecentlyUsed(ByVal sender As Object)
         Dim tsmi As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
-        Dim tsmp As ToolStripDropDown = DirectCast(tsmi.GetCurrentParent(), ToolStripDropDown)
+        Dim tsmp As ToolStripDropDown = DirectCast(If(tsmi.GetCurrentParent(), tsmi.Owner), ToolStripDropDown)
         tsmiRecentlyUsed.DropDown = tsmp
         'Copy the pop-up list from tsmiFrequentlyUsed to tsmiRecentlyUsed
     End Sub
