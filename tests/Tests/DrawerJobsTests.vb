@@ -1,0 +1,255 @@
+Imports System.IO
+Imports System.Reflection
+Imports ThesesAssistDrawer
+Imports WordStandIn
+Imports Xunit
+Imports Word = Microsoft.Office.Interop.Word
+
+' One job group (shared/JOBS.md) a test, each through a click in the drawer's menus or buttons.
+Public Class DrawerJobsTests
+
+    Private Shared ReadOnly dataDir As String = Path.Combine(Path.GetTempPath(), "tad_drawer_jobs")
+
+    ' The document (one paragraph a line, the stand-in's text format) opened in the Word stand-in, and the
+    ' drawer engine made as the add-in makes it, past the licence gate.
+    Private Shared Function Open(ParamArray lines() As String) As (mf As MainForm, doc As Word.Document)
+        Dim app As New WdApplication
+        Dim file = Path.Combine(Path.GetTempPath(), "tad_" & Guid.NewGuid.ToString("N") & ".txt")
+        IO.File.WriteAllLines(file, lines)
+        Dim doc = app.Documents.Open(file)
+        Dim mf As New MainForm(AppDomain.CurrentDomain.BaseDirectory, dataDir, False, app, Nothing)
+        mf.PrepareAddin()
+        Return (mf, doc)
+    End Function
+
+    Private Shared Function Member(mf As MainForm, name As String) As Object
+        Const flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p = GetType(MainForm).GetProperty(name, flags)
+        If p IsNot Nothing Then Return p.GetValue(mf)
+        Return GetType(MainForm).GetField(name, flags).GetValue(mf)
+    End Function
+
+    ' Clicks a menu item or a drawer button; message boxes the job shows are answered OK.
+    Private Shared Function Click(mf As MainForm, ParamArray names() As String) As Integer
+        Using d As New Dismisser
+            For Each n In names
+                Dim c = Member(mf, n)
+                If TypeOf c Is ToolStripItem Then
+                    DirectCast(c, ToolStripItem).PerformClick()
+                Else
+                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+                End If
+            Next
+            Return d.Count
+        End Using
+    End Function
+
+    Private Shared Sub SelectText(doc As Word.Document, s As Integer, e As Integer)
+        doc.Range(s, e).Select()
+    End Sub
+
+    Private Shared Function Paras(doc As Word.Document) As List(Of String)
+        Return (From p As Word.Paragraph In doc.Paragraphs Select p.Range.Text.TrimEnd(ChrW(13))).ToList
+    End Function
+
+    Private NotInheritable Class Dismisser
+        Implements IDisposable
+        Private ReadOnly t As New Timer With {.Interval = 100}
+        Public Count As Integer
+
+        Public Sub New()
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                       If f.Modal Then
+                                           f.DialogResult = DialogResult.OK
+                                           Count += 1
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            t.Dispose()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub J3_ContentsLockRangeThenInsertToc()
+        Dim w = Open("[标题 1]绪论", "研究背景。", "[标题 1]结论", "")
+        SelectText(w.doc, 0, w.doc.Paragraphs(3).Range.End)
+        Click(w.mf, "tsmiLockRange")
+        Dim bm = CStr(Member(w.mf, "curBmLockRange"))
+        Assert.StartsWith("_TadCon", bm)
+        Assert.True(w.doc.Bookmarks.Exists(bm))
+        Dim last = w.doc.Paragraphs(4).Range
+        SelectText(w.doc, last.Start, last.Start)
+        Click(w.mf, "tsmiInsertTOC")
+        Assert.Equal(1, w.doc.TablesOfContents.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J5_HeadingLevelSelectsItsParagraphs()
+        Dim w = Open("[标题 1]绪论", "正文。", "[标题 2]背景", "[标题 1]结论")
+        SelectText(w.doc, 0, 0)
+        Click(w.mf, "tsmiHeadingNumLvl1")
+        Assert.StartsWith("绪论", w.doc.Application.Selection.Text)
+        Click(w.mf, "tsmiHeadingLvlN")
+        Assert.True(CBool(Member(w.mf, "bHeadingLvlNBatSelNum")))
+    End Sub
+
+    <Fact>
+    Public Sub J6_ChapterNumberingChinese()
+        Dim w = Open("@list 标题 1=第%1章;标题 2=%1.%2", "[标题 1]绪论", "[标题 2]背景")
+        SelectText(w.doc, 0, 0)
+        Click(w.mf, "tsmiChapNumStyleChinese")
+        Dim lvl = CType(w.doc.Styles("标题 1"), Word.Style).ListTemplate.ListLevels(1)
+        Assert.Equal(Word.WdListNumberStyle.wdListNumberStyleSimpChinNum3, lvl.NumberStyle)
+    End Sub
+
+    <Fact>
+    Public Sub J7_FootnoteFromTheMainFunctions()
+        Dim w = Open("正文一句。", "")
+        SelectText(w.doc, 4, 4)
+        Click(w.mf, "tsmiInsertFootNote")
+        Assert.Equal(1, w.doc.Footnotes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J8_ParagraphsTopLineAndEmptyParas()
+        Dim w = Open("第一段。", "", "", "第二段。")
+        SelectText(w.doc, 1, 1)
+        Click(w.mf, "tsmiTopLine")
+        Assert.NotEqual(Word.WdLineStyle.wdLineStyleNone, w.doc.Paragraphs(1).Format.Borders(Word.WdBorderType.wdBorderTop).LineStyle)
+        w.doc.Content.Select()
+        Click(w.mf, "tsmiDelEmptyParas")
+        Assert.Equal({"第一段。", "第二段。"}, Paras(w.doc).Where(Function(p) p <> "").ToArray)
+        Assert.Equal(2, w.doc.Paragraphs.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J9_FigureSizeImportedThenApplied()
+        Dim w = Open("{pic 400x300}", "{pic 100x50}")
+        SelectText(w.doc, 0, 1)
+        Click(w.mf, "tsmiImportFigSize")
+        Dim second = w.doc.Paragraphs(2).Range
+        SelectText(w.doc, second.Start, second.Start + 1)
+        Click(w.mf, "tsmiLockAspect", "tsmiAdjustWidth")
+        Assert.True(CBool(Member(w.mf, "LockAspectOn")))
+        Assert.InRange(w.doc.InlineShapes(2).Width, 399.5F, 400.5F)
+    End Sub
+
+    <Fact>
+    Public Sub J10_ThreeLineTable()
+        Dim w = Open("表前。", "")
+        Dim last = w.doc.Paragraphs(2).Range
+        SelectText(w.doc, last.Start, last.Start)
+        Click(w.mf, "tsmiThreeLineTab")
+        Assert.Equal(1, w.doc.Tables.Count)
+        Assert.NotEqual(Word.WdLineStyle.wdLineStyleNone, w.doc.Tables(1).Borders(Word.WdBorderType.wdBorderTop).LineStyle)
+    End Sub
+
+    <Fact>
+    Public Sub J11_EndnotesBecomeTheReferenceList()
+        Dim w = Open("甲文{en 张三. 论文甲[J]. 学报, 2020.}，乙文{en 李四. 专著乙[M]. 北京, 2019.}。")
+        SelectText(w.doc, 0, 0)
+        Click(w.mf, "tsmiConvertEN2LP")
+        Assert.Equal(0, w.doc.Endnotes.Count)
+        Dim ps = Paras(w.doc)
+        Assert.Equal("甲文[1]，乙文[2]。", ps(0))
+        Assert.Contains("[1] 张三. 论文甲[J]. 学报, 2020.", ps)
+        Assert.Contains("[2] 李四. 专著乙[M]. 北京, 2019.", ps)
+        Assert.True(w.doc.Bookmarks.Exists("_RefsStartLoc"))
+        Assert.True(w.doc.Bookmarks.Exists("_RefsEndLoc"))
+    End Sub
+
+    <Fact>
+    Public Sub J13_RightClickSwitchesTheReferenceFormat()
+        Dim w = Open("参考文献：", "")
+        Dim fmt = DirectCast(Member(w.mf, "tsmiRefFormat"), ToolStripMenuItem)
+        Dim simplified = CBool(Member(w.mf, "RefFormatSimplified"))
+        GetType(ToolStripItem).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(fmt, {New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        Assert.NotEqual(simplified, CBool(Member(w.mf, "RefFormatSimplified")))
+        Dim last = w.doc.Paragraphs(2).Range
+        SelectText(w.doc, last.Start, last.Start)
+        Click(w.mf, "tsmiMonograph")
+        Assert.Contains("[M]", w.doc.Paragraphs(2).Range.Text)
+    End Sub
+
+    <Fact>
+    Public Sub J14_FieldCodesShownAndHidden()
+        Dim w = Open("图{SEQ 图 \* ARABIC|1}")
+        Click(w.mf, "tsmiFieldsShowCode")
+        Assert.True(w.doc.ActiveWindow.View.ShowFieldCodes)
+        Click(w.mf, "tsmiFieldsShowCode")
+        Assert.False(w.doc.ActiveWindow.View.ShowFieldCodes)
+    End Sub
+
+    <Fact>
+    Public Sub J15_FooterTotalPages()
+        Dim w = Open("第 页", "---page---", "{bm _LastPage/}第二页。")
+        SelectText(w.doc, 2, 2)
+        Click(w.mf, "tsmiFooterPageTotal")
+        Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.Contains("PAGEREF _LastPage"))
+    End Sub
+
+    <Fact>
+    Public Sub J18_CaptionFormatUpdated()
+        Dim w = Open("正文。")
+        Dim styleName As String = Member(w.mf, "CapParsForFig")(0).styleName
+        Assert.Equal(1, Click(w.mf, "tsmiUpdateCaptionFormat"))
+        Assert.Contains(w.doc.Styles.Cast(Of Word.Style), Function(s) s.NameLocal = styleName)
+    End Sub
+
+    <Fact>
+    Public Sub J19_StyleAddedToTheGallery()
+        Dim w = Open("[正文]普通段落。")
+        SelectText(w.doc, 1, 1)
+        CType(w.doc.Styles("正文"), Word.Style).QuickStyle = False
+        Click(w.mf, "tsmiAddStyle")
+        Assert.True(CType(w.doc.Styles("正文"), Word.Style).QuickStyle)
+    End Sub
+
+    <Fact>
+    Public Sub J20_QuickCaptionUnderAFigure()
+        Dim w = Open("{pic 200x100}", "")
+        SelectText(w.doc, 0, 1)
+        Click(w.mf, "tsmiQuickCap")
+        Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.Contains("SEQ"))
+    End Sub
+
+    <Fact>
+    Public Sub J21_RecordThenReturnToTheLocation()
+        Dim w = Open("第一段。", "第二段。", "第三段。")
+        SelectText(w.doc, 2, 2)
+        Click(w.mf, "btnRecordLoc")
+        SelectText(w.doc, w.doc.Content.End - 1, w.doc.Content.End - 1)
+        Click(w.mf, "tsmiRecordLoc")
+        Assert.Equal(2, w.doc.Application.Selection.Start)
+    End Sub
+
+    <Fact>
+    Public Sub J23_CheckBoxInserted()
+        Dim w = Open("同意")
+        SelectText(w.doc, 2, 2)
+        Click(w.mf, "tsmiInsertCheckBox")
+        Assert.True(w.doc.ContentControls.Count = 1 OrElse w.doc.Content.Text.Contains("☑"))
+    End Sub
+
+    <Fact>
+    Public Sub J26_DrawerMaterialAndRecentCommand()
+        Dim w = Open("a  b", "")
+        Click(w.mf, "tsmiPaint2")
+        Assert.Equal(1, CInt(Member(w.mf, "DrawerMat")))
+        Assert.True(DirectCast(Member(w.mf, "tsmiPaint2"), ToolStripMenuItem).Checked)
+        SelectText(w.doc, 0, 4)
+        Click(w.mf, "tsmiDelSpaces")
+        Assert.Equal("ab", w.doc.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
+        w.doc.Range(2, 2).InsertAfter(" c")
+        SelectText(w.doc, 0, 4)
+        Click(w.mf, "tsmiRecentlyUsed")
+        Assert.Equal("abc", w.doc.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
+    End Sub
+
+End Class
