@@ -89,6 +89,14 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
+    Public Sub J4_NavigationSelectToggle()
+        Dim w = Open("[标题 1]绪论")
+        Click(w.mf, "tsmiNavSelect")
+        Assert.True(CBool(Member(w.mf, "NavSelectOn")))
+        Assert.Equal(ThesesAssistDrawer.My.Resources.TadStrings.tsmiTextNavSelectOn, DirectCast(Member(w.mf, "tsmiNavSelect"), ToolStripMenuItem).Text)
+    End Sub
+
+    <Fact>
     Public Sub J5_HeadingLevelSelectsItsParagraphs()
         Dim w = Open("[标题 1]绪论", "正文。", "[标题 2]背景", "[标题 1]结论")
         SelectText(w.doc, 0, 0)
@@ -192,6 +200,16 @@ Public Class DrawerJobsTests
         SelectText(w.doc, 2, 2)
         Click(w.mf, "tsmiFooterPageTotal")
         Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.Contains("PAGEREF _LastPage"))
+    End Sub
+
+    <Fact>
+    Public Sub J17_BookmarkInsertedFromTheList()
+        Dim w = Open("见", "")
+        Member(w.mf, "bmList").Add(New String() {"书签甲", "文字甲"})
+        SelectText(w.doc, 1, 1)
+        Click(w.mf, "tsmiBmInsert")
+        Assert.True(w.doc.Bookmarks.Exists("书签甲"))
+        Assert.Equal("文字甲", w.doc.Bookmarks("书签甲").Range.Text)
     End Sub
 
     <Fact>
