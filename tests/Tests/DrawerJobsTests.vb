@@ -19,6 +19,9 @@ Public Class DrawerJobsTests
         Dim doc = app.Documents.Open(file)
         Dim mf As New MainForm(AppDomain.CurrentDomain.BaseDirectory, dataDir, False, app, Nothing)
         mf.PrepareAddin()
+        ' Its menus are the drawer's: it answers them as the drawer does, with no ribbon to refresh.
+        SetMember(mf, "created4mRibbon", False)
+        SetMember(mf, "created4mWordRibbon", False)
         Return (mf, doc)
     End Function
 
@@ -28,6 +31,10 @@ Public Class DrawerJobsTests
         If p IsNot Nothing Then Return p.GetValue(mf)
         Return GetType(MainForm).GetField(name, flags).GetValue(mf)
     End Function
+
+    Private Shared Sub SetMember(mf As MainForm, name As String, value As Object)
+        GetType(MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(mf, value)
+    End Sub
 
     ' Clicks a menu item or a drawer button; message boxes the job shows are answered OK.
     Private Shared Function Click(mf As MainForm, ParamArray names() As String) As Integer
