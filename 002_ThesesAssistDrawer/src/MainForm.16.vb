@@ -45,7 +45,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private bmList As List(Of String())
+    Private bmList As New List(Of String())
 
     ''' <summary>
     ''' 通魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽﾆ･魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽﾒｪ魹ｽ魹ｽ魹ｽﾚ｡魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽ魹ｽﾐ｡魹ｽ魹ｽ魹ｽ

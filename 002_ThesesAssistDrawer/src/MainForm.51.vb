@@ -749,9 +749,11 @@ Partial Public Class MainForm
             Return
         End If
         Dim txts(cnt - 1) As String
+        For i As Integer = 1 To cnt
+            txts(i - 1) = doc.Endnotes(i).Range.Text.Trim({ChrW(13), " "c})
+        Next
         For i As Integer = cnt To 1 Step -1
             Dim en As Word.Endnote = doc.Endnotes(i)
-            txts(i - 1) = en.Range.Text.Trim({ChrW(13), " "c})
             Dim pos As Integer = en.Reference.Start
             en.Delete()
             Dim rng As Word.Range = doc.Range(pos, pos)

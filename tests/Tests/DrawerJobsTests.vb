@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 Imports ThesesAssistDrawer
+Imports ThesesAssistDrawer.My.Resources
 Imports WordStandIn
 Imports Xunit
 Imports Word = Microsoft.Office.Interop.Word
@@ -8,7 +9,7 @@ Imports Word = Microsoft.Office.Interop.Word
 ' One job group (shared/JOBS.md) a test, each through a click in the drawer's menus or buttons.
 Public Class DrawerJobsTests
 
-    Private Shared ReadOnly dataDir As String = Path.Combine(Path.GetTempPath(), "tad_drawer_jobs")
+    Private Shared ReadOnly dataDir As String = Path.Combine(Path.GetTempPath(), "tad_drawer_" & Guid.NewGuid.ToString("N"), "ThesesAssistDrawer", "1.0")
 
     ' The document (one paragraph a line, the stand-in's text format) opened in the Word stand-in, and the
     ' drawer engine made as the add-in makes it, past the licence gate.
@@ -56,7 +57,11 @@ Public Class DrawerJobsTests
     End Sub
 
     Private Shared Function Paras(doc As Word.Document) As List(Of String)
-        Return (From p As Word.Paragraph In doc.Paragraphs Select p.Range.Text.TrimEnd(ChrW(13))).ToList
+        Return (From p As Word.Paragraph In doc.Content.Paragraphs Select p.Range.Text.TrimEnd(ChrW(13))).ToList
+    End Function
+
+    Private Shared Function StyleOf(doc As Word.Document, name As String) As Word.Style
+        Return doc.Styles.Cast(Of Word.Style).First(Function(s) s.NameLocal = name)
     End Function
 
     Private NotInheritable Class Dismisser
@@ -84,15 +89,15 @@ Public Class DrawerJobsTests
     <Fact>
     Public Sub J3_ContentsLockRangeThenInsertToc()
         Dim w = Open("[标题 1]绪论", "研究背景。", "[标题 1]结论", "")
-        SelectText(w.doc, 0, w.doc.Paragraphs(3).Range.End)
+        SelectText(w.doc, 0, w.doc.Content.Paragraphs(3).Range.End)
         Click(w.mf, "tsmiLockRange")
         Dim bm = CStr(Member(w.mf, "curBmLockRange"))
         Assert.StartsWith("_TadCon", bm)
         Assert.True(w.doc.Bookmarks.Exists(bm))
-        Dim last = w.doc.Paragraphs(4).Range
+        Dim last = w.doc.Content.Paragraphs(4).Range
         SelectText(w.doc, last.Start, last.Start)
         Click(w.mf, "tsmiInsertTOC")
-        Assert.Equal(1, w.doc.TablesOfContents.Count)
+        Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.TrimStart.StartsWith("TOC"))
     End Sub
 
     <Fact>
@@ -100,15 +105,15 @@ Public Class DrawerJobsTests
         Dim w = Open("[标题 1]绪论")
         Click(w.mf, "tsmiNavSelect")
         Assert.True(CBool(Member(w.mf, "NavSelectOn")))
-        Assert.Equal(ThesesAssistDrawer.My.Resources.TadStrings.tsmiTextNavSelectOn, DirectCast(Member(w.mf, "tsmiNavSelect"), ToolStripMenuItem).Text)
+        Assert.Equal(TadStrings.tsmiTextNavSelectOn, DirectCast(Member(w.mf, "tsmiNavSelect"), ToolStripMenuItem).Text)
     End Sub
 
     <Fact>
     Public Sub J5_HeadingLevelSelectsItsParagraphs()
-        Dim w = Open("[标题 1]绪论", "正文。", "[标题 2]背景", "[标题 1]结论")
+        Dim w = Open("摘要", "[标题 1]第1章 绪论", "正文。", "[标题 2]1.1 背景", "[标题 1]第2章 结论")
         SelectText(w.doc, 0, 0)
         Click(w.mf, "tsmiHeadingNumLvl1")
-        Assert.StartsWith("绪论", w.doc.Application.Selection.Text)
+        Assert.Equal("第1章 绪论" & vbCr, w.doc.Application.Selection.Text)
         Click(w.mf, "tsmiHeadingLvlN")
         Assert.True(CBool(Member(w.mf, "bHeadingLvlNBatSelNum")))
     End Sub
@@ -118,13 +123,14 @@ Public Class DrawerJobsTests
         Dim w = Open("@list 标题 1=第%1章;标题 2=%1.%2", "[标题 1]绪论", "[标题 2]背景")
         SelectText(w.doc, 0, 0)
         Click(w.mf, "tsmiChapNumStyleChinese")
-        Dim lvl = CType(w.doc.Styles("标题 1"), Word.Style).ListTemplate.ListLevels(1)
+        Dim lvl = StyleOf(w.doc, "标题 1").ListTemplate.ListLevels(1)
         Assert.Equal(Word.WdListNumberStyle.wdListNumberStyleSimpChinNum3, lvl.NumberStyle)
     End Sub
 
     <Fact>
     Public Sub J7_FootnoteFromTheMainFunctions()
         Dim w = Open("正文一句。", "")
+        SetMember(w.mf, "NumberStyle", "1, 2, 3, ...")
         SelectText(w.doc, 4, 4)
         Click(w.mf, "tsmiInsertFootNote")
         Assert.Equal(1, w.doc.Footnotes.Count)
@@ -135,11 +141,11 @@ Public Class DrawerJobsTests
         Dim w = Open("第一段。", "", "", "第二段。")
         SelectText(w.doc, 1, 1)
         Click(w.mf, "tsmiTopLine")
-        Assert.NotEqual(Word.WdLineStyle.wdLineStyleNone, w.doc.Paragraphs(1).Format.Borders(Word.WdBorderType.wdBorderTop).LineStyle)
+        Assert.NotEqual(Word.WdLineStyle.wdLineStyleNone, w.doc.Content.Paragraphs(1).Format.Borders(Word.WdBorderType.wdBorderTop).LineStyle)
         w.doc.Content.Select()
         Click(w.mf, "tsmiDelEmptyParas")
         Assert.Equal({"第一段。", "第二段。"}, Paras(w.doc).Where(Function(p) p <> "").ToArray)
-        Assert.Equal(2, w.doc.Paragraphs.Count)
+        Assert.Equal(2, w.doc.Content.Paragraphs.Count)
     End Sub
 
     <Fact>
@@ -147,17 +153,18 @@ Public Class DrawerJobsTests
         Dim w = Open("{pic 400x300}", "{pic 100x50}")
         SelectText(w.doc, 0, 1)
         Click(w.mf, "tsmiImportFigSize")
-        Dim second = w.doc.Paragraphs(2).Range
+        Dim second = w.doc.Content.Paragraphs(2).Range
         SelectText(w.doc, second.Start, second.Start + 1)
+        Dim locked = CBool(Member(w.mf, "LockAspectOn"))
         Click(w.mf, "tsmiLockAspect", "tsmiAdjustWidth")
-        Assert.True(CBool(Member(w.mf, "LockAspectOn")))
-        Assert.InRange(w.doc.InlineShapes(2).Width, 399.5F, 400.5F)
+        Assert.NotEqual(locked, CBool(Member(w.mf, "LockAspectOn")))
+        Assert.InRange(w.doc.Content.InlineShapes(2).Width, 399.5F, 400.5F)
     End Sub
 
     <Fact>
     Public Sub J10_ThreeLineTable()
         Dim w = Open("表前。", "")
-        Dim last = w.doc.Paragraphs(2).Range
+        Dim last = w.doc.Content.Paragraphs(2).Range
         SelectText(w.doc, last.Start, last.Start)
         Click(w.mf, "tsmiThreeLineTab")
         Assert.Equal(1, w.doc.Tables.Count)
@@ -180,16 +187,21 @@ Public Class DrawerJobsTests
 
     <Fact>
     Public Sub J13_RightClickSwitchesTheReferenceFormat()
-        Dim w = Open("参考文献：", "")
+        Dim w = Open("参考文献：", "", "")
         Dim fmt = DirectCast(Member(w.mf, "tsmiRefFormat"), ToolStripMenuItem)
-        Dim simplified = CBool(Member(w.mf, "RefFormatSimplified"))
-        GetType(ToolStripItem).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).
-            Invoke(fmt, {New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
-        Assert.NotEqual(simplified, CBool(Member(w.mf, "RefFormatSimplified")))
-        Dim last = w.doc.Paragraphs(2).Range
-        SelectText(w.doc, last.Start, last.Start)
-        Click(w.mf, "tsmiMonograph")
-        Assert.Contains("[M]", w.doc.Paragraphs(2).Range.Text)
+        Dim rightDown = Sub() GetType(ToolStripItem).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).
+                                  Invoke(fmt, {New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        For p = 2 To 3
+            rightDown()
+            SelectText(w.doc, w.doc.Content.Paragraphs(p).Range.Start, w.doc.Content.Paragraphs(p).Range.Start)
+            Click(w.mf, "tsmiRefFormat")
+            Click(w.mf, "tsmiMonograph")
+        Next
+        Dim ps = Paras(w.doc)
+        Assert.NotEqual("", ps(1))
+        Assert.NotEqual(ps(1), ps(2))
+        Assert.Equal(If(CBool(Member(w.mf, "RefFormatSimplified")), TadStrings.tttMonograph, TadStrings.tttMonographDetail),
+                     DirectCast(Member(w.mf, "tsmiMonograph"), ToolStripMenuItem).ToolTipText)
     End Sub
 
     <Fact>
@@ -231,9 +243,9 @@ Public Class DrawerJobsTests
     Public Sub J19_StyleAddedToTheGallery()
         Dim w = Open("[正文]普通段落。")
         SelectText(w.doc, 1, 1)
-        CType(w.doc.Styles("正文"), Word.Style).QuickStyle = False
+        StyleOf(w.doc, "正文").QuickStyle = False
         Click(w.mf, "tsmiAddStyle")
-        Assert.True(CType(w.doc.Styles("正文"), Word.Style).QuickStyle)
+        Assert.True(StyleOf(w.doc, "正文").QuickStyle)
     End Sub
 
     <Fact>
@@ -259,7 +271,7 @@ Public Class DrawerJobsTests
         Dim w = Open("同意")
         SelectText(w.doc, 2, 2)
         Click(w.mf, "tsmiInsertCheckBox")
-        Assert.True(w.doc.ContentControls.Count = 1 OrElse w.doc.Content.Text.Contains("☑"))
+        Assert.True(w.doc.Content.Text.IndexOfAny({"☐"c, "☑"c}) = 2)
     End Sub
 
     <Fact>
@@ -270,11 +282,11 @@ Public Class DrawerJobsTests
         Assert.True(DirectCast(Member(w.mf, "tsmiPaint2"), ToolStripMenuItem).Checked)
         SelectText(w.doc, 0, 4)
         Click(w.mf, "tsmiDelSpaces")
-        Assert.Equal("ab", w.doc.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
+        Assert.Equal("ab", w.doc.Content.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
         w.doc.Range(2, 2).InsertAfter(" c")
         SelectText(w.doc, 0, 4)
         Click(w.mf, "tsmiRecentlyUsed")
-        Assert.Equal("abc", w.doc.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
+        Assert.Equal("abc", w.doc.Content.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
     End Sub
 
 End Class
