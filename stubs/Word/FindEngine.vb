@@ -141,7 +141,7 @@ Public Module FindEngine
                         Dim d = s(j)
                         If d = "\"c AndAlso j + 1 < s.Length Then
                             j += 1
-                            cls.Append("\" & s(j))
+                            cls.Append(If(Char.IsLetterOrDigit(s(j)), s(j).ToString, "\" & s(j)))
                         ElseIf d = "^"c AndAlso j + 1 < s.Length Then
                             j += 1
                             cls.Append(CodeChar(s, j, True))
