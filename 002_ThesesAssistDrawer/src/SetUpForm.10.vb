@@ -86,9 +86,10 @@ Partial Public Class SetUpForm
         If comboSelectTemplateSetup.Items.Count > 0 Then
             comboSelectTemplateSetup.SelectedIndex = IIf(mf.CurTemplateSetupID < comboSelectTemplateSetup.Items.Count, Math.Max(0, mf.CurTemplateSetupID), 0)
         End If
+        ' 第 2 页先显示：版式信息里也有题注，题注须以 mf 的工作副本为准，放在其后显示。
+        ShowTabPage2()
         SelItems4Caps()
         SelItems4Table(Tab1Items(), Nothing)
-        ShowTabPage2()
         SelItems4Table(Tab3Items(), Nothing)
         ToggleExpandable4lblExpChapSec()
         ToggleExpandable4lblExpRefsList()
@@ -408,7 +409,7 @@ Partial Public Class SetUpForm
                 SelItems4Table(Tab1Items(), dflt)
             ElseIf pg Is TabPage2 Then
                 RestoreTemplateSetups(dflt.Element("ThesisTemplateSetups"), pages.Length > 1)
-                ShowTabPage2()
+                ShowStyleOf(Nothing)
             Else
                 SelItems4Table(Tab3Items(), dflt)
             End If

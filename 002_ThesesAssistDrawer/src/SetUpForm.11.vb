@@ -401,6 +401,7 @@ Partial Public Class SetUpForm
             Exit Sub
         End If
         Dim tocStyles As ThesisTocStyle() = GetCurTS().tocStyles
+        If tocStyles Is Nothing Then Exit Sub
         If tocLvlShown >= 0 Then
             Dim tps As ThesisTocStyle = tocStyles(tocLvlShown)
             tps.fontName = comboTocFontName.Text
@@ -498,19 +499,18 @@ Partial Public Class SetUpForm
     End Sub
 
     ''' <summary>
-    ''' 重新显示一组的格式；grp 为 Nothing 时显示全部版式与题注。
+    ''' 重新显示一组的格式；grp 为 Nothing 时显示整个版式。题注总是最后按工作副本显示。
     ''' </summary>
     Private Sub ShowStyleOf(ByVal grp As GroupBox)
+        Dim wasChanging As Boolean = isSetupChanging
         isSetupChanging = True
-        If grp Is Nothing OrElse grp Is grpFigCap OrElse grp Is grpTabCap OrElse grp Is grpEquCap Then
-            SelItemForFigCapCombosAndChks()
-            SelItemForTabCapCombosAndChks()
-            SelItemForEqCapComboAndChks()
-        End If
         If grp Is Nothing OrElse Not (grp Is grpFigCap OrElse grp Is grpTabCap OrElse grp Is grpEquCap) Then
             ShowTabPage2()
         End If
-        isSetupChanging = False
+        SelItemForFigCapCombosAndChks()
+        SelItemForTabCapCombosAndChks()
+        SelItemForEqCapComboAndChks()
+        isSetupChanging = wasChanging
     End Sub
 
     Private Sub ShowTabPage2()
