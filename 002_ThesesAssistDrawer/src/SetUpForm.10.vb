@@ -49,7 +49,6 @@ Partial Public Class SetUpForm
         SetTooltip4Ctrls()
         txtUserSkinPath.Prompt = IIf(MainForm.enVersion, "Double-click to choose a picture", "双击选择皮肤图片")
         txtUserSkinAudioPath.Prompt = IIf(MainForm.enVersion, "Double-click to choose a .wav file", "双击选择 .wav 声音文件")
-        cboLanguageSelect.SelectedIndex = IIf(MainForm.enVersion, 1, 0)
         LoadItems4FontCombos()
         LoadItems4AllTabs()
     End Sub
@@ -87,7 +86,7 @@ Partial Public Class SetUpForm
             comboSelectTemplateSetup.SelectedIndex = IIf(mf.CurTemplateSetupID < comboSelectTemplateSetup.Items.Count, Math.Max(0, mf.CurTemplateSetupID), 0)
         End If
         ' 第 2 页先显示：版式信息里也有题注，题注须以 mf 的工作副本为准，放在其后显示。
-        ShowTabPage2()
+        SelItemsForTabPage2Ctrls(Nothing)
         SelItems4Caps()
         SelItems4Table(Tab1Items(), Nothing)
         SelItems4Table(Tab3Items(), Nothing)
@@ -264,7 +263,7 @@ Partial Public Class SetUpForm
                 For Each n As String In key.TrimStart("!"c).Split("/"c)
                     x = x.Element(n)
                 Next
-                v = IIf(key.StartsWith("!"), Not CBool(x.Value), x.Value)
+                v = If(key.StartsWith("!"), CObj(Not CBool(x.Value)), x.Value)
             End If
             SetCtrlValue(items(i), v)
         Next
@@ -354,10 +353,7 @@ Partial Public Class SetUpForm
         Next
         comboPopUpDrawerSCKeys.Enabled = chkPopUpDrawer.Checked
         chkCustomColorButtons.Enabled = chkShowButtons.Checked
-        Dim colorOn As Boolean = chkShowButtons.Checked AndAlso chkCustomColorButtons.Checked
-        btnColorButtonText.Enabled = colorOn
-        btnColorButtonBG.Enabled = colorOn
-        btnColorButtonHighlight.Enabled = colorOn
+        GrpFuncButtonCtrlsDisable()
         pnlBilingualFigCap.Enabled = chkFigCapBilingual.Checked
         pnlBilingualTabCap.Enabled = chkTabCapBilingual.Checked
     End Sub

@@ -7,10 +7,6 @@ Partial Public Class SetUpForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' grpTOC 当前显示的目录级别；-1 表示尚未显示，切换级别时不保存。
-    ''' </summary>
-    Private tocLvlShown As Integer = -1
-    ''' <summary>
     ''' 各组第一次从文档读取格式前的副本，供「还原样式格式」使用；每次打开窗体时清空。
     ''' </summary>
     Private styleBackups As New Dictionary(Of Control, Object)
@@ -94,105 +90,21 @@ Partial Public Class SetUpForm
 
 #Region "第 1 页：题注"
     ''' <summary>
-    ''' 图、表、公式题注各组控件，顺序与 SetCapField 的字段序号一致。
-    ''' </summary>
-    Private Function CapCtrls(ByVal kind As Integer) As Control()
-        Select Case kind
-            Case 0
-                Return {comboFigCaptionLoc, comboFigCaptionLvl, comboFigCaptionSep, comboFigCaptionFontName, comboFigCaptionFontSize,
-                        comboFigCapStyleName, comboFigCapLblTrailing, comboFigCapNumTrailing, chkFigCaptionFontBold, chkFigCaptionFontItalic,
-                        chkFigCapNotInclLbl, nudFigCapSpaceBeforeValue, nudFigCapSpaceAfterValue, nudFigCapLineSpacingValue,
-                        cboFigCapSpaceBeforeUnit, cboFigCapSpaceAfterUnit, cboFigCapLineSpacingUnit}
-            Case 1
-                Return {comboTabCaptionLoc, comboTabCaptionLvl, comboTabCaptionSep, comboTabCaptionFontName, comboTabCaptionFontSize,
-                        comboTabCapStyleName, comboTabCapLblTrailing, comboTabCapNumTrailing, chkTabCaptionFontBold, chkTabCaptionFontItalic,
-                        chkTabCapNotInclLbl, nudTabCapSpaceBeforeValue, nudTabCapSpaceAfterValue, nudTabCapLineSpacingValue,
-                        cboTabCapSpaceBeforeUnit, cboTabCapSpaceAfterUnit, cboTabCapLineSpacingUnit}
-            Case Else
-                Return {comboEqCaptionLoc, comboEqCaptionLvl, comboEqCaptionSep, comboEqCaptionFontName, comboEqCaptionFontSize,
-                        comboEqCapStyleName, comboEqCapLblTrailing, comboEqCaptionLModi, chkEqCaptionFontBold, chkEqCaptionFontItalic,
-                        chkEquCapNotInclLbl, nudEqCapSpaceBeforeValue, nudEqCapSpaceAfterValue, nudEqCapLineSpacingValue,
-                        cboEqCapSpaceBeforeUnit, cboEqCapSpaceAfterUnit, cboEqCapLineSpacingUnit, comboEqCaptionRModi}
-        End Select
-    End Function
-
-    ''' <summary>
-    ''' 题注控件一改就写入当前一套工作参数，所以切换标签、改名或读取格式时不会丢失修改。
-    ''' </summary>
-    Private Sub CapCtrl_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-        comboFigCaptionLoc.SelectedIndexChanged, comboFigCaptionLvl.SelectedIndexChanged, comboFigCaptionSep.SelectedIndexChanged,
-        comboFigCaptionFontName.TextChanged, comboFigCaptionFontSize.TextChanged, comboFigCapStyleName.TextChanged,
-        comboFigCapLblTrailing.TextChanged, comboFigCapNumTrailing.TextChanged, chkFigCaptionFontBold.CheckedChanged,
-        chkFigCaptionFontItalic.CheckedChanged, chkFigCapNotInclLbl.CheckedChanged, nudFigCapSpaceBeforeValue.ValueChanged,
-        nudFigCapSpaceAfterValue.ValueChanged, nudFigCapLineSpacingValue.ValueChanged, cboFigCapSpaceBeforeUnit.SelectedIndexChanged,
-        cboFigCapSpaceAfterUnit.SelectedIndexChanged, cboFigCapLineSpacingUnit.SelectedIndexChanged,
-        comboTabCaptionLoc.SelectedIndexChanged, comboTabCaptionLvl.SelectedIndexChanged, comboTabCaptionSep.SelectedIndexChanged,
-        comboTabCaptionFontName.TextChanged, comboTabCaptionFontSize.TextChanged, comboTabCapStyleName.TextChanged,
-        comboTabCapLblTrailing.TextChanged, comboTabCapNumTrailing.TextChanged, chkTabCaptionFontBold.CheckedChanged,
-        chkTabCaptionFontItalic.CheckedChanged, chkTabCapNotInclLbl.CheckedChanged, nudTabCapSpaceBeforeValue.ValueChanged,
-        nudTabCapSpaceAfterValue.ValueChanged, nudTabCapLineSpacingValue.ValueChanged, cboTabCapSpaceBeforeUnit.SelectedIndexChanged,
-        cboTabCapSpaceAfterUnit.SelectedIndexChanged, cboTabCapLineSpacingUnit.SelectedIndexChanged,
-        comboEqCaptionLoc.SelectedIndexChanged, comboEqCaptionLvl.SelectedIndexChanged, comboEqCaptionSep.SelectedIndexChanged,
-        comboEqCaptionFontName.TextChanged, comboEqCaptionFontSize.TextChanged, comboEqCapStyleName.TextChanged,
-        comboEqCapLblTrailing.TextChanged, comboEqCaptionLModi.TextChanged, chkEqCaptionFontBold.CheckedChanged,
-        chkEqCaptionFontItalic.CheckedChanged, chkEquCapNotInclLbl.CheckedChanged, nudEqCapSpaceBeforeValue.ValueChanged,
-        nudEqCapSpaceAfterValue.ValueChanged, nudEqCapLineSpacingValue.ValueChanged, cboEqCapSpaceBeforeUnit.SelectedIndexChanged,
-        cboEqCapSpaceAfterUnit.SelectedIndexChanged, cboEqCapLineSpacingUnit.SelectedIndexChanged, comboEqCaptionRModi.TextChanged
-        If Not isFormLoaded OrElse isSetupChanging Then Exit Sub
-        For kind As Integer = 0 To 2
-            Dim i As Integer = Array.IndexOf(CapCtrls(kind), sender)
-            If i < 0 Then Continue For
-            Select Case kind
-                Case 0 : SetCapField(CapParsForFig(CapParsForFigCur), i, sender)
-                Case 1 : SetCapField(CapParsForTab(CapParsForTabCur), i, sender)
-                Case Else : SetCapField(CapParsForEqu, i, sender)
-            End Select
-            Exit For
-        Next
-    End Sub
-
-    Private Sub SetCapField(ByVal cp As CaptionParams, ByVal i As Integer, ByVal ctrl As Object)
-        Select Case i
-            Case 0 : cp.pos = DirectCast(ctrl, ComboBox).SelectedIndex
-            Case 1 : cp.chapterLevel = DirectCast(ctrl, ComboBox).SelectedIndex
-            Case 2 : cp.sepSymbol = DirectCast(ctrl, ComboBox).SelectedIndex
-            Case 3 : cp.fontName = DirectCast(ctrl, ComboBox).Text
-            Case 4 : cp.fontSize = DirectCast(ctrl, ComboBox).Text
-            Case 5 : cp.styleName = DirectCast(ctrl, ComboBox).Text
-            Case 6 : cp.lblTrailing = DirectCast(ctrl, ComboBox).Text
-            Case 7
-                If TypeOf cp Is CaptionParamsForEqu Then
-                    DirectCast(cp, CaptionParamsForEqu).leftModifier = DirectCast(ctrl, ComboBox).Text
-                Else
-                    DirectCast(cp, CaptionParamsForFigAndTab).numTrailing = DirectCast(ctrl, ComboBox).Text
-                End If
-            Case 8 : cp.fontBold = DirectCast(ctrl, CheckBox).Checked
-            Case 9 : cp.fontItalic = DirectCast(ctrl, CheckBox).Checked
-            Case 10 : cp.notInclLbl = DirectCast(ctrl, CheckBox).Checked
-            Case 11 : cp.spaceBeforeValue = DirectCast(ctrl, NumericUpDown).Value
-            Case 12 : cp.spaceAfterValue = DirectCast(ctrl, NumericUpDown).Value
-            Case 13 : cp.lineSpacingValue = DirectCast(ctrl, NumericUpDown).Value
-            Case 14 : cp.spaceBeforeUnit = DirectCast(ctrl, ComboBox).SelectedIndex
-            Case 15 : cp.spaceAfterUnit = DirectCast(ctrl, ComboBox).SelectedIndex
-            Case 16 : cp.lineSpacingUnit = DirectCast(ctrl, ComboBox).SelectedIndex
-            Case Else : DirectCast(cp, CaptionParamsForEqu).rightModifier = DirectCast(ctrl, ComboBox).Text
-        End Select
-    End Sub
-
-    ''' <summary>
     ''' 图、表各有两套参数，标签下拉框选哪一个标签就显示哪一套。
     ''' </summary>
     Private Sub comboFigCaptionLbl_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
         comboFigCaptionLbl.SelectedIndexChanged, comboTabCaptionLbl.SelectedIndexChanged
         Dim idx As Integer = DirectCast(sender, ComboBox).SelectedIndex
         If Not isFormLoaded OrElse isSetupChanging OrElse idx < 0 Then Exit Sub
+        If sender Is comboFigCaptionLbl AndAlso idx = CapParsForFigCur Then Exit Sub
+        If sender Is comboTabCaptionLbl AndAlso idx = CapParsForTabCur Then Exit Sub
+        ' 先把所显示的一套存入工作副本，再显示另一套。
+        ApplyItems4Caps()
         isSetupChanging = True
         If sender Is comboFigCaptionLbl Then
-            If idx <> CapParsForFigCur Then
-                CapParsForFigCur = idx
-                SelItemForFigCapCombosAndChks()
-            End If
-        ElseIf idx <> CapParsForTabCur Then
+            CapParsForFigCur = idx
+            SelItemForFigCapCombosAndChks()
+        Else
             CapParsForTabCur = idx
             SelItemForTabCapCombosAndChks()
         End If
@@ -223,6 +135,8 @@ Partial Public Class SetUpForm
 
     Private Sub btnFigCapChgLblName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
         btnFigCapChgLblName.Click, btnTabCapChgLblName.Click, btnEquCapChgLblName.Click
+        ' 改名后 InputLblNameForm 按工作副本重新显示题注，先存入正在编辑的内容。
+        ApplyItems4Caps()
         inputLblNameForm = New InputLblNameForm()
         With inputLblNameForm
             If sender Is btnFigCapChgLblName Then
@@ -353,7 +267,7 @@ Partial Public Class SetUpForm
     End Sub
 #End Region
 
-#Region "第 2 页：样式同步与目录级别"
+#Region "第 2 页：样式同步"
     ''' <summary>
     ''' 勾选「同步」的标题级别一改，下面各级随之更新；页眉同步页脚时同理。
     ''' </summary>
@@ -384,49 +298,6 @@ Partial Public Class SetUpForm
         End If
         If idx >= 0 AndAlso idx <= 5 AndAlso chkSyncOthersGrp(idx).Checked Then HeadingStyleSyncOthers(idx)
     End Sub
-
-    Private Function TocCtrls() As Control()
-        Return {comboTocFontName, comboTocFontSize, chkTocFontBold, chkTocFontItalic, comboTocSpaceBeforeUnit, comboTocSpaceAfterUnit,
-                comboTocLineSpacingUnit, comboTocLeftIndentUnit, nudTocSpaceBeforeValue, nudTocSpaceAfterValue, nudTocLineSpacingValue,
-                nudTocLeftIndentValue}
-    End Function
-
-    ''' <summary>
-    ''' 目录九级样式共用 grpTOC 一组控件：换级别时先把所显示的一级存入版式，再显示新选的一级。
-    ''' </summary>
-    Private Sub comboTocLvl_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboTocLvl.SelectedIndexChanged
-        Dim idx As Integer = comboTocLvl.SelectedIndex
-        If Not isFormLoaded OrElse isSetupChanging OrElse idx < 0 Then
-            tocLvlShown = idx
-            Exit Sub
-        End If
-        Dim tocStyles As ThesisTocStyle() = GetCurTS().tocStyles
-        If tocStyles Is Nothing Then Exit Sub
-        If tocLvlShown >= 0 Then
-            Dim tps As ThesisTocStyle = tocStyles(tocLvlShown)
-            tps.fontName = comboTocFontName.Text
-            tps.fontSize = comboTocFontSize.Text
-            tps.fontBold = chkTocFontBold.Checked
-            tps.fontItalic = chkTocFontItalic.Checked
-            tps.spaceBeforeUnit = comboTocSpaceBeforeUnit.SelectedIndex
-            tps.spaceAfterUnit = comboTocSpaceAfterUnit.SelectedIndex
-            tps.lineSpacingUnit = comboTocLineSpacingUnit.SelectedIndex
-            tps.leftIndentUnit = comboTocLeftIndentUnit.SelectedIndex
-            tps.spaceBeforeValue = nudTocSpaceBeforeValue.Value
-            tps.spaceAfterValue = nudTocSpaceAfterValue.Value
-            tps.lineSpacingValue = nudTocLineSpacingValue.Value
-            tps.leftIndentValue = nudTocLeftIndentValue.Value
-        End If
-        tocLvlShown = idx
-        With tocStyles(idx)
-            Dim vals As Object() = {.fontName, .fontSize, .fontBold, .fontItalic, .spaceBeforeUnit, .spaceAfterUnit, .lineSpacingUnit,
-                                    .leftIndentUnit, .spaceBeforeValue, .spaceAfterValue, .lineSpacingValue, .leftIndentValue}
-            Dim ctrls As Control() = TocCtrls()
-            For i As Integer = 0 To ctrls.Length - 1
-                SetCtrlValue(ctrls(i), vals(i))
-            Next
-        End With
-    End Sub
 #End Region
 
 #Region "第 2 页：读取样式"
@@ -447,7 +318,8 @@ Partial Public Class SetUpForm
 
     Private Function GetStyleTarget(ByVal grp As GroupBox) As Object
         If grp Is grpPageMargin Then Return GetCurTS().thesisMargins
-        If grp Is grpTOC Then Return GetCurTS().tocStyles(Math.Max(0, comboTocLvl.SelectedIndex))
+        ' 目录各级共用一组控件，显示与写回都以第一级为准。
+        If grp Is grpTOC Then Return GetCurTS().tocStyles(0)
         If grp Is grpFigCap Then Return CapParsForFig(CapParsForFigCur)
         If grp Is grpTabCap Then Return CapParsForTab(CapParsForTabCur)
         If grp Is grpEquCap Then Return CapParsForEqu
@@ -505,17 +377,12 @@ Partial Public Class SetUpForm
         Dim wasChanging As Boolean = isSetupChanging
         isSetupChanging = True
         If grp Is Nothing OrElse Not (grp Is grpFigCap OrElse grp Is grpTabCap OrElse grp Is grpEquCap) Then
-            ShowTabPage2()
+            SelItemsForTabPage2Ctrls(Nothing)
         End If
         SelItemForFigCapCombosAndChks()
         SelItemForTabCapCombosAndChks()
         SelItemForEqCapComboAndChks()
         isSetupChanging = wasChanging
-    End Sub
-
-    Private Sub ShowTabPage2()
-        SelItemsForTabPage2Ctrls(Nothing)
-        tocLvlShown = comboTocLvl.SelectedIndex
     End Sub
 
     Private Function GetCmsGroup() As GroupBox
@@ -544,6 +411,11 @@ Partial Public Class SetUpForm
         UpdateThesisTemplateSetup()
         BackupStyle(grp)
         LoadStyleInfo4mPara(grp, mf.wdObj.ActiveDocument)
+        If grp Is grpTOC Then
+            With GetCurTS()
+                CopyFields(.tocStyles(0), .tocStyles(.tocLvl))
+            End With
+        End If
         ShowStyleOf(grp)
     End Sub
 

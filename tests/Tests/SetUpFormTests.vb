@@ -20,7 +20,9 @@ Public Class SetUpFormTests
     Private Shared Sub WithSetupForm(test As Action(Of MainForm, Func(Of Form)))
         Dim app As Microsoft.Office.Interop.Word.Application = New WordStandIn.WdApplication()
         app.Documents.Add()
-        Dim dataDir = Path.Combine(Path.GetTempPath(), "TadSetUpFormTest" & Guid.NewGuid().ToString("N"))
+        ' The store looks for an older version's file in the folders beside its own, so it gets a folder of its own.
+        Dim root = Path.Combine(Path.GetTempPath(), "TadSetUpFormTest" & Guid.NewGuid().ToString("N"))
+        Dim dataDir = Path.Combine(root, "data")
         Directory.CreateDirectory(dataDir)
         Dim mf As New MainForm(AppDomain.CurrentDomain.BaseDirectory, dataDir, False, app, Nothing)
         Try
@@ -34,7 +36,7 @@ Public Class SetUpFormTests
             test(mf, open)
         Finally
             mf.Dispose()
-            Directory.Delete(dataDir, True)
+            Directory.Delete(root, True)
         End Try
     End Sub
 
