@@ -10,6 +10,10 @@ Partial Public Class SetUpForm
     ''' 各组第一次从文档读取格式前的副本，供「还原样式格式」使用；每次打开窗体时清空。
     ''' </summary>
     Private styleBackups As New Dictionary(Of Control, Object)
+    ''' <summary>
+    ''' 右键菜单打开时所在的控件；菜单项单击时菜单已关闭，此时不再读 SourceControl。
+    ''' </summary>
+    Private cmsSource As Control
 
 #Region "窗体按钮"
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
@@ -347,7 +351,11 @@ Partial Public Class SetUpForm
             UpdateThesisTemplateSetup()
             BackupStyle(grp)
             Dim tps As ThesisParaStyle = DirectCast(GetStyleTarget(grp), ThesisParaStyle)
-            Dim stl As Word.Style = doc.Styles(styleName)
+            Dim stl As Word.Style = Nothing
+            For Each s As Word.Style In doc.Styles
+                If s.NameLocal = styleName Then stl = s : Exit For
+            Next
+            If stl Is Nothing Then Exit Sub
             tps.styleName = styleName
             With stl.Font
                 tps.fontName = IIf(MainForm.enVersion, .Name, .NameFarEast)
@@ -385,8 +393,25 @@ Partial Public Class SetUpForm
         isSetupChanging = wasChanging
     End Sub
 
+    ''' <summary>
+    ''' 菜单所属的控件；Mono 下 SourceControl 可能为空，此时取鼠标下方带有该菜单的控件。
+    ''' </summary>
+    Private Function GetCmsSource(ByVal cms As ContextMenuStrip) As Control
+        If cms.SourceControl IsNot Nothing Then Return cms.SourceControl
+        Dim c As Control = Me
+        Do
+            Dim child As Control = c.GetChildAtPoint(c.PointToClient(Control.MousePosition), GetChildAtPointSkip.Invisible)
+            If child Is Nothing Then Exit Do
+            c = child
+        Loop
+        Do While c IsNot Nothing AndAlso c.ContextMenuStrip IsNot cms
+            c = c.Parent
+        Loop
+        Return c
+    End Function
+
     Private Function GetCmsGroup() As GroupBox
-        Return TryCast(cmsLoadStyles.SourceControl, GroupBox)
+        Return TryCast(cmsSource, GroupBox)
     End Function
 
     ''' <summary>
@@ -429,10 +454,17 @@ Partial Public Class SetUpForm
         ShowStyleOf(grp)
     End Sub
 
+    ''' <summary>
+    ''' 在 Opening 之后按实际所属的组重设各项（Mono 下 Opening 时 SourceControl 为空）。
+    ''' </summary>
     Private Sub cmsLoadStyles_Opened(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmsLoadStyles.Opened
+        cmsSource = GetCmsSource(cmsLoadStyles)
         Dim grp As GroupBox = GetCmsGroup()
-        tsmiLoadStyleInfo.Enabled = grp IsNot Nothing
-        tsmiUnloadStyleInfo.Enabled = grp IsNot Nothing AndAlso styleBackups.ContainsKey(grp)
+        Dim ok As Boolean = grp IsNot Nothing AndAlso
+            Not {grpPageNum, grpPageLayout, grpTemplateComponents, grpChapSec, grpAppendixHead}.Contains(grp)
+        tsmiLoadStyleInfo.Enabled = ok
+        tsmiLoadStyleInfo4mPara.Enabled = ok
+        tsmiUnloadStyleInfo.Enabled = ok AndAlso styleBackups.ContainsKey(grp)
     End Sub
 
     Private Sub tsmiLoadStyleName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiLoadStyleName.Click
@@ -462,6 +494,7 @@ Partial Public Class SetUpForm
     ''' </summary>
     Private Sub cmsModiOnlySelf_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsModiOnlySelf.Opening
         Dim lvl As Integer, isLeft As Boolean
+        cmsSource = GetCmsSource(cmsModiOnlySelf)
         If Not GetModiSource(lvl, isLeft) Then
             e.Cancel = True
             Exit Sub
@@ -483,7 +516,7 @@ Partial Public Class SetUpForm
     End Sub
 
     Private Function GetModiSource(ByRef lvl As Integer, ByRef isLeft As Boolean) As Boolean
-        Dim src As Control = cmsModiOnlySelf.SourceControl
+        Dim src As Control = cmsSource
         lvl = Array.IndexOf(txtLeftModiGrp, src)
         isLeft = lvl >= 0
         If Not isLeft Then lvl = Array.IndexOf(txtRightModiGrp, src)
