@@ -183,7 +183,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiIntroPWS_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiIntroPWS_Click(sender As Object, e As EventArgs) Handles tsmiIntroPWS.Click
 
         Try
             Process.Start(urlHome & "/prod_nic/ch/resources/intro_pws.asp")
@@ -196,7 +196,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub tsmiIntroTMK_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiIntroTMK_Click(sender As Object, e As EventArgs) Handles tsmiIntroTMK.Click
 
         Try
             Process.Start(urlHome & "/prod_nic/ch/resources/intro_tmk.asp")

@@ -1,0 +1,292 @@
+Imports System.IO
+Imports System.Reflection
+Imports ThesesAssistDrawer
+Imports ThesesAssistDrawer.My.Resources
+Imports WordStandIn
+Imports Xunit
+Imports Word = Microsoft.Office.Interop.Word
+
+' One job group (shared/JOBS.md) a test, each through a click in the drawer's menus or buttons.
+Public Class DrawerJobsTests
+
+    Private Shared ReadOnly dataDir As String = Path.Combine(Path.GetTempPath(), "tad_drawer_" & Guid.NewGuid.ToString("N"), "ThesesAssistDrawer", "1.0")
+
+    ' The document (one paragraph a line, the stand-in's text format) opened in the Word stand-in, and the
+    ' drawer engine made as the add-in makes it, past the licence gate.
+    Private Shared Function Open(ParamArray lines() As String) As (mf As MainForm, doc As Word.Document)
+        Dim app As New WdApplication
+        Dim file = Path.Combine(Path.GetTempPath(), "tad_" & Guid.NewGuid.ToString("N") & ".txt")
+        IO.File.WriteAllLines(file, lines)
+        Dim doc = app.Documents.Open(file)
+        Dim mf As New MainForm(AppDomain.CurrentDomain.BaseDirectory, dataDir, False, app, Nothing)
+        mf.PrepareAddin()
+        ' Its menus are the drawer's: it answers them as the drawer does, with no ribbon to refresh.
+        SetMember(mf, "created4mRibbon", False)
+        SetMember(mf, "created4mWordRibbon", False)
+        Return (mf, doc)
+    End Function
+
+    Private Shared Function Member(mf As MainForm, name As String) As Object
+        Const flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim p = GetType(MainForm).GetProperty(name, flags)
+        If p IsNot Nothing Then Return p.GetValue(mf)
+        Return GetType(MainForm).GetField(name, flags).GetValue(mf)
+    End Function
+
+    Private Shared Sub SetMember(mf As MainForm, name As String, value As Object)
+        GetType(MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(mf, value)
+    End Sub
+
+    ' Clicks a menu item or a drawer button; message boxes the job shows are answered OK.
+    Private Shared Function Click(mf As MainForm, ParamArray names() As String) As Integer
+        Using d As New Dismisser
+            For Each n In names
+                Dim c = Member(mf, n)
+                If TypeOf c Is ToolStripItem Then
+                    DirectCast(c, ToolStripItem).PerformClick()
+                Else
+                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+                End If
+            Next
+            Return d.Count
+        End Using
+    End Function
+
+    Private Shared Sub SelectText(doc As Word.Document, s As Integer, e As Integer)
+        doc.Range(s, e).Select()
+    End Sub
+
+    Private Shared Function Paras(doc As Word.Document) As List(Of String)
+        Return (From p As Word.Paragraph In doc.Content.Paragraphs Select p.Range.Text.TrimEnd(ChrW(13))).ToList
+    End Function
+
+    Private Shared Function StyleOf(doc As Word.Document, name As String) As Word.Style
+        Return doc.Styles.Cast(Of Word.Style).First(Function(s) s.NameLocal = name)
+    End Function
+
+    Private NotInheritable Class Dismisser
+        Implements IDisposable
+        Private ReadOnly t As New Timer With {.Interval = 100}
+        Public Count As Integer
+
+        Public Sub New()
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                       If f.Modal Then
+                                           f.DialogResult = DialogResult.OK
+                                           Count += 1
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            t.Dispose()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub J3_ContentsLockRangeThenInsertToc()
+        Dim w = Open("[标题 1]绪论", "研究背景。", "[标题 1]结论", "")
+        SelectText(w.doc, 0, w.doc.Content.Paragraphs(3).Range.End)
+        Click(w.mf, "tsmiLockRange")
+        Dim bm = CStr(Member(w.mf, "curBmLockRange"))
+        Assert.StartsWith("_TadCon", bm)
+        Assert.True(w.doc.Bookmarks.Exists(bm))
+        Dim last = w.doc.Content.Paragraphs(4).Range
+        SelectText(w.doc, last.Start, last.Start)
+        Click(w.mf, "tsmiInsertTOC")
+        Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.TrimStart.StartsWith("TOC"))
+    End Sub
+
+    <Fact>
+    Public Sub J4_NavigationSelectToggle()
+        Dim w = Open("[标题 1]绪论")
+        Click(w.mf, "tsmiNavSelect")
+        Assert.True(CBool(Member(w.mf, "NavSelectOn")))
+        Assert.Equal(TadStrings.tsmiTextNavSelectOn, DirectCast(Member(w.mf, "tsmiNavSelect"), ToolStripMenuItem).Text)
+    End Sub
+
+    <Fact>
+    Public Sub J5_HeadingLevelSelectsItsParagraphs()
+        Dim w = Open("摘要", "[标题 1]第1章 绪论", "正文。", "[标题 2]1.1 背景", "[标题 1]第2章 结论")
+        SelectText(w.doc, 0, 0)
+        Click(w.mf, "tsmiHeadingNumLvl1")
+        Assert.Equal("第1章 绪论" & vbCr, w.doc.Application.Selection.Text)
+        Click(w.mf, "tsmiHeadingLvlN")
+        Assert.True(CBool(Member(w.mf, "bHeadingLvlNBatSelNum")))
+    End Sub
+
+    <Fact>
+    Public Sub J6_ChapterNumberingChinese()
+        Dim w = Open("@list 标题 1=第%1章;标题 2=%1.%2", "[标题 1]绪论", "[标题 2]背景")
+        SelectText(w.doc, 0, 0)
+        Click(w.mf, "tsmiChapNumStyleChinese")
+        Dim lvl = StyleOf(w.doc, "标题 1").ListTemplate.ListLevels(1)
+        Assert.Equal(Word.WdListNumberStyle.wdListNumberStyleSimpChinNum3, lvl.NumberStyle)
+    End Sub
+
+    <Fact>
+    Public Sub J7_FootnoteFromTheMainFunctions()
+        Dim w = Open("正文一句。", "")
+        SetMember(w.mf, "NumberStyle", "1, 2, 3, ...")
+        SelectText(w.doc, 4, 4)
+        Click(w.mf, "tsmiInsertFootNote")
+        Assert.Equal(1, w.doc.Footnotes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J8_ParagraphsTopLineAndEmptyParas()
+        Dim w = Open("第一段。", "", "", "第二段。")
+        SelectText(w.doc, 1, 1)
+        Click(w.mf, "tsmiTopLine")
+        Assert.NotEqual(Word.WdLineStyle.wdLineStyleNone, w.doc.Content.Paragraphs(1).Format.Borders(Word.WdBorderType.wdBorderTop).LineStyle)
+        w.doc.Content.Select()
+        Click(w.mf, "tsmiDelEmptyParas")
+        Assert.Equal({"第一段。", "第二段。"}, Paras(w.doc).Where(Function(p) p <> "").ToArray)
+        Assert.Equal(2, w.doc.Content.Paragraphs.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J9_FigureSizeImportedThenApplied()
+        Dim w = Open("{pic 400x300}", "{pic 100x50}")
+        SelectText(w.doc, 0, 1)
+        Click(w.mf, "tsmiImportFigSize")
+        Dim second = w.doc.Content.Paragraphs(2).Range
+        SelectText(w.doc, second.Start, second.Start + 1)
+        Dim locked = CBool(Member(w.mf, "LockAspectOn"))
+        Click(w.mf, "tsmiLockAspect", "tsmiAdjustWidth")
+        Assert.NotEqual(locked, CBool(Member(w.mf, "LockAspectOn")))
+        Assert.InRange(w.doc.Content.InlineShapes(2).Width, 399.5F, 400.5F)
+    End Sub
+
+    <Fact>
+    Public Sub J10_ThreeLineTable()
+        Dim w = Open("表前。", "")
+        Dim last = w.doc.Content.Paragraphs(2).Range
+        SelectText(w.doc, last.Start, last.Start)
+        Click(w.mf, "tsmiThreeLineTab")
+        Assert.Equal(1, w.doc.Tables.Count)
+        Assert.NotEqual(Word.WdLineStyle.wdLineStyleNone, w.doc.Tables(1).Borders(Word.WdBorderType.wdBorderTop).LineStyle)
+    End Sub
+
+    <Fact>
+    Public Sub J11_EndnotesBecomeTheReferenceList()
+        Dim w = Open("甲文{en 张三. 论文甲[J]. 学报, 2020.}，乙文{en 李四. 专著乙[M]. 北京, 2019.}。")
+        SelectText(w.doc, 0, 0)
+        Click(w.mf, "tsmiConvertEN2LP")
+        Assert.Equal(0, w.doc.Endnotes.Count)
+        Dim ps = Paras(w.doc)
+        Assert.Equal("甲文[1]，乙文[2]。", ps(0))
+        Assert.Contains("[1] 张三. 论文甲[J]. 学报, 2020.", ps)
+        Assert.Contains("[2] 李四. 专著乙[M]. 北京, 2019.", ps)
+        Assert.True(w.doc.Bookmarks.Exists("_RefsStartLoc"))
+        Assert.True(w.doc.Bookmarks.Exists("_RefsEndLoc"))
+    End Sub
+
+    <Fact>
+    Public Sub J13_RightClickSwitchesTheReferenceFormat()
+        Dim w = Open("参考文献：", "", "")
+        Dim fmt = DirectCast(Member(w.mf, "tsmiRefFormat"), ToolStripMenuItem)
+        Dim rightDown = Sub() GetType(ToolStripItem).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).
+                                  Invoke(fmt, {New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)})
+        For p = 2 To 3
+            rightDown()
+            SelectText(w.doc, w.doc.Content.Paragraphs(p).Range.Start, w.doc.Content.Paragraphs(p).Range.Start)
+            Click(w.mf, "tsmiRefFormat")
+            Click(w.mf, "tsmiMonograph")
+        Next
+        Dim ps = Paras(w.doc)
+        Assert.NotEqual("", ps(1))
+        Assert.NotEqual(ps(1), ps(2))
+        Assert.Equal(If(CBool(Member(w.mf, "RefFormatSimplified")), TadStrings.tttMonograph, TadStrings.tttMonographDetail),
+                     DirectCast(Member(w.mf, "tsmiMonograph"), ToolStripMenuItem).ToolTipText)
+    End Sub
+
+    <Fact>
+    Public Sub J14_FieldCodesShownAndHidden()
+        Dim w = Open("图{SEQ 图 \* ARABIC|1}")
+        Click(w.mf, "tsmiFieldsShowCode")
+        Assert.True(w.doc.ActiveWindow.View.ShowFieldCodes)
+        Click(w.mf, "tsmiFieldsShowCode")
+        Assert.False(w.doc.ActiveWindow.View.ShowFieldCodes)
+    End Sub
+
+    <Fact>
+    Public Sub J15_FooterTotalPages()
+        Dim w = Open("第 页", "---page---", "{bm _LastPage/}第二页。")
+        SelectText(w.doc, 2, 2)
+        Click(w.mf, "tsmiFooterPageTotal")
+        Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.Contains("PAGEREF _LastPage"))
+    End Sub
+
+    <Fact>
+    Public Sub J17_BookmarkInsertedFromTheList()
+        Dim w = Open("见", "")
+        Member(w.mf, "bmList").Add(New String() {"书签甲", "文字甲"})
+        SelectText(w.doc, 1, 1)
+        Click(w.mf, "tsmiBmInsert")
+        Assert.True(w.doc.Bookmarks.Exists("书签甲"))
+        Assert.Equal("文字甲", w.doc.Bookmarks("书签甲").Range.Text)
+    End Sub
+
+    <Fact>
+    Public Sub J18_CaptionFormatUpdated()
+        Dim w = Open("正文。")
+        Dim styleName As String = Member(w.mf, "CapParsForFig")(0).styleName
+        Assert.Equal(1, Click(w.mf, "tsmiUpdateCaptionFormat"))
+        Assert.Contains(w.doc.Styles.Cast(Of Word.Style), Function(s) s.NameLocal = styleName)
+    End Sub
+
+    <Fact>
+    Public Sub J19_StyleAddedToTheGallery()
+        Dim w = Open("[正文]普通段落。")
+        SelectText(w.doc, 1, 1)
+        StyleOf(w.doc, "正文").QuickStyle = False
+        Click(w.mf, "tsmiAddStyle")
+        Assert.True(StyleOf(w.doc, "正文").QuickStyle)
+    End Sub
+
+    <Fact>
+    Public Sub J20_QuickCaptionUnderAFigure()
+        Dim w = Open("{pic 200x100}", "")
+        SelectText(w.doc, 0, 1)
+        Click(w.mf, "tsmiQuickCap")
+        Assert.Contains(w.doc.Fields.Cast(Of Word.Field), Function(f) f.Code.Text.Contains("SEQ"))
+    End Sub
+
+    <Fact>
+    Public Sub J21_RecordThenReturnToTheLocation()
+        Dim w = Open("第一段。", "第二段。", "第三段。")
+        SelectText(w.doc, 2, 2)
+        Click(w.mf, "btnRecordLoc")
+        SelectText(w.doc, w.doc.Content.End - 1, w.doc.Content.End - 1)
+        Click(w.mf, "tsmiRecordLoc")
+        Assert.Equal(2, w.doc.Application.Selection.Start)
+    End Sub
+
+    <Fact>
+    Public Sub J23_CheckBoxInserted()
+        Dim w = Open("同意")
+        SelectText(w.doc, 2, 2)
+        Click(w.mf, "tsmiInsertCheckBox")
+        Assert.True(w.doc.Content.Text.IndexOfAny({"☐"c, "☑"c}) = 2)
+    End Sub
+
+    <Fact>
+    Public Sub J26_DrawerMaterialAndRecentCommand()
+        Dim w = Open("a  b", "")
+        Click(w.mf, "tsmiPaint2")
+        Assert.Equal(1, CInt(Member(w.mf, "DrawerMat")))
+        Assert.True(DirectCast(Member(w.mf, "tsmiPaint2"), ToolStripMenuItem).Checked)
+        SelectText(w.doc, 0, 4)
+        Click(w.mf, "tsmiDelSpaces")
+        Assert.Equal("ab", w.doc.Content.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
+        w.doc.Range(2, 2).InsertAfter(" c")
+        SelectText(w.doc, 0, 4)
+        Click(w.mf, "tsmiRecentlyUsed")
+        Assert.Equal("abc", w.doc.Content.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
+    End Sub
+
+End Class
