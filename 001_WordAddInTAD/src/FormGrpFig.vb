@@ -4,6 +4,7 @@ Imports Word = Microsoft.Office.Interop.Word
 Namespace WordAddIn_TAD
 Partial Public Class FormGrpFig
 
+    Private mf As ThesesAssistDrawer.MainForm
     Private wdObj As Word.Application
 
     Public Sub New()
@@ -11,6 +12,15 @@ Partial Public Class FormGrpFig
         ' This button is wired here, not by a Handles clause; adding one too would run the handler
         ' twice.
         AddHandler btnImportPicSize.Click, AddressOf btnImportPicSize_Click
+    End Sub
+
+    ''' <summary>
+    ''' For the COM add-in, which has no Globals.ThisAddIn.
+    ''' </summary>
+    Public Sub New(ByVal mf As ThesesAssistDrawer.MainForm, ByVal app As Word.Application)
+        Me.New()
+        Me.mf = mf
+        wdObj = app
     End Sub
 
 
@@ -34,6 +44,7 @@ Partial Public Class FormGrpFig
 #Region " Helper Functions - General "
 
     Private Sub InitVars()
+        If mf IsNot Nothing Then Return
         mf = Globals.ThisAddIn.mf
         wdObj = Globals.ThisAddIn.Application
     End Sub
@@ -76,6 +87,15 @@ Partial Public Class FormGrpFig
         Icon = My.Resources.Resources.AppIcon
         me.BackColor = mf.BackColor
         CenterToScreen()
+    End Sub
+
+    ''' <summary>
+    ''' Takes the size of the selected figure into the settings, then shows it.
+    ''' </summary>
+    Private Sub btnImportPicSize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        mf.AddinImportFigSize()
+        nudHeight.Value = mf.PicSize.height
+        nudWidth.Value = mf.PicSize.width
     End Sub
 
     Private Sub btnDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click

@@ -1,13 +1,27 @@
 Namespace WordAddIn_TAD
 Public Class FormGrpPara
 
+    Private mf As ThesesAssistDrawer.MainForm
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' For the COM add-in, which has no Globals.ThisAddIn.
+    ''' </summary>
+    Public Sub New(ByVal mf As ThesesAssistDrawer.MainForm)
+        Me.New()
+        Me.mf = mf
+    End Sub
+
     Private Sub SetTooltip4Ctrls()
         ' 临时
         ToolTip1.SetToolTip(txtParaSign4Replace, My.Resources.TadStrings.tttParaSign4Replace)
     End Sub
 
     Private Sub InitVars()
-        mf = Globals.ThisAddIn.mf ' Meta对象
+        If mf Is Nothing Then mf = Globals.ThisAddIn.mf ' Meta对象
 
     End Sub
 

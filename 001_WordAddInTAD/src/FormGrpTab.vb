@@ -2,6 +2,7 @@ Namespace WordAddIn_TAD
 Partial Public Class FormGrpTab
 
     Private flag As Boolean
+    Private mf As ThesesAssistDrawer.MainForm
 
     Private Sub SetCtrls2Default()
         nudRowCnt.Value = 3
@@ -12,7 +13,7 @@ Partial Public Class FormGrpTab
     End Sub
 
     Private Sub InitVars()
-        mf = Globals.ThisAddIn.mf
+        If mf Is Nothing Then mf = Globals.ThisAddIn.mf
     End Sub
 
 
@@ -39,6 +40,14 @@ Partial Public Class FormGrpTab
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         Me.flag = flag
+    End Sub
+
+    ''' <summary>
+    ''' For the COM add-in, which has no Globals.ThisAddIn.
+    ''' </summary>
+    Public Sub New(ByVal mf As ThesesAssistDrawer.MainForm, ByVal flag As Boolean)
+        Me.New(flag)
+        Me.mf = mf
     End Sub
 
     Private Sub FormGrpTab_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -76,5 +76,100 @@ Namespace My.Resources
                 Return ResourceManager.GetString("txtSwitchRow", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property msgAddinAlreadyStarted() As String
+            Get
+                Return ResourceManager.GetString("msgAddinAlreadyStarted", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property msgExcept() As String
+            Get
+                Return ResourceManager.GetString("msgExcept", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property msgHelpDocNotFound() As String
+            Get
+                Return ResourceManager.GetString("msgHelpDocNotFound", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property msgTadAlreadyUnhooked() As String
+            Get
+                Return ResourceManager.GetString("msgTadAlreadyUnhooked", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property msgTadFailed2Start() As String
+            Get
+                Return ResourceManager.GetString("msgTadFailed2Start", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property msgTadFailed2StartCause() As String
+            Get
+                Return ResourceManager.GetString("msgTadFailed2StartCause", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property rbTextConsecMerge() As String
+            Get
+                Return ResourceManager.GetString("rbTextConsecMerge", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property rbTextConsecUnmerge() As String
+            Get
+                Return ResourceManager.GetString("rbTextConsecUnmerge", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sbTextHeadingNum() As String
+            Get
+                Return ResourceManager.GetString("sbTextHeadingNum", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sbTextHeadingPara() As String
+            Get
+                Return ResourceManager.GetString("sbTextHeadingPara", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttRecInsRef() As String
+            Get
+                Return ResourceManager.GetString("sttRecInsRef", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttRecInsRng() As String
+            Get
+                Return ResourceManager.GetString("sttRecInsRng", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttSwitchCell() As String
+            Get
+                Return ResourceManager.GetString("sttSwitchCell", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttSwitchColumn() As String
+            Get
+                Return ResourceManager.GetString("sttSwitchColumn", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttSwitchRow() As String
+            Get
+                Return ResourceManager.GetString("sttSwitchRow", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttTurnOffHeadingNumbers() As String
+            Get
+                Return ResourceManager.GetString("sttTurnOffHeadingNumbers", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property sttTurnOnHeadingNumbers() As String
+            Get
+                Return ResourceManager.GetString("sttTurnOnHeadingNumbers", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtTurnOff() As String
+            Get
+                Return ResourceManager.GetString("txtTurnOff", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtTurnOn() As String
+            Get
+                Return ResourceManager.GetString("txtTurnOn", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -786,5 +786,45 @@ Namespace My.Resources
                 Return CType(ResourceManager.GetObject("z_templates", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
+        Friend ReadOnly Property NavSelect() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("NavSelect", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Fig_LockAspect() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Fig_LockAspect", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Fig_ShowFig() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Fig_ShowFig", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Fields_ShowResult() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Fields_ShowResult", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Para_TopLineDel() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Para_TopLineDel", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Para_BottomLineDel() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Para_BottomLineDel", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Refs_ConsecUnMerge() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Refs_ConsecUnMerge", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property EditRefsNoNewCancel_16() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("EditRefsNoNewCancel_16", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
     End Module
 End Namespace

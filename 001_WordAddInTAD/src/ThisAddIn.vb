@@ -1,0 +1,41 @@
+Imports System.IO
+Imports Word = Microsoft.Office.Interop.Word
+
+Namespace WordAddIn_TAD
+
+    Partial Public Class ThisAddIn
+
+        Public Application As Word.Application
+        Public mf As ThesesAssistDrawer.MainForm
+
+        ''' <summary>
+        ''' Creates the drawer engine the way Connect.InitAddin does. No ribbon is passed: the
+        ''' engine's InvalidateControl calls name the COM ribbon's ids, which this ribbon has not.
+        ''' </summary>
+        Private Sub ThisAddIn_Startup(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Startup
+            Try
+                Dim dataDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "QuateVia\ThesesAssistDrawer", "6.9.1.0")
+                mf = New ThesesAssistDrawer.MainForm(GetTADdir(), dataDir, False, Application, Nothing)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
+        End Sub
+
+        Private Sub ThisAddIn_Shutdown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shutdown
+            If mf Is Nothing Then Return
+            mf.DisposeAddin()
+            mf.Dispose()
+        End Sub
+
+        ''' <summary>
+        ''' The install folder: the add-in lies in its WordRibbon sub-folder. The VSTO add-in has no
+        ''' AddinUrl registry value, so its own file is the way there (CodeBase, not a shadow copy).
+        ''' </summary>
+        Friend Function GetTADdir() As String
+            Dim dll As String = New Uri(GetType(ThisAddIn).Assembly.CodeBase).LocalPath
+            Return Path.GetDirectoryName(Path.GetDirectoryName(dll))
+        End Function
+
+    End Class
+
+End Namespace
