@@ -11,6 +11,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ReadOnly Property ActiveWindow As Window
         Function CentimetersToPoints(Centimeters As Single) As Single
         ReadOnly Property Documents As Documents
+        ReadOnly Property ListGalleries As ListGalleries
         ReadOnly Property FontNames As FontNames
         Function InchesToPoints(Inches As Single) As Single
         ReadOnly Property Language As Microsoft.Office.Core.MsoLanguageID
@@ -48,6 +49,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ReadOnly Property Fields As Fields
         ReadOnly Property Footnotes As Footnotes
         ReadOnly Property FullName As String
+        ReadOnly Property ListTemplates As ListTemplates
         ReadOnly Property Name As String
         Property PageSetup As PageSetup
         ReadOnly Property Path As String
