@@ -45,7 +45,10 @@ Friend Module AddinHost
         Return CType(WdApplication.Current.Documents.Open(CObj(path)), WdDocument)
     End Function
 
+    Public ReadOnly Thesis As String() = {"[标题 1]绪论", "本文研究论文排版。", "[标题 2]研究背景", "排版  工作 繁琐。"}
+
     Function LoadCom(ui As TestRibbonUI) As Connect
+        If WdApplication.Current.DocumentList.Count = 0 Then OpenDoc(Thesis)
         Dim c As New Connect
         c.OnConnection(WdApplication.Current, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, Custom)
         c.GetCustomUI("Microsoft.Word.Document")
@@ -72,6 +75,7 @@ Friend Module AddinHost
     End Sub
 
     Function LoadVsto(ByRef addin As ThisAddIn) As Dictionary(Of String, RibbonControl)
+        If WdApplication.Current.DocumentList.Count = 0 Then OpenDoc(Thesis)
         addin = New ThisAddIn(New Microsoft.Office.Tools.Word.ApplicationFactory, WdApplication.Current)
         addin.OnStartup()
         Dim r = addin.CreateRibbonObjects()(0)
@@ -104,7 +108,10 @@ Public Class AddinTests
         Dim c = LoadCom(ui)
         Assert.NotNull(EngineOf(c))
         Dim xml = XDocument.Parse(c.GetCustomUI("Microsoft.Word.Document"))
+        Assert.False(c.RibbonControl_GetEnabled(New TestControl("sbCreateTemplate__btn")))
+        Assert.True(c.RibbonControl_GetVisible(New TestControl("rbStartAddin")))
         Dim els = xml.Descendants().ToList()
+        EngineOf(c).PrepareAddin()
         For Each dm In xml.Descendants().Where(Function(x) x.Name.LocalName = "dynamicMenu").ToList()
             els.AddRange(XDocument.Parse(c.DynamicMenu_GetContent(New TestControl(dm.@id))).Descendants())
         Next
@@ -116,8 +123,6 @@ Public Class AddinTests
             Assert.False(String.IsNullOrEmpty(c.RibbonControl_GetLabel(New TestControl(el.@id))), el.@id)
         Next
         Assert.NotNull(c.RibbonControl_GetImage(New TestControl("sbTAD__btn")))
-        Assert.False(c.RibbonControl_GetEnabled(New TestControl("sbCreateTemplate__btn")))
-        Assert.True(c.RibbonControl_GetVisible(New TestControl("rbStartAddin")))
         c.OnDisconnection(Extensibility.ext_DisconnectMode.ext_dm_HostShutdown, Custom)
     End Sub
 
