@@ -45,7 +45,19 @@ Friend Module AddinHost
         Return CType(WdApplication.Current.Documents.Open(CObj(path)), WdDocument)
     End Function
 
-    Public ReadOnly Thesis As String() = {"[标题 1]绪论", "本文研究论文排版。", "[标题 2]研究背景", "排版  工作 繁琐。"}
+    Public ReadOnly Thesis As String() = {
+        "@list 标题 1=第%1章;标题 2=%1.%2",
+        "[标题 1]绪论",
+        "[标题 2]研究背景",
+        "论文抽屉用于排版学位论文，本段  是正文{en 张三. 论文排版[M]. 北京: 某出版社, 2020.}。",
+        "{pic 200x120}",
+        "[题注]图 {SEQ 图 \* ARABIC|1} 系统结构",
+        "[标题 2]研究内容",
+        "表 {SEQ 表 \* ARABIC|1} 列出了{bm 对比}三种方法的对比{/bm 对比}。",
+        "| 方法 | 精度 |",
+        "| A | 0.91 |",
+        "[标题 1]结论",
+        "本文的结论见 {REF 对比 \h|三种方法的对比}。"}
 
     Function LoadCom(ui As TestRibbonUI) As Connect
         If WdApplication.Current.DocumentList.Count = 0 Then OpenDoc(Thesis)
@@ -72,6 +84,52 @@ Friend Module AddinHost
 
     Sub Click(c As Connect, id As String)
         c.RibbonButton_OnAction(New TestControl(id))
+    End Sub
+
+    ''' <summary>
+    ''' Runs a ribbon action as a user answers its dialogs: each modal window that opens gets the
+    ''' answer (OK, or Yes for a question); the windows' titles are returned.
+    ''' </summary>
+    Function RunJob(job As Action, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim answered As New HashSet(Of Form)
+        Dim answerOpen As Threading.TimerCallback = Sub(o As Object)
+                             Try
+                                 For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.IsHandleCreated).ToList()
+                                     If answered.Add(f) Then
+                                         seen.Add(f.Text & ": " & MessageOf(f))
+                                         f.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = answer))
+                                     End If
+                                 Next
+                             Catch ex As InvalidOperationException
+                             End Try
+                         End Sub
+        Using t As New Threading.Timer(answerOpen, Nothing, 300, 300)
+            job()
+        End Using
+        Return seen
+    End Function
+
+    ''' <summary>
+    ''' The text of a message box (a private field of Mono's message box window).
+    ''' </summary>
+    Private Function MessageOf(f As Form) As String
+        Dim fld = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(fld Is Nothing, "", CStr(fld.GetValue(f)))
+    End Function
+
+    ''' <summary>
+    ''' Selects the first occurrence of text, as a user does before a ribbon command.
+    ''' </summary>
+    Sub SelectText(doc As WdDocument, text As String)
+        Dim r = doc.Content
+        Assert.True(r.Find.Execute(FindText:=CObj(text)), text)
+        r.Select()
+    End Sub
+
+    Sub PlaceCursor(doc As WdDocument, text As String)
+        SelectText(doc, text)
+        WdApplication.Current.Selection.Collapse()
     End Sub
 
     Function LoadVsto(ByRef addin As ThisAddIn) As Dictionary(Of String, RibbonControl)
@@ -151,6 +209,163 @@ Public Class AddinTests
         Assert.True(ctl("sbCreateTemplate").Enabled)
         Assert.False(ctl("rbStartAddin").Visible)
         addin.OnShutdown()
+    End Sub
+
+    ' One job a group through the COM ribbon's callbacks, behind the licence gate (PrepareAddin).
+
+    <Fact>
+    Public Sub ShellDrawerSkinGallery()
+        Dim ui As New TestRibbonUI
+        Dim c = LoadCom(ui)
+        c.Gallery_OnAction(New TestControl("gryDrawerMat"), "matWood", 2)
+        Assert.Equal(2, EngineOf(c).DrawerMat)
+        Assert.Contains("sbTAD__btn", ui.Invalidated)
+    End Sub
+
+    <Fact>
+    Public Sub ContentsInsertTableOfContents()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        RunJob(Sub() Click(c, "sbInsertTOC__btn"))
+        Assert.Contains("{ TOC \o ""1-3""", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub ChapterCopyDownward()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectText(doc, "本段")
+        RunJob(Sub() Click(c, "rbCopyChapSecDownward"))
+        Assert.Equal(2, Split(doc.ToText(), "研究背景").Length - 1)
+    End Sub
+
+    <Fact>
+    Public Sub HeadingLevelSelectsParagraphs()
+        Dim doc = OpenDoc("[标题 1]第1章 绪论", "[标题 2]1.1 研究背景", "正文。", "[标题 2]1.2 研究内容", "正文。")
+        Dim c = StartedCom()
+        Dim dialogs = RunJob(Sub() Click(c, "rbHeadingNumLvl2"))
+        Assert.Empty(dialogs)
+        Assert.Contains("研究", WdApplication.Current.Selection.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ChapterNumberingChinese()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectText(doc, "绪论")
+        RunJob(Sub() Click(c, "rbChapNumStyleChinese"))
+        Assert.Contains("标题 1=第%1章!39", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub ParagraphDeleteSpaces()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectText(doc, "本段  是正文")
+        RunJob(Sub() Click(c, "rbDelSpaces"))
+        Assert.Contains("本段是正文", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub FigureAdjustWidth()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        doc.Content.InlineShapes(1).Select()
+        RunJob(Sub() Click(c, "rbAdjustWidth"))
+        Assert.NotEqual(200.0F, doc.Content.InlineShapes(1).Width)
+    End Sub
+
+    <Fact>
+    Public Sub TableThreeLineTable()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectText(doc, "本文的结论")
+        RunJob(Sub() Click(c, "sbThreeLineTab__btn"))
+        Assert.Equal(2, doc.Tables.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ReferencesSelectAll()
+        Dim doc = OpenDoc("[标题 1]绪论", "排版工作繁琐[1]。", "[标题 1]参考文献{bm _RefsStartLoc/}",
+                          "张三. 论文排版[M]. 北京: 某出版社, 2020.", "李四. 排版研究[J]. 某学报, 2021.", "{bm _RefsEndLoc/}")
+        Dim c = StartedCom()
+        Dim dialogs = RunJob(Sub() Click(c, "rbSelectAllRefs"))
+        Assert.Empty(dialogs)
+        Assert.Equal("张三. 论文排版[M]. 北京: 某出版社, 2020." & vbCr & "李四. 排版研究[J]. 某学报, 2021." & vbCr, WdApplication.Current.Selection.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ReferenceTypeLabel()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "结论见")
+        RunJob(Sub() Click(c, "rbMonographTL"))
+        Assert.Contains("本文的M结论见", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub FieldsConvertToText()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        doc.Content.Select()
+        RunJob(Sub() Click(c, "rbFieldsUnlink"), DialogResult.Yes)
+        Assert.DoesNotContain("{SEQ", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub FieldInsertPageNumber()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "结论见")
+        RunJob(Sub() Click(c, "rbFooterPageNum"))
+        Assert.Contains("{ PAGE ", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub PageLandscapeSection()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "本文的结论")
+        RunJob(Sub() Click(c, "rbPageLandscape"))
+        Assert.Contains("---section---", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub CaptionForFigure()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "本文的结论见")
+        RunJob(Sub() Click(c, "rbFigCap"))
+        Assert.Contains("SEQ 图 \* ARABIC \s 1", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub CrossReferenceRecordAndInsert()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectText(doc, "研究内容")
+        RunJob(Sub() Click(c, "rbRecordRef"))
+        PlaceCursor(doc, "本文的结论")
+        RunJob(Sub() Click(c, "rbInsertRef"))
+        Assert.Contains("{ REF _TadHea", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub EditReferencesEndnoteStyle()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "结论见")
+        RunJob(Sub() Click(c, "rbEditRefsEndNote"))
+        Assert.Equal(2, doc.Endnotes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub MinorInsertCheckBox()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "结论见")
+        RunJob(Sub() Click(c, "rbInsertCheckBox"))
+        Assert.Contains("本文的☐结论见", doc.ToText())
     End Sub
 
 End Class
