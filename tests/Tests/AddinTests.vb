@@ -5,6 +5,9 @@ Imports WordAddIn_TAD
 Imports WordStandIn
 Imports Xunit
 
+' The tests share one Word stand-in (its running application) and the engine's global TAD.mf.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Friend Class TestRibbonUI
     Implements Office.IRibbonUI
     Public ReadOnly Invalidated As New List(Of String)
@@ -366,6 +369,58 @@ Public Class AddinTests
         PlaceCursor(doc, "结论见")
         RunJob(Sub() Click(c, "rbInsertCheckBox"))
         Assert.Contains("本文的☐结论见", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub TemplateCreate()
+        OpenDoc(Thesis)
+        Dim c = StartedCom()
+        Dim docs = WdApplication.Current.DocumentList
+        Dim n = docs.Count
+        RunJob(Sub() Click(c, "sbCreateTemplate__btn"))
+        Assert.Equal(n + 1, docs.Count)
+        Assert.Contains("{ TOC \o ""1-3""", docs.Last.ToText())
+        Assert.Contains("[标题 1]章标题", docs.Last.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub BookmarkInsertFromCopiedList()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        Clipboard.SetText("_Tad对比 三种方法" & vbNewLine)
+        PlaceCursor(doc, "本文的结论")
+        c.DynamicMenu_GetContent(New TestControl("mnuBmManagement"))
+        Assert.True(EngineOf(c).bBmList)
+        RunJob(Sub() Click(c, "rbBmInsert"))
+        Assert.Contains("{bm _Tad对比}三种方法{/bm _Tad对比}本文的结论见", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub LayoutUpdate()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        Dim dialogs = RunJob(Sub() Click(c, "rbUpdateLayouts"))
+        Assert.Equal(WdApplication.Current.CentimetersToPoints(2.5F), doc.PageSetup.TopMargin, 2)
+        Assert.Contains("更新格式完成", String.Join("", dialogs))
+    End Sub
+
+    <Fact>
+    Public Sub StyleAddToQuickStyles()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "系统结构")
+        Dim dialogs = RunJob(Sub() Click(c, "rbAddStyle"))
+        Assert.Contains("题注", String.Join("", dialogs))
+    End Sub
+
+    <Fact>
+    Public Sub NoteJumpToEndnote()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "。")
+        WdApplication.Current.Selection.MoveLeft()
+        RunJob(Sub() Click(c, "sbNoteJump__btn"))
+        Assert.StartsWith("张", WdApplication.Current.Selection.Text)
     End Sub
 
 End Class
