@@ -423,4 +423,51 @@ Public Class AddinTests
         Assert.StartsWith("张", WdApplication.Current.Selection.Text)
     End Sub
 
+    ' The VSTO ribbon where its path differs from the COM one: toggles kept in the controls, the
+    ' table-switch tags, a dynamic menu's ItemsLoading.
+
+    Private Function StartedVsto(ByRef addin As ThisAddIn) As Dictionary(Of String, RibbonControl)
+        Dim ctl = LoadVsto(addin)
+        addin.mf.PrepareAddin()
+        Return ctl
+    End Function
+
+    <Fact>
+    Public Sub VstoHeadingNumbersToggle()
+        OpenDoc("[标题 1]第1章 绪论", "[标题 2]1.1 研究背景", "正文。", "[标题 2]1.2 研究内容", "正文。")
+        Dim addin As ThisAddIn = Nothing
+        Dim ctl = StartedVsto(addin)
+        CType(ctl("sbHeadingLvlN"), RibbonSplitButton).PerformClick()
+        Assert.Equal("标题编号", ctl("sbHeadingLvlN").Label)
+        Assert.Equal("二级标题编号 (&2)", ctl("rbHeadingNumLvl2").Label)
+        Assert.Empty(RunJob(Sub() CType(ctl("rbHeadingNumLvl2"), RibbonButton).PerformClick()))
+        Assert.StartsWith("1.1", WdApplication.Current.Selection.Text)
+    End Sub
+
+    <Fact>
+    Public Sub VstoTableSwitchToColumns()
+        Dim doc = OpenDoc(Thesis)
+        Dim addin As ThisAddIn = Nothing
+        Dim ctl = StartedVsto(addin)
+        PlaceCursor(doc, "0.91")
+        Assert.Empty(RunJob(Sub() CType(ctl("rbTblSwitch2"), RibbonButton).PerformClick()))
+        Assert.True(addin.mf.autoRngSwitching)
+        Assert.True(CType(ctl("sbTblSwitch1"), RibbonSplitButton).Checked)
+        Assert.Equal("列互换", ctl("sbTblSwitch1").Label)
+        Assert.Equal("行互换 (&A)", ctl("rbTblSwitch2").Label)
+    End Sub
+
+    <Fact>
+    Public Sub VstoMultiFigureSameHeight()
+        Dim doc = OpenDoc("[标题 1]绪论", "{pic 100x80}{pic 120x60}", "正文。")
+        Dim addin As ThisAddIn = Nothing
+        Dim ctl = StartedVsto(addin)
+        doc.Content.Paragraphs(2).Range.Select()
+        CType(ctl("mnuMultiFigLayout"), RibbonMenu).PerformItemsLoading()
+        Assert.True(ctl("rbSameHeight").Enabled)
+        RunJob(Sub() CType(ctl("rbSameHeight"), RibbonButton).PerformClick())
+        Dim shapes = doc.Content.InlineShapes
+        Assert.Equal(shapes(1).Height, shapes(2).Height)
+    End Sub
+
 End Class
