@@ -241,7 +241,20 @@ Public Class ComHost
         End Try
     End Function
 
+    ' The control whose callbacks are being asked: its own InvalidateControl from inside them
+    ' (sbTblSwitch1's getPressed does that) needs no second asking.
+    Private refreshingId As String
+
     Private Sub Refresh(n As Node)
+        refreshingId = n.Ctrl.Id
+        Try
+            RefreshItem(n)
+        Finally
+            refreshingId = Nothing
+        End Try
+    End Sub
+
+    Private Sub RefreshItem(n As Node)
         Dim t = n.Item
         Dim lbl = Ask(n, "label")
         If lbl IsNot Nothing Then t.Text = CStr(lbl)
@@ -266,6 +279,7 @@ Public Class ComHost
     End Sub
 
     Private Sub MarkDirty(id As String)
+        If id IsNot Nothing AndAlso id = refreshingId Then Return
         If id Is Nothing Then dirtyAll = True Else dirty.Add(id)
         If scheduled OrElse Not form.IsHandleCreated Then Return
         scheduled = True
