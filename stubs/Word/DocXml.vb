@@ -1,5 +1,4 @@
 ' Word stand-in: Range.WordOpenXML / InsertXML as a small XML package of characters with their format values.
-Imports System.Xml.Linq
 
 Public Module DocXml
     Private Function Enc(b As FmtBag) As String

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Windows.Forms
 Imports ThesesAssistDrawer
 Imports Xunit
 
