@@ -269,7 +269,7 @@ Public Class WdBookmark
     End Property
 End Class
 
-''' <summary>Bookmarks of a document (or those in a range), sorted by name; names starting with "_" only while ShowHidden.</summary>
+''' <summary>Bookmarks of a document sorted by name (those in a range by position); names starting with "_" only while ShowHidden.</summary>
 Public Class WdBookmarks
     Implements Word.Bookmarks
     Private ReadOnly Doc As WdDocument
@@ -286,7 +286,7 @@ Public Class WdBookmarks
             l = l.Where(Function(b) b.St Is R.St AndAlso ((b.S < Math.Max(R.E, R.S + 1) AndAlso b.E > R.S) OrElse (b.S = b.E AndAlso b.S >= R.S AndAlso b.S <= R.E) OrElse
                                                           (R.S = R.E AndAlso b.S <= R.S AndAlso b.E >= R.S)))
         End If
-        Return l.OrderBy(Function(b) b.Name, StringComparer.OrdinalIgnoreCase).ToList
+        Return If(R Is Nothing, l.OrderBy(Function(b) b.Name, StringComparer.OrdinalIgnoreCase), l.OrderBy(Function(b) b.S)).ToList
     End Function
 
     Public ReadOnly Property Count As Integer Implements Word.Bookmarks.Count

@@ -1,90 +1,11 @@
-Imports System.IO
 Imports System.Reflection
 Imports ThesesAssistDrawer
 Imports ThesesAssistDrawer.My.Resources
-Imports WordStandIn
 Imports Xunit
 Imports Word = Microsoft.Office.Interop.Word
 
 ' One job group (shared/JOBS.md) a test, each through a click in the drawer's menus or buttons.
 Public Class DrawerJobsTests
-
-    Private Shared ReadOnly dataDir As String = Path.Combine(Path.GetTempPath(), "tad_drawer_" & Guid.NewGuid.ToString("N"), "ThesesAssistDrawer", "1.0")
-
-    ' The document (one paragraph a line, the stand-in's text format) opened in the Word stand-in, and the
-    ' drawer engine made as the add-in makes it, past the licence gate.
-    Private Shared Function Open(ParamArray lines() As String) As (mf As MainForm, doc As Word.Document)
-        Dim app As New WdApplication
-        Dim file = Path.Combine(Path.GetTempPath(), "tad_" & Guid.NewGuid.ToString("N") & ".txt")
-        IO.File.WriteAllLines(file, lines)
-        Dim doc = app.Documents.Open(file)
-        Dim mf As New MainForm(AppDomain.CurrentDomain.BaseDirectory, dataDir, False, app, Nothing)
-        mf.PrepareAddin()
-        ' Its menus are the drawer's: it answers them as the drawer does, with no ribbon to refresh.
-        SetMember(mf, "created4mRibbon", False)
-        SetMember(mf, "created4mWordRibbon", False)
-        Return (mf, doc)
-    End Function
-
-    Private Shared Function Member(mf As MainForm, name As String) As Object
-        Const flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p = GetType(MainForm).GetProperty(name, flags)
-        If p IsNot Nothing Then Return p.GetValue(mf)
-        Return GetType(MainForm).GetField(name, flags).GetValue(mf)
-    End Function
-
-    Private Shared Sub SetMember(mf As MainForm, name As String, value As Object)
-        GetType(MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(mf, value)
-    End Sub
-
-    ' Clicks a menu item or a drawer button; message boxes the job shows are answered OK.
-    Private Shared Function Click(mf As MainForm, ParamArray names() As String) As Integer
-        Using d As New Dismisser
-            For Each n In names
-                Dim c = Member(mf, n)
-                If TypeOf c Is ToolStripItem Then
-                    DirectCast(c, ToolStripItem).PerformClick()
-                Else
-                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-                End If
-            Next
-            Return d.Count
-        End Using
-    End Function
-
-    Private Shared Sub SelectText(doc As Word.Document, s As Integer, e As Integer)
-        doc.Range(s, e).Select()
-    End Sub
-
-    Private Shared Function Paras(doc As Word.Document) As List(Of String)
-        Return (From p As Word.Paragraph In doc.Content.Paragraphs Select p.Range.Text.TrimEnd(ChrW(13))).ToList
-    End Function
-
-    Private Shared Function StyleOf(doc As Word.Document, name As String) As Word.Style
-        Return doc.Styles.Cast(Of Word.Style).First(Function(s) s.NameLocal = name)
-    End Function
-
-    Private NotInheritable Class Dismisser
-        Implements IDisposable
-        Private ReadOnly t As New Timer With {.Interval = 100}
-        Public Count As Integer
-
-        Public Sub New()
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                       If f.Modal Then
-                                           f.DialogResult = DialogResult.OK
-                                           Count += 1
-                                       End If
-                                   Next
-                               End Sub
-            t.Start()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            t.Dispose()
-        End Sub
-    End Class
 
     <Fact>
     Public Sub J3_ContentsLockRangeThenInsertToc()
