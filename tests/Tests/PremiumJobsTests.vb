@@ -76,13 +76,4 @@ Public Class PremiumJobsTests
         Assert.Equal("标题 1", CType(w.doc.Content.Paragraphs(1).Style, Word.Style).NameLocal)
         Assert.Equal("正文", CType(w.doc.Content.Paragraphs(2).Style, Word.Style).NameLocal)
     End Sub
-
-    <Fact(Skip:="Mono: Graphics.Dispose refuses while its GetHdc is not released (ObjectBusy); .NET Framework releases it")>
-    Public Sub CircledNumberPastTwentyInMainText()
-        Dim w = Open("正文。")
-        SelectText(w.doc, 2, 2)
-        w.mf.InsertCircledNum(21, False, False, False, "")
-        Assert.Equal(1, w.doc.Content.InlineShapes.Count)
-    End Sub
-
 End Class
