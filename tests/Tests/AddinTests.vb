@@ -84,7 +84,7 @@ Friend Module AddinHost
         Return c
     End Function
 
-    Sub Click(c As Connect, id As String)
+    Sub ClickCom(c As Connect, id As String)
         c.RibbonButton_OnAction(New TestControl(id))
     End Sub
 
@@ -123,14 +123,14 @@ Friend Module AddinHost
     ''' <summary>
     ''' Selects the first occurrence of text, as a user does before a ribbon command.
     ''' </summary>
-    Sub SelectText(doc As WdDocument, text As String)
+    Sub SelectFound(doc As WdDocument, text As String)
         Dim r = doc.Content
         Assert.True(r.Find.Execute(FindText:=CObj(text)), text)
         r.Select()
     End Sub
 
     Sub PlaceCursor(doc As WdDocument, text As String)
-        SelectText(doc, text)
+        SelectFound(doc, text)
         WdApplication.Current.Selection.Collapse()
     End Sub
 
@@ -190,7 +190,7 @@ Public Class AddinTests
     Public Sub ComStartAddinRunsTheLicenceGate()
         Dim ui As New TestRibbonUI
         Dim c = LoadCom(ui)
-        Click(c, "rbStartAddin")
+        ClickCom(c, "rbStartAddin")
         Dim mf = EngineOf(c)
         Assert.True(mf.ribbonUseAllowed)
         Assert.True(mf.bUnreged)
@@ -228,7 +228,7 @@ Public Class AddinTests
     Public Sub ContentsInsertTableOfContents()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        RunJob(Sub() Click(c, "sbInsertTOC__btn"))
+        RunJob(Sub() ClickCom(c, "sbInsertTOC__btn"))
         Assert.Contains("{ TOC \o ""1-3""", doc.ToText())
     End Sub
 
@@ -236,8 +236,8 @@ Public Class AddinTests
     Public Sub ChapterCopyDownward()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        SelectText(doc, "本段")
-        RunJob(Sub() Click(c, "rbCopyChapSecDownward"))
+        SelectFound(doc, "本段")
+        RunJob(Sub() ClickCom(c, "rbCopyChapSecDownward"))
         Assert.Equal(2, Split(doc.ToText(), "研究背景").Length - 1)
     End Sub
 
@@ -245,7 +245,7 @@ Public Class AddinTests
     Public Sub HeadingLevelSelectsParagraphs()
         Dim doc = OpenDoc("[标题 1]第1章 绪论", "[标题 2]1.1 研究背景", "正文。", "[标题 2]1.2 研究内容", "正文。")
         Dim c = StartedCom()
-        Dim dialogs = RunJob(Sub() Click(c, "rbHeadingNumLvl2"))
+        Dim dialogs = RunJob(Sub() ClickCom(c, "rbHeadingNumLvl2"))
         Assert.Empty(dialogs)
         Assert.Contains("研究", WdApplication.Current.Selection.Text)
     End Sub
@@ -254,8 +254,8 @@ Public Class AddinTests
     Public Sub ChapterNumberingChinese()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        SelectText(doc, "绪论")
-        RunJob(Sub() Click(c, "rbChapNumStyleChinese"))
+        SelectFound(doc, "绪论")
+        RunJob(Sub() ClickCom(c, "rbChapNumStyleChinese"))
         Assert.Contains("标题 1=第%1章!39", doc.ToText())
     End Sub
 
@@ -263,8 +263,8 @@ Public Class AddinTests
     Public Sub ParagraphDeleteSpaces()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        SelectText(doc, "本段  是正文")
-        RunJob(Sub() Click(c, "rbDelSpaces"))
+        SelectFound(doc, "本段  是正文")
+        RunJob(Sub() ClickCom(c, "rbDelSpaces"))
         Assert.Contains("本段是正文", doc.ToText())
     End Sub
 
@@ -273,7 +273,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         doc.Content.InlineShapes(1).Select()
-        RunJob(Sub() Click(c, "rbAdjustWidth"))
+        RunJob(Sub() ClickCom(c, "rbAdjustWidth"))
         Assert.NotEqual(200.0F, doc.Content.InlineShapes(1).Width)
     End Sub
 
@@ -281,8 +281,8 @@ Public Class AddinTests
     Public Sub TableThreeLineTable()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        SelectText(doc, "本文的结论")
-        RunJob(Sub() Click(c, "sbThreeLineTab__btn"))
+        SelectFound(doc, "本文的结论")
+        RunJob(Sub() ClickCom(c, "sbThreeLineTab__btn"))
         Assert.Equal(2, doc.Tables.Count)
     End Sub
 
@@ -291,7 +291,7 @@ Public Class AddinTests
         Dim doc = OpenDoc("[标题 1]绪论", "排版工作繁琐[1]。", "[标题 1]参考文献{bm _RefsStartLoc/}",
                           "张三. 论文排版[M]. 北京: 某出版社, 2020.", "李四. 排版研究[J]. 某学报, 2021.", "{bm _RefsEndLoc/}")
         Dim c = StartedCom()
-        Dim dialogs = RunJob(Sub() Click(c, "rbSelectAllRefs"))
+        Dim dialogs = RunJob(Sub() ClickCom(c, "rbSelectAllRefs"))
         Assert.Empty(dialogs)
         Assert.Equal("张三. 论文排版[M]. 北京: 某出版社, 2020." & vbCr & "李四. 排版研究[J]. 某学报, 2021." & vbCr, WdApplication.Current.Selection.Text)
     End Sub
@@ -301,7 +301,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "结论见")
-        RunJob(Sub() Click(c, "rbMonographTL"))
+        RunJob(Sub() ClickCom(c, "rbMonographTL"))
         Assert.Contains("本文的M结论见", doc.ToText())
     End Sub
 
@@ -310,7 +310,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         doc.Content.Select()
-        RunJob(Sub() Click(c, "rbFieldsUnlink"), DialogResult.Yes)
+        RunJob(Sub() ClickCom(c, "rbFieldsUnlink"), DialogResult.Yes)
         Assert.DoesNotContain("{SEQ", doc.ToText())
     End Sub
 
@@ -319,7 +319,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "结论见")
-        RunJob(Sub() Click(c, "rbFooterPageNum"))
+        RunJob(Sub() ClickCom(c, "rbFooterPageNum"))
         Assert.Contains("{ PAGE ", doc.ToText())
     End Sub
 
@@ -328,7 +328,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "本文的结论")
-        RunJob(Sub() Click(c, "rbPageLandscape"))
+        RunJob(Sub() ClickCom(c, "rbPageLandscape"))
         Assert.Contains("---section---", doc.ToText())
     End Sub
 
@@ -337,7 +337,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "本文的结论见")
-        RunJob(Sub() Click(c, "rbFigCap"))
+        RunJob(Sub() ClickCom(c, "rbFigCap"))
         Assert.Contains("SEQ 图 \* ARABIC \s 1", doc.ToText())
     End Sub
 
@@ -345,10 +345,10 @@ Public Class AddinTests
     Public Sub CrossReferenceRecordAndInsert()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        SelectText(doc, "研究内容")
-        RunJob(Sub() Click(c, "rbRecordRef"))
+        SelectFound(doc, "研究内容")
+        RunJob(Sub() ClickCom(c, "rbRecordRef"))
         PlaceCursor(doc, "本文的结论")
-        RunJob(Sub() Click(c, "rbInsertRef"))
+        RunJob(Sub() ClickCom(c, "rbInsertRef"))
         Assert.Contains("{ REF _TadHea", doc.ToText())
     End Sub
 
@@ -357,7 +357,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "结论见")
-        RunJob(Sub() Click(c, "rbEditRefsEndNote"))
+        RunJob(Sub() ClickCom(c, "rbEditRefsEndNote"))
         Assert.Equal(2, doc.Endnotes.Count)
     End Sub
 
@@ -366,7 +366,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "结论见")
-        RunJob(Sub() Click(c, "rbInsertCheckBox"))
+        RunJob(Sub() ClickCom(c, "rbInsertCheckBox"))
         Assert.Contains("本文的☐结论见", doc.ToText())
     End Sub
 
@@ -376,7 +376,7 @@ Public Class AddinTests
         Dim c = StartedCom()
         Dim docs = WdApplication.Current.DocumentList
         Dim n = docs.Count
-        RunJob(Sub() Click(c, "sbCreateTemplate__btn"))
+        RunJob(Sub() ClickCom(c, "sbCreateTemplate__btn"))
         Assert.Equal(n + 1, docs.Count)
         Assert.Contains("{ TOC \o ""1-3""", docs.Last.ToText())
         Assert.Contains("[标题 1]章标题", docs.Last.ToText())
@@ -390,7 +390,7 @@ Public Class AddinTests
         PlaceCursor(doc, "本文的结论")
         c.DynamicMenu_GetContent(New TestControl("mnuBmManagement"))
         Assert.True(EngineOf(c).bBmList)
-        RunJob(Sub() Click(c, "rbBmInsert"))
+        RunJob(Sub() ClickCom(c, "rbBmInsert"))
         Assert.Contains("{bm _Tad对比}三种方法{/bm _Tad对比}本文的结论见", doc.ToText())
     End Sub
 
@@ -398,7 +398,7 @@ Public Class AddinTests
     Public Sub LayoutUpdate()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        Dim dialogs = RunJob(Sub() Click(c, "rbUpdateLayouts"))
+        Dim dialogs = RunJob(Sub() ClickCom(c, "rbUpdateLayouts"))
         Assert.Equal(WdApplication.Current.CentimetersToPoints(2.5F), doc.PageSetup.TopMargin, 2)
         Assert.Contains("更新格式完成", String.Join("", dialogs))
     End Sub
@@ -408,7 +408,7 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "系统结构")
-        Dim dialogs = RunJob(Sub() Click(c, "rbAddStyle"))
+        Dim dialogs = RunJob(Sub() ClickCom(c, "rbAddStyle"))
         Assert.Contains("题注", String.Join("", dialogs))
     End Sub
 
@@ -418,7 +418,7 @@ Public Class AddinTests
         Dim c = StartedCom()
         PlaceCursor(doc, "。")
         WdApplication.Current.Selection.MoveLeft()
-        RunJob(Sub() Click(c, "sbNoteJump__btn"))
+        RunJob(Sub() ClickCom(c, "sbNoteJump__btn"))
         Assert.StartsWith("张", WdApplication.Current.Selection.Text)
     End Sub
 
