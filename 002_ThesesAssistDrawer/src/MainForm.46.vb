@@ -556,7 +556,9 @@ Partial Public Class MainForm
                 CT_TypePara(ts.refsListStyle.styleName, "[" & i & "] " & If(enVersion, "Author. Title[J]. Journal, Year, Volume(Issue): Pages.", "作者. 题名[J]. 刊名, 年, 卷(期): 起止页码."))
             Next
             .Document.Bookmarks.Add("_RefsStartLoc", .Document.Range(st, st))
-            .Document.Bookmarks.Add("_RefsEndLoc", .Document.Range(.Start - 1, .Start - 1))
+            ' _RefsEndLoc stands in the body-style paragraph after the list (BookMarkForm moves it only there).
+            If CheckStyleExist(ts.normalStyle.styleName) Then .Style = ts.normalStyle.styleName
+            .Document.Bookmarks.Add("_RefsEndLoc", .Document.Range(.Start, .Start))
         End With
     End Sub
 

@@ -770,7 +770,8 @@ Partial Public Class MainForm
                 doc.Bookmarks.Add("_TadItm" & (serial + CULng(i)).ToString, doc.Range(paraStart, .Start - 1))
             Next
             doc.Bookmarks.Add("_RefsStartLoc", doc.Range(st, st))
-            doc.Bookmarks.Add("_RefsEndLoc", doc.Range(.Start - 1, .Start - 1))
+            If CheckStyleExist(snNormal) Then .Style = snNormal
+            doc.Bookmarks.Add("_RefsEndLoc", doc.Range(.Start, .Start))
         End With
     End Sub
 
