@@ -15,6 +15,8 @@ Public Class WdApplication
         Public StatusBar As String = ""
         Public Undo As New WdUndoRecord
         Public Running As WdApplication
+        Public SelChange As Word.Application.WindowSelectionChangeEventHandler
+        Public InSelChange As Boolean
     End Class
 
     Private Shared shared0 As AppState
@@ -98,6 +100,31 @@ Public Class WdApplication
 
     Friend Sub Activate(d As WdDocument)
         State.Active = d
+    End Sub
+
+    Public Custom Event WindowSelectionChange As Word.Application.WindowSelectionChangeEventHandler Implements Word.Application.WindowSelectionChange
+        AddHandler(value As Word.Application.WindowSelectionChangeEventHandler)
+            State.SelChange = CType([Delegate].Combine(State.SelChange, value), Word.Application.WindowSelectionChangeEventHandler)
+        End AddHandler
+        RemoveHandler(value As Word.Application.WindowSelectionChangeEventHandler)
+            State.SelChange = CType([Delegate].Remove(State.SelChange, value), Word.Application.WindowSelectionChangeEventHandler)
+        End RemoveHandler
+        RaiseEvent(Sel As Word.Selection)
+            If State.SelChange Is Nothing OrElse State.InSelChange Then Return
+            State.InSelChange = True
+            Try
+                State.SelChange.Invoke(Sel)
+            Catch ex As Exception
+                ' Word ignores what an event sink throws.
+            Finally
+                State.InSelChange = False
+            End Try
+        End RaiseEvent
+    End Event
+
+    ''' <summary>Raised by a Selection whose place changed; not again from inside a handler.</summary>
+    Friend Sub OnSelectionChange(sel As WdSelection)
+        RaiseEvent WindowSelectionChange(sel)
     End Sub
 
     Friend ReadOnly Property Sel As WdSelection

@@ -27,12 +27,21 @@ Public Class WdSelection
 
     Friend Sub SetRange(st As WdStory, s As Integer, e As Integer)
         If st Is Doc.Main AndAlso R.St IsNot Doc.Main Then HfSection = Nothing
+        Dim moved = st IsNot R.St OrElse s <> R.S OrElse e <> R.E
         R.Attach(st, s, e)
         Parts.Clear()
         SelectedShapes.Clear()
         Block = Nothing
         PendingFmt = Nothing
         startActive = False
+        If moved Then Doc.App.OnSelectionChange(Me)
+    End Sub
+
+    ''' <summary>Moves one end of the selection in place, as extending does.</summary>
+    Private Sub SetPos(s As Integer, e As Integer)
+        Dim moved = s <> R.S OrElse e <> R.E
+        R.SetPos(s, e)
+        If moved Then Doc.App.OnSelectionChange(Me)
     End Sub
 
     Public ReadOnly Property Range As Word.Range Implements Word.Selection.Range
@@ -46,7 +55,7 @@ Public Class WdSelection
             Return R.S
         End Get
         Set(value As Integer)
-            R.SetPos(value, Math.Max(value, R.E))
+            SetPos(value, Math.Max(value, R.E))
         End Set
     End Property
 
@@ -55,7 +64,7 @@ Public Class WdSelection
             Return R.E
         End Get
         Set(value As Integer)
-            R.SetPos(Math.Min(R.S, value), value)
+            SetPos(Math.Min(R.S, value), value)
         End Set
     End Property
 
@@ -151,7 +160,7 @@ Public Class WdSelection
             If R.S = R.E AndAlso count > 0 Then startActive = False
             p = If(startActive, R.S, R.E)
             Dim n = Nav.MovePos(R.St, p, unit, count, True)
-            If startActive Then R.SetPos(p, R.E) Else R.SetPos(R.S, p)
+            If startActive Then SetPos(p, R.E) Else SetPos(R.S, p)
             If R.S = R.E Then startActive = False
             Return n
         End If
@@ -180,7 +189,7 @@ Public Class WdSelection
         Dim target = cells.FirstOrDefault(Function(c) c.Row = r2 AndAlso c.Col = c2n)
         If target Is Nothing Then Return 0
         Dim first = cells.First(Function(c) c.Row = Block.Item2 AndAlso c.Col = Block.Item3)
-        R.SetPos(first.S, target.E + 1)
+        SetPos(first.S, target.E + 1)
         Block = Tuple.Create(Block.Item1, Block.Item2, Block.Item3, r2, c2n)
         Return If(dRows <> 0, dRows, dCols)
     End Function
@@ -196,7 +205,7 @@ Public Class WdSelection
         Dim lineEnd = If(ti + 1 < ls.Count, ls(ti + 1) - 1, R.St.Length - 1)
         Dim q = Math.Min(ls(ti) + col, lineEnd)
         If extend Then
-            If q >= R.S Then R.SetPos(R.S, q) Else R.SetPos(q, R.E)
+            If q >= R.S Then SetPos(R.S, q) Else SetPos(q, R.E)
         Else
             SetRange(R.St, q, q)
         End If
@@ -253,21 +262,23 @@ Public Class WdSelection
     Public Function HomeKey(Optional ByRef Unit As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.HomeKey
         Dim q = KeyTarget(IntArg(Unit, Nav.ULine), False)
         Dim n = If(q <> R.S, 1, 0)
-        If IntArg(Extend, 0) = 1 Then R.SetPos(q, R.E) Else SetRange(R.St, q, q)
+        If IntArg(Extend, 0) = 1 Then SetPos(q, R.E) Else SetRange(R.St, q, q)
         Return n
     End Function
 
     Public Function EndKey(Optional ByRef Unit As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.EndKey
         Dim q = KeyTarget(IntArg(Unit, Nav.ULine), True)
         Dim n = If(q <> R.E, 1, 0)
-        If IntArg(Extend, 0) = 1 Then R.SetPos(R.S, q) Else SetRange(R.St, q, q)
+        If IntArg(Extend, 0) = 1 Then SetPos(R.S, q) Else SetRange(R.St, q, q)
         Return n
     End Function
 
     Public Sub Collapse(Optional ByRef Direction As Object = Nothing) Implements Word.Selection.Collapse
+        Dim s0 = R.S, e0 = R.E
         R.Collapse(Direction)
         Parts.Clear()
         Block = Nothing
+        If R.S <> s0 OrElse R.E <> e0 Then Doc.App.OnSelectionChange(Me)
     End Sub
 
     Public Function [Next](Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Word.Range Implements Word.Selection.Next

@@ -210,4 +210,20 @@ Public Class DrawerJobsTests
         Assert.Equal("abc", w.doc.Content.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
     End Sub
 
+    <Fact>
+    Public Sub J27_RibbonAutoRefInsertedWhenSelectionMoves()
+        Dim w = Open("[标题 1]绪论", "正文见。")
+        SetMember(w.mf, "created4mRibbon", True)
+        Dim p = w.doc.Content.Text.IndexOf("见"c) + 1
+        SelectText(w.doc, p, p)
+        Run(w.mf, "AddinRecInsRef")
+        Assert.True(CBool(Member(w.mf, "autoRefInserting")))
+        Using New Dismisser
+            SelectText(w.doc, 0, 0)
+        End Using
+        Assert.False(CBool(Member(w.mf, "autoRefInserting")))
+        Dim f = w.doc.Fields.Cast(Of Word.Field).Single(Function(x) x.Code.Text.Contains("REF _TadHea"))
+        Assert.Equal(p, f.Code.Start - 1)
+    End Sub
+
 End Class

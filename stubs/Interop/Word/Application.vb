@@ -26,6 +26,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         WriteOnly Property StatusBar As String
         ReadOnly Property UndoRecord As UndoRecord
         ReadOnly Property Version As String
+        Event WindowSelectionChange(Sel As Selection)
     End Interface
 
     <ComImport(), Guid("0002096C-0000-0000-C000-000000000046")>
