@@ -80,7 +80,7 @@ Partial Public Class Ribbon1
     ''' <summary>
     ''' The toggles show the engine's states, as Connect's getPressed reads them.
     ''' </summary>
-    Private Sub SyncToggles()
+    Friend Sub SyncToggles()
         sbNavSelect.Checked = mf.NavSelectOn
         sbLockAspect.Checked = mf.LockAspectOn
         sbTblSwitch1.Checked = mf.autoRngSwitching

@@ -9,13 +9,13 @@ Namespace WordAddIn_TAD
         Public mf As ThesesAssistDrawer.MainForm
 
         ''' <summary>
-        ''' Creates the drawer engine the way Connect.InitAddin does. No ribbon is passed: the
-        ''' engine's InvalidateControl calls name the COM ribbon's ids, which this ribbon has not.
+        ''' Creates the drawer engine the way Connect.InitAddin does. Its ribbon is a RibbonRefresher:
+        ''' the engine's InvalidateControl calls name the COM ribbon's ids, which this ribbon has not.
         ''' </summary>
         Private Sub ThisAddIn_Startup(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Startup
             Try
                 Dim dataDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "QuateVia\ThesesAssistDrawer", "6.9.1.0")
-                mf = New ThesesAssistDrawer.MainForm(GetTADdir(), dataDir, False, Application, Nothing)
+                mf = New ThesesAssistDrawer.MainForm(GetTADdir(), dataDir, False, Application, New RibbonRefresher)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
@@ -35,6 +35,22 @@ Namespace WordAddIn_TAD
             Dim dll As String = New Uri(GetType(ThisAddIn).Assembly.CodeBase).LocalPath
             Return Path.GetDirectoryName(Path.GetDirectoryName(dll))
         End Function
+
+        ''' <summary>What the engine invalidates here: Ribbon1 shows the engine's toggle states again.</summary>
+        Private Class RibbonRefresher
+            Implements Microsoft.Office.Core.IRibbonUI
+
+            Public Sub Invalidate() Implements Microsoft.Office.Core.IRibbonUI.Invalidate
+                InvalidateControl(Nothing)
+            End Sub
+
+            Public Sub InvalidateControl(ControlID As String) Implements Microsoft.Office.Core.IRibbonUI.InvalidateControl
+                If Globals.Ribbons Is Nothing Then Return
+                For Each r In Globals.Ribbons.OfType(Of Ribbon1)()
+                    r.SyncToggles()
+                Next
+            End Sub
+        End Class
 
     End Class
 

@@ -211,7 +211,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J27_RibbonAutoRefInsertedWhenSelectionMoves()
+    Public Sub J21_AutoRefInsertedWhenSelectionMoves()
         Dim w = Open("[标题 1]绪论", "正文见。")
         SetMember(w.mf, "created4mRibbon", True)
         Dim p = w.doc.Content.Text.IndexOf("见"c) + 1
