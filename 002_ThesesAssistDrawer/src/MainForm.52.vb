@@ -3,12 +3,18 @@ Imports Microsoft.Office.Interop
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    '自动插入交叉引用或图表时，等待Word中下一次选定变化
+    '自动插入交叉引用、图表或自动切换表格行列时，等待Word中下一次选定变化
     Private Sub wdObj_WindowSelectionChange(Sel As Word.Selection) Handles wdObj.WindowSelectionChange
         If autoRefInserting Then
             AutoInsertReferenceWrapper()
         ElseIf autoRngInserting Then
             AutoInsertRangeWrapper()
+        ElseIf autoRngSwitching Then
+            Select Case autoSwitchType
+                Case TAD.AutoRngSwitchType.SwitchTableRows : AutoSwitchRngTableRowsWrapper()
+                Case TAD.AutoRngSwitchType.SwitchTableColumns : AutoSwitchRngTableColumnsWrapper()
+                Case Else : AutoSwitchRngTableCellsWrapper()
+            End Select
         End If
     End Sub
 End Class

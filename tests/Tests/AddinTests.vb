@@ -454,6 +454,8 @@ Public Class AddinTests
         Assert.True(CType(ctl("sbTblSwitch1"), RibbonSplitButton).Checked)
         Assert.Equal("列互换", ctl("sbTblSwitch1").Label)
         Assert.Equal("行互换 (&A)", ctl("rbTblSwitch2").Label)
+        CType(ctl("sbTblSwitch1"), RibbonSplitButton).PerformClick()
+        Assert.False(addin.mf.autoRngSwitching)
     End Sub
 
     <Fact>

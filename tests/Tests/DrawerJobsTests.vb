@@ -226,4 +226,19 @@ Public Class DrawerJobsTests
         Assert.Equal(p, f.Code.Start - 1)
     End Sub
 
+    <Fact>
+    Public Sub J10_CellsSwitchedWhenSelectionMoves()
+        Dim w = Open("| 甲 | 乙 |", "| 丙 | 丁 |")
+        SetMember(w.mf, "created4mRibbon", True)
+        Dim tbl = w.doc.Tables(1)
+        tbl.Cell(1, 1).Range.Select()
+        Run(w.mf, "CommitSwitchRngTableCells")
+        Using New Dismisser
+            tbl.Cell(2, 2).Range.Select()
+        End Using
+        Assert.False(CBool(Member(w.mf, "autoRngSwitching")))
+        Assert.StartsWith("丁", tbl.Cell(1, 1).Range.Text)
+        Assert.StartsWith("甲", tbl.Cell(2, 2).Range.Text)
+    End Sub
+
 End Class
