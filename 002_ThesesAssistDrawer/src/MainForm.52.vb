@@ -16,5 +16,10 @@ Partial Public Class MainForm
                 Case Else : AutoSwitchRngTableCellsWrapper()
             End Select
         End If
+        '选定一个域时，由timerShowCms弹出文献类型或载体标识菜单
+        If AutoPopRefTypeOptions AndAlso Sel.Range.Fields.Count = 1 Then
+            isOneFieldSelected = True
+            timerShowCms.Start()
+        End If
     End Sub
 End Class

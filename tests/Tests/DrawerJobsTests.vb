@@ -227,6 +227,26 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
+    Public Sub J13_TypeLabelsPopUpOnASelectedPlaceholder()
+        Dim w = Open("张三. 论文排版[{MACROBUTTON NoMacro 文献类型标识|文献类型标识}].")
+        SetMember(w.mf, "AutoPopRefTypeOptions", True)
+        w.doc.Fields(1).Select()
+        Dim timer = DirectCast(Member(w.mf, "timerShowCms"), Timer)
+        Assert.True(timer.Enabled)
+        ' The tick records the foreground window (user32, Windows only) before the menu: what follows it runs here.
+        timer.Stop()
+        SetMember(w.mf, "AutoPopRefTypeOptions", False)
+        Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Assert.True(CBool(GetType(MainForm).GetMethod("IsRTLfieldSelected", flags).Invoke(w.mf, Nothing)))
+        Run(w.mf, "ShowCmsRefTypeLabelsAtMousePos")
+        Dim menu = DirectCast(Member(w.mf, "cmsRefTypeLabels"), ContextMenuStrip)
+        Assert.True(menu.Visible)
+        menu.Close()
+        Click(w.mf, "tsmiMonographTL")
+        Assert.Equal("张三. 论文排版[M].", Paras(w.doc)(0))
+    End Sub
+
+    <Fact>
     Public Sub J10_CellsSwitchedWhenSelectionMoves()
         Dim w = Open("| 甲 | 乙 |", "| 丙 | 丁 |")
         SetMember(w.mf, "created4mRibbon", True)
