@@ -21,5 +21,7 @@ Partial Public Class MainForm
             isOneFieldSelected = True
             timerShowCms.Start()
         End If
+        '选定图片时，由timerAutoChangeFigSize自动调整其大小
+        If AutoChangePicSize AndAlso Sel.Range.InlineShapes.Count > 0 Then timerAutoChangeFigSize.Start()
     End Sub
 End Class

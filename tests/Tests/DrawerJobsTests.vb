@@ -83,6 +83,23 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
+    Public Sub J9_SelectedFigureTakesTheSetWidthWhenAutoSizeIsOn()
+        Dim w = Open("{pic 400x300}")
+        SetMember(w.mf, "AutoChangePicSize", True)
+        SetMember(w.mf, "ChangePicHeight", False)
+        SetMember(w.mf, "ChangePicWidth", True)
+        w.mf.PicSize.width = 5
+        SelectText(w.doc, 0, 1)
+        Dim timer = DirectCast(Member(w.mf, "timerAutoChangeFigSize"), Timer)
+        Dim until = Now.AddSeconds(3)
+        While timer.Enabled AndAlso Now < until
+            Application.DoEvents()
+        End While
+        SetMember(w.mf, "AutoChangePicSize", False)
+        Assert.InRange(w.doc.Content.InlineShapes(1).Width, 141.2F, 142.2F)
+    End Sub
+
+    <Fact>
     Public Sub J10_ThreeLineTable()
         Dim w = Open("表前。", "")
         Dim last = w.doc.Content.Paragraphs(2).Range
