@@ -13,12 +13,13 @@ Public Module FieldEngine
         Return Nothing
     End Function
 
-    ''' <summary>Inserts chr(19) code chr(20) chr(21) over [s, e) (the range text becomes the code when code is Nothing).</summary>
+    ''' <summary>Inserts chr(19) code chr(20) chr(21) over [s, e) (the range text becomes the code when code is Nothing;
+    ''' such an empty field has no separator until it gets a result).</summary>
     Public Function Insert(st As WdStory, s As Integer, e As Integer, code As String) As FieldInfo
         Dim fmt = If(e > s AndAlso Not WdStory.IsParEnd(st.Ch(s)), st.Fmt(s), st.FormatAt(s))
         Dim info As New FieldInfo
         If code Is Nothing Then
-            st.Insert(e, " " & ChrW(20) & ChrW(21), fmt)
+            st.Insert(e, " " & ChrW(21), fmt)
             st.Insert(s, ChrW(19) & " ", fmt)
             st.Tag(s) = info
         Else

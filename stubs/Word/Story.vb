@@ -204,7 +204,10 @@ Public Class WdStory
         f.Text = Txt.ToString(a, b - a)
         f.Fmt.AddRange(Fmt.GetRange(a, b - a))
         f.Par.AddRange(Par.GetRange(a, b - a))
-        f.Tag.AddRange(Tag.GetRange(a, b - a))
+        For Each t In Tag.GetRange(a, b - a)
+            ' A note reference takes its note's text along when copied, so a cut note keeps it.
+            f.Tag.Add(If(TypeOf t Is NoteTag, Doc.CloneTag(t), t))
+        Next
         Return f
     End Function
 
@@ -358,13 +361,13 @@ Public Class WdStory
         Return hid
     End Function
 
-    ''' <summary>Range.Text: fields wholly inside [a, b) show their result (or code when shown); cell marks read as CR + BEL.</summary>
+    ''' <summary>Range.Text: fields the range does not lie inside show their result (or code when shown), also where the range cuts them; cell marks read as CR + BEL.</summary>
     Public Function TextOf(a As Integer, b As Integer) As String
         a = Math.Max(0, a) : b = Math.Min(b, Txt.Length)
         If b <= a Then Return ""
         Dim hid(b - a - 1) As Boolean
         For Each f In Fields()
-            If f.S >= a AndAlso f.E < b Then HideField(f, hid, a)
+            If f.S < b AndAlso f.E >= a AndAlso Not (f.S < a AndAlso b <= f.E) Then HideField(f, hid, a)
         Next
         Dim sb As New StringBuilder
         For i = a To b - 1

@@ -124,6 +124,25 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
+    Public Sub J12_ConsecutiveEndnoteCitationsMergedThenSplit()
+        Dim w = Open("见[{en 甲. 论文[J]. 2020.}][{en 乙. 专著[M]. 2019.}][{en 丙. 报告[R]. 2018.}]。")
+        w.mf.RefListPara = False
+        Dim refs = DirectCast(Member(w.mf, "tsmiRefs"), ToolStripMenuItem)
+        Dim toggle = Sub()
+                         refs.ShowDropDown()
+                         refs.HideDropDown()
+                         Assert.Equal(0, Click(w.mf, "tsmiConsecToggleMerge"))
+                     End Sub
+        SelectText(w.doc, 1, 1)
+        toggle()
+        Assert.Equal("见[" & ChrW(2) & "-" & ChrW(2) & "]。", Paras(w.doc)(0))
+        Assert.Equal(3, w.doc.Endnotes.Count)
+        toggle()
+        Assert.Equal("见[" & ChrW(2) & "][" & ChrW(2) & "][" & ChrW(2) & "]。", Paras(w.doc)(0))
+        Assert.StartsWith("乙. 专著", w.doc.Endnotes(2).Range.Text)
+    End Sub
+
+    <Fact>
     Public Sub J13_RightClickSwitchesTheReferenceFormat()
         Dim w = Open("参考文献：", "", "")
         Dim fmt = DirectCast(Member(w.mf, "tsmiRefFormat"), ToolStripMenuItem)
