@@ -250,6 +250,10 @@ Public Module FieldEngine
             Dim rel = If(bm.St Is st AndAlso bm.S < f.S, "上方", "下方")
             s = If(s = "", rel, s & " " & rel)
         End If
+        ' A numeric picture formats the number the result holds ("[1]" with \# [# reads "[1").
+        Dim pic = SwitchArg(t, "\#")
+        Dim num = Regex.Match(s, "\d+")
+        If pic IsNot Nothing AndAlso num.Success Then Return CInt(num.Value).ToString(pic)
         Return FormatText(s, t)
     End Function
 

@@ -135,7 +135,12 @@ Public Class WdFields
             Dim s0 = rr.S, collapsed = rr.E = rr.S
             Dim sel = rr.St.Doc.App.Sel
             Dim selHere = sel.R.St Is rr.St AndAlso sel.R.S = s0 AndAlso sel.R.E = s0
-            info = FieldEngine.Insert(rr.St, rr.S, rr.E, Nothing)
+            ' The text that becomes the code takes in whole every field the range cuts.
+            Dim a = rr.S, b = rr.E
+            For Each f In rr.St.Fields()
+                If f.S < b AndAlso f.E >= a AndAlso Not (f.S < a AndAlso b <= f.E) Then a = Math.Min(a, f.S) : b = Math.Max(b, f.E + 1)
+            Next
+            info = FieldEngine.Insert(rr.St, a, b, Nothing)
             info.ShowCodes = True
             rr.St.Version += 1
             If collapsed AndAlso selHere Then sel.SetRange(rr.St, s0 + 2, s0 + 2)
@@ -208,6 +213,17 @@ Public Class WdFields
     End Sub
 
     Public Function GetEnumerator() As IEnumerator Implements Word.Fields.GetEnumerator, IEnumerable.GetEnumerator
-        Return Items().Select(Function(f) DirectCast(New WdField(St, f.Info), Word.Field)).ToList.GetEnumerator
+        Return Live().GetEnumerator
+    End Function
+
+    ''' <summary>As Word's collection: by index over the fields there are at each step, so a field moved or deleted meanwhile is not handed out.</summary>
+    Private Iterator Function Live() As IEnumerable(Of Word.Field)
+        Dim i = 0
+        Do
+            Dim l = Items()
+            If i >= l.Count Then Exit Do
+            Yield New WdField(St, l(i).Info)
+            i += 1
+        Loop
     End Function
 End Class

@@ -60,7 +60,7 @@ Public Class WdRange
 
     Public Function MoveEnd(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Range.MoveEnd
         Dim p = E
-        Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, 1), False)
+        Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, 1), True)
         E = p
         If E < S Then S = E
         Return n
@@ -68,7 +68,7 @@ Public Class WdRange
 
     Public Function MoveStart(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Range.MoveStart
         Dim p = S
-        Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, 1), False)
+        Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, 1), True)
         S = p
         If E < S Then E = S
         Return n
