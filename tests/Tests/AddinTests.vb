@@ -306,6 +306,18 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub ConsecutiveCitationsMerged()
+        Dim doc = OpenDoc("见[{en 甲. 论文[J]. 2020.}][{en 乙. 专著[M]. 2019.}][{en 丙. 报告[R]. 2018.}]。")
+        Dim c = StartedCom()
+        EngineOf(c).RefListPara = False
+        doc.Range(1, 1).Select()
+        c.DynamicMenu_GetContent(New TestControl("mnuConsec"))
+        Assert.Equal("连续引用 合并 (&D)", c.RibbonControl_GetLabel(New TestControl("rbConsecToggleMerge")))
+        Assert.Empty(RunJob(Sub() ClickCom(c, "rbConsecToggleMerge")))
+        Assert.StartsWith("见[" & ChrW(2) & "-" & ChrW(2) & "]", doc.Content.Text)
+    End Sub
+
+    <Fact>
     Public Sub FieldsConvertToText()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
