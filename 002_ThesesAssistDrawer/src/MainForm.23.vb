@@ -675,6 +675,7 @@ Partial Public Class MainForm
                         rngConsecRng.Cut()
                         rngToInsert = fldFirst.Result.Duplicate
                         rngToInsert.Collapse(WdCollapseDirection.wdCollapseEnd)
+                        rngToInsert.Move(WdUnits.wdCharacter, 1)
                         rngToInsert.PasteAndFormat(WdRecoveryType.wdFormatOriginalFormatting)
                     End If
                 End If

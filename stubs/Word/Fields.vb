@@ -122,7 +122,7 @@ Public Class WdFields
     Private Function Items() As List(Of FieldSpan)
         Dim all = St.Fields()
         If R Is Nothing Then Return all
-        If R.E > R.S Then Return all.Where(Function(f) f.S < R.E AndAlso f.E >= R.S).ToList
+        If R.E > R.S Then Return all.Where(Function(f) f.S < R.E AndAlso f.E >= R.S AndAlso Not (f.S < R.S AndAlso R.E <= f.E)).ToList
         Return all.Where(Function(f) f.S < R.S AndAlso f.E >= R.S).ToList
     End Function
 
@@ -137,9 +137,7 @@ Public Class WdFields
             Dim selHere = sel.R.St Is rr.St AndAlso sel.R.S = s0 AndAlso sel.R.E = s0
             ' The text that becomes the code takes in whole every field the range cuts.
             Dim a = rr.S, b = rr.E
-            For Each f In rr.St.Fields()
-                If f.S < b AndAlso f.E >= a AndAlso Not (f.S < a AndAlso b <= f.E) Then a = Math.Min(a, f.S) : b = Math.Max(b, f.E + 1)
-            Next
+            rr.St.TakeInCutFields(a, b)
             info = FieldEngine.Insert(rr.St, a, b, Nothing)
             info.ShowCodes = True
             rr.St.Version += 1

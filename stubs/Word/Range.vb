@@ -213,6 +213,10 @@ Public Class WdRange
     End Sub
 
     Public Sub Cut() Implements Word.Range.Cut
+        ' A field is cut whole, never in part.
+        Dim a = S, b = E
+        St.TakeInCutFields(a, b)
+        SetPos(a, b)
         Copy()
         St.Delete(S, E)
         SetPos(S, S)

@@ -378,6 +378,13 @@ Public Class WdStory
         Return sb.ToString
     End Function
 
+    ''' <summary>Widens [a, b) to take in whole every field it cuts (not a field it lies inside).</summary>
+    Friend Sub TakeInCutFields(ByRef a As Integer, ByRef b As Integer)
+        For Each f In Fields()
+            If f.S < b AndAlso f.E >= a AndAlso Not (f.S < a AndAlso b <= f.E) Then a = Math.Min(a, f.S) : b = Math.Max(b, f.E + 1)
+        Next
+    End Sub
+
     Public Function RawText(a As Integer, b As Integer) As String
         a = Math.Max(0, a) : b = Math.Min(b, Txt.Length)
         If b <= a Then Return ""

@@ -143,17 +143,24 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J12_ListParagraphCitationsMergedIntoARange()
+    Public Sub J12_ListParagraphCitationsMergedThenSplit()
         Dim w = Open("@list 列表段落=[%1]", "见{REF _Ref1 \n \h|[1]}{REF _Ref2 \n \h|[2]}{REF _Ref3 \n \h|[3]}。",
                      "[列表段落]{bm _Ref1}甲{/bm _Ref1}", "[列表段落]{bm _Ref2}乙{/bm _Ref2}", "[列表段落]{bm _Ref3}丙{/bm _Ref3}")
         w.doc.Fields.Update()
-        Dim p = w.doc.Fields(1).Result.Start + 1
-        SelectText(w.doc, p, p)
-        DirectCast(Member(w.mf, "tsmiRefs"), ToolStripMenuItem).ShowDropDown()
-        DirectCast(Member(w.mf, "tsmiRefs"), ToolStripMenuItem).HideDropDown()
-        Assert.Equal(0, Click(w.mf, "tsmiConsecToggleMerge"))
+        Dim refs = DirectCast(Member(w.mf, "tsmiRefs"), ToolStripMenuItem)
+        Dim toggleAt = Sub(p As Integer)
+                           SelectText(w.doc, p, p)
+                           refs.ShowDropDown()
+                           refs.HideDropDown()
+                           Assert.Equal(0, Click(w.mf, "tsmiConsecToggleMerge"))
+                       End Sub
+        toggleAt(w.doc.Fields(1).Result.Start + 1)
         Assert.Equal("见[1-3]。", Paras(w.doc)(0))
-        Assert.Equal(4, w.doc.Fields.Count)
+        Dim dash = w.doc.Content
+        dash.Find.Execute(FindText:="-")
+        toggleAt(dash.Start)
+        Assert.Equal("见[1][2][3]。", Paras(w.doc)(0))
+        Assert.Equal(3, w.doc.Content.Paragraphs(1).Range.Fields.Count)
     End Sub
 
     <Fact>
