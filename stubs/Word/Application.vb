@@ -330,12 +330,6 @@ Public Class WdUndoRecord
         End Get
     End Property
 
-    Public ReadOnly Property IsRecording As Boolean
-        Get
-            Return names.Count > 0
-        End Get
-    End Property
-
     Public Sub EndCustomRecord() Implements Word.UndoRecord.EndCustomRecord
         If names.Count > 0 Then names.Pop()
     End Sub

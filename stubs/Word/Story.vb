@@ -443,16 +443,5 @@ Public Class WdStory
         Return j
     End Function
 
-    Public Function WordStart(i As Integer) As Integer
-        If i <= 0 Then Return 0
-        Dim p = ParStartAt(i)
-        Dim j = p
-        While j < Txt.Length
-            Dim k = WordEnd(j)
-            If k > i Then Return j
-            j = k
-        End While
-        Return p
-    End Function
 #End Region
 End Class

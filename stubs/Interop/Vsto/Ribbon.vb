@@ -38,7 +38,6 @@ Namespace Global.Microsoft.Office.Tools.Ribbon
         Public Property Name As String
         Public Property Tag As Object
         Public Property Label As String
-        Public Property KeyTip As String
         Public Property Visible As Boolean = True
         Public Sub SuspendLayout()
         End Sub
