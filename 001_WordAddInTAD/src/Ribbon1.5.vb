@@ -494,6 +494,8 @@ Partial Public Class Ribbon1
         End If
         rbRegulateLayouts.SuperTip = prefix & TadStr.ttt4RegulateLayoutsWord & suffix
         rbRegUpdLayouts.SuperTip = prefix & TadStr.ttt4RegUpdLayoutsWord & suffix
+        rbRegulateLayouts.Enabled = Not mf.bUnreged
+        rbRegUpdLayouts.Enabled = Not mf.bUnreged
         TriggerItemsLoadingEvent4Mnu(sender)
     End Sub
 

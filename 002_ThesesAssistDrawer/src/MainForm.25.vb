@@ -607,6 +607,7 @@ Partial Public Class MainForm
         Next
 
         If ents.Count = 0 Then Exit Sub
+        rngB4Jump = selection.Range
 
         For Each ent In ents
             ' An endnote inside a merged group jumps to the whole group rather than to its own

@@ -135,6 +135,7 @@ Partial Public Class MainForm
             ' once.
             .Wrap = word.WdFindWrap.wdFindContinue
             If .Execute Then
+                rngB4Jump = sel.Range
                 If togglemanually Then
                     refview.ShowFieldCodes = False
                 Else

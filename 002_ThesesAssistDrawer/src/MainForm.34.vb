@@ -358,6 +358,8 @@ Partial Public Class MainForm
 #End Region
 
 #Region "multi-functions"
+    Friend separateFigCapForm As SeparateFigCapForm
+    Friend shareFigCapForm As ShareFigCapForm
     Private Sub MFLSeparateFigCap()
         With wdObj.Selection
             '要用Selection的InlineShapes才行。。因为要选择。

@@ -25,7 +25,7 @@ Partial Public Class MainForm
                     doc.Range(.Paragraphs(1).Range.End - 1, .Paragraphs(1).Range.End - 1).Select()
                     .TypeParagraph()
                 End If
-            ElseIf .InlineShapes.Count <> 0 Then
+            ElseIf .InlineShapes.Count <> 0 AndAlso Not (.Tables.Count <> 0 AndAlso .End >= .Tables(1).Range.End) Then
                 Dim figRng As Word.Range = .InlineShapes(1).Range
                 Dim paraRng As Word.Range = figRng.Paragraphs(1).Range
                 If cp.pos = 0 Then

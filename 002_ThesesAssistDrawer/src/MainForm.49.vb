@@ -337,8 +337,8 @@ Partial Public Class MainForm
     Friend Sub ChangeBkImage()
         Dim bmp As New Bitmap(Math.Max(ClientSize.Width, 1), Math.Max(ClientSize.Height, 1))
         Dim rect As New Rectangle(Point.Empty, bmp.Size)
-        Dim mats = {"paint1", "paint2", "wood", "gold", "copper", "silver"}
-        Dim matColors = {Color.SteelBlue, Color.IndianRed, Color.SaddleBrown, Color.Goldenrod, Color.Chocolate, Color.Silver}
+        Dim mats = {"paint1", "paint2", "wood", "copper", "silver", "gold"}
+        Dim matColors = {Color.SteelBlue, Color.IndianRed, Color.SaddleBrown, Color.Chocolate, Color.Silver, Color.Goldenrod}
         Dim mat As Integer = Math.Abs(DrawerMat) Mod mats.Length
         Using g As Graphics = Graphics.FromImage(bmp)
             g.Clear(Color.FromArgb(FormColor))

@@ -992,6 +992,7 @@ Partial Public Class MainForm
         tsmiWood.Click, tsmiCopper.Click, tsmiSilver.Click, tsmiGold.Click
         ClearAndCheckMenuItem(sender)
         DrawerMat = Array.IndexOf(DrawerMatItems(), sender)
+        ChangeBkImage()
     End Sub
 
     Private Sub tsmiOpenPhotosDir_Click(sender As Object, e As EventArgs) Handles tsmiOpenPhotosDir.Click

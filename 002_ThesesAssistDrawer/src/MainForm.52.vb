@@ -15,6 +15,9 @@ Partial Public Class MainForm
                 Case TAD.AutoRngSwitchType.SwitchTableColumns : AutoSwitchRngTableColumnsWrapper()
                 Case Else : AutoSwitchRngTableCellsWrapper()
             End Select
+        ElseIf NavSelectOn AndAlso Sel.Start = Sel.End AndAlso Sel.Paragraphs(1).OutlineLevel <> Word.WdOutlineLevel.wdOutlineLevelBodyText Then
+            '导航选择：光标置于标题时选中其章节
+            CommitSelectChapSec()
         End If
         '选定一个域时，由timerShowCms弹出文献类型或载体标识菜单
         If AutoPopRefTypeOptions AndAlso Sel.Range.Fields.Count = 1 Then

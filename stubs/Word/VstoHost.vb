@@ -235,7 +235,11 @@ Public Class VstoHost
         If loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
         For Each x In ChildrenOf(c).ToList
             Dim f = Find(x, id, loadDynamic)
-            If f IsNot Nothing Then Return f
+            If f IsNot Nothing Then
+                ' A user opens a dynamic menu before clicking in it: its ItemsLoading runs first.
+                If Not loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
+                Return f
+            End If
         Next
         Return Nothing
     End Function

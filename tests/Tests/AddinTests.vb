@@ -210,7 +210,20 @@ Public Class AddinTests
         Assert.True(addin.mf.ribbonUseAllowed)
         Assert.True(ctl("sbCreateTemplate").Enabled)
         Assert.False(ctl("rbStartAddin").Visible)
+        CType(ctl("mnuFormat"), RibbonMenu).PerformItemsLoading()
+        Assert.False(ctl("rbRegulateLayouts").Enabled)
         addin.OnShutdown()
+    End Sub
+
+    <Fact>
+    Public Sub ComRegulateLayoutsRefusedWhenUnregistered()
+        Dim c = LoadCom(New TestRibbonUI)
+        ClickCom(c, "rbStartAddin")
+        Dim menu = XDocument.Parse(c.DynamicMenu_GetContent(New TestControl("mnuFormat")))
+        For Each id In {"rbRegulateLayouts", "rbRegUpdLayouts"}
+            Dim getEnabled = menu.Descendants().Single(Function(x) x.@id = id).@getEnabled
+            Assert.False(CBool(GetType(Connect).GetMethod(getEnabled).Invoke(c, {New TestControl(id)})))
+        Next
     End Sub
 
     ' One job a group through the COM ribbon's callbacks, behind the licence gate (PrepareAddin).

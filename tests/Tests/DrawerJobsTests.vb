@@ -23,10 +23,16 @@ Public Class DrawerJobsTests
 
     <Fact>
     Public Sub J4_NavigationSelectToggle()
-        Dim w = Open("[标题 1]绪论")
+        Dim w = Open("[标题 1]绪论", "正文。", "[标题 1]结论")
         Click(w.mf, "tsmiNavSelect")
         Assert.True(CBool(Member(w.mf, "NavSelectOn")))
         Assert.Equal(TadStrings.tsmiTextNavSelectOn, DirectCast(Member(w.mf, "tsmiNavSelect"), ToolStripMenuItem).Text)
+        SelectText(w.doc, 4, 4)
+        Assert.Equal(4, w.doc.Application.Selection.End)
+        SelectText(w.doc, 1, 1)
+        Assert.Equal("绪论" & vbCr & "正文。" & vbCr, w.doc.Application.Selection.Text)
+        ' Off again: the engine stays on the shared Word's selection changes.
+        Click(w.mf, "tsmiNavSelect")
     End Sub
 
     <Fact>
@@ -67,6 +73,22 @@ Public Class DrawerJobsTests
         Click(w.mf, "tsmiDelEmptyParas")
         Assert.Equal({"第一段。", "第二段。"}, Paras(w.doc).Where(Function(p) p <> "").ToArray)
         Assert.Equal(2, w.doc.Content.Paragraphs.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J9_TwoPicturesShareOneCaptionOrGetOneEach()
+        For Each item In {"tsmiShareFigCap", "tsmiSeparateFigCap"}
+            Dim w = Open("正文。", "{pic 100x50}{pic 100x50}", "")
+            SelectText(w.doc, 4, 6)
+            Run(w.mf, "PreCheck4tsmiMultiFigLayout")
+            Assert.True(DirectCast(Member(w.mf, item), ToolStripMenuItem).Enabled)
+            Click(w.mf, item)
+            Dim tbl = w.doc.Tables(1).Range
+            Assert.Equal(2, tbl.InlineShapes.Count)
+            Dim seqs = w.doc.Fields.Cast(Of Word.Field).Where(Function(f) f.Code.Text.Contains("SEQ 图")).ToList
+            Assert.Equal(If(item = "tsmiShareFigCap", 1, 2), seqs.Count)
+            Assert.All(seqs, Sub(f) Assert.Equal(item = "tsmiSeparateFigCap", f.Result.Start < tbl.End))
+        Next
     End Sub
 
     <Fact>
@@ -245,6 +267,17 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
+    Public Sub J21_ReturnToTheLocationBeforeAJump()
+        Dim w = Open("甲{REF _TadItm1 \r \h|[1]}。", "[标题 1]{bm _RefsStartLoc/}参考文献", "[参考文献]{bm _TadItm1}李四. 专著乙.{/bm _TadItm1}", "{bm _RefsEndLoc/}")
+        Dim item = w.doc.Content.Paragraphs(3).Range.Start + 2
+        SelectText(w.doc, item, item)
+        Assert.Equal(0, Run(w.mf, "AddinReturnRefCRLoc"))
+        Assert.True(w.doc.Application.Selection.End < w.doc.Content.Paragraphs(1).Range.End)
+        Assert.Equal(0, Click(w.mf, "tsmiReturnLocB4Jump"))
+        Assert.Equal(item, w.doc.Application.Selection.Start)
+    End Sub
+
+    <Fact>
     Public Sub J23_CheckBoxInserted()
         Dim w = Open("同意")
         SelectText(w.doc, 2, 2)
@@ -258,6 +291,8 @@ Public Class DrawerJobsTests
         Click(w.mf, "tsmiPaint2")
         Assert.Equal(1, CInt(Member(w.mf, "DrawerMat")))
         Assert.True(DirectCast(Member(w.mf, "tsmiPaint2"), ToolStripMenuItem).Checked)
+        Click(w.mf, "tsmiCopper")
+        Assert.Equal(Color.Chocolate.ToArgb, DirectCast(w.mf.BackgroundImage, Bitmap).GetPixel(1, 1).ToArgb)
         SelectText(w.doc, 0, 4)
         Click(w.mf, "tsmiDelSpaces")
         Assert.Equal("ab", w.doc.Content.Paragraphs(1).Range.Text.TrimEnd(ChrW(13)))
