@@ -89,8 +89,9 @@ Partial Public Class MainForm
         Dim cps As New List(Of ModTypeDef.CaptionParams) From {CapParsForFig(0), CapParsForTab(0), CapParsForEqu}
         If BilinForFig.isBilin Then cps.Add(CapParsForFig(1))
         If BilinForTab.isBilin Then cps.Add(CapParsForTab(1))
+        Dim done As New HashSet(Of String)
         For Each cp As ModTypeDef.CaptionParams In cps
-            CreateStyle4Caption(doc, cp.styleName, cp, cp.fontName, WesternFontName)
+            If done.Add(cp.styleName) Then CreateStyle4Caption(doc, cp.styleName, cp, cp.fontName, WesternFontName)
         Next
     End Sub
 

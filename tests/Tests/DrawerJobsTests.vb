@@ -212,9 +212,9 @@ Public Class DrawerJobsTests
     <Fact>
     Public Sub J18_CaptionFormatUpdated()
         Dim w = Open("正文。")
-        Dim styleName As String = Member(w.mf, "CapParsForFig")(0).styleName
+        Dim fig = Member(w.mf, "CapParsForFig")(0)
         Assert.Equal(1, Click(w.mf, "tsmiUpdateCaptionFormat"))
-        Assert.Contains(w.doc.Styles.Cast(Of Word.Style), Function(s) s.NameLocal = styleName)
+        Assert.Equal(CStr(fig.fontName), StyleOf(w.doc, fig.styleName).Font.NameFarEast)
     End Sub
 
     <Fact>
