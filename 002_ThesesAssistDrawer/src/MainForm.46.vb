@@ -132,7 +132,7 @@ Partial Public Class MainForm
         Next
         ApplyThesisStyle(doc, ts.headerStyle, 0)
         ApplyThesisStyle(doc, ts.footerStyle, 0)
-        ApplyThesisStyle(doc, ts.refsListStyle, 0)
+        If ts.refsListStyle.styleName <> ts.normalStyle.styleName Then ApplyThesisStyle(doc, ts.refsListStyle, 0)
         ApplyThesisStyle(doc, ts.appendixHeadStyle, 1)
         ModifyStyles4Tocs(doc)
         ModifyStyles4Captions(doc)

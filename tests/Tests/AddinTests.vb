@@ -412,6 +412,7 @@ Public Class AddinTests
         Dim c = StartedCom()
         Dim dialogs = RunJob(Sub() ClickCom(c, "rbUpdateLayouts"))
         Assert.Equal(WdApplication.Current.CentimetersToPoints(2.5F), doc.PageSetup.TopMargin, 2)
+        Assert.Equal(WdApplication.Current.CentimetersToPoints(0.85F), StyleOf(doc, "正文").ParagraphFormat.FirstLineIndent, 2)
         Assert.Contains("更新格式完成", String.Join("", dialogs))
     End Sub
 
