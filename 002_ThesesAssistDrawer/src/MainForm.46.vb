@@ -208,19 +208,22 @@ Partial Public Class MainForm
     ''' Each short text paragraph that starts with a manual heading number gets the heading style
     ''' of its level (the number is erased when the template numbers headings itself); other text
     ''' paragraphs get the body style, except centred ones, which are left as they are. Tables,
-    ''' pictures, equations, captions and empty paragraphs are skipped.
+    ''' pictures, equations, captions, headings, contents entries and empty paragraphs are skipped.
     ''' </summary>
     Private Sub UpdateDocParas(doc As Word.Document, paras As Word.Paragraphs, sPrgS As String, lCount As Integer, ByRef lIndex As Integer, science As Boolean)
         Dim ts As ModTypeDef.TemplateSetup = ThesisTemplateSetups(CurTemplateSetupID)
         Dim hs() As ModTypeDef.ThesisHeadingStyle = GetHeadingStyles(ts)
         Dim eraseNum As Boolean = ts.chapSec.headingNumIncluded
         Dim regs As List(Of String()) = If(science, GetRegStrsListScience(), GetRegStrsListLiterature())
+        Dim tocs As List(Of Word.Range) = (From toc As Word.TableOfContents In doc.TablesOfContents Select toc.Range).ToList
         For Each para As Word.Paragraph In paras
             UpdateStatusBar(sPrgS, lCount, lIndex)
             prgsForm.IncrePrgs()
             Dim rng As Word.Range = para.Range
             If rng.Tables.Count <> 0 OrElse CheckEmptyPara(para) OrElse rng.InlineShapes.Count <> 0 OrElse rng.OMaths.Count <> 0 Then Continue For
-            If IsStyleCaption(CType(para.Style, Word.Style).NameLocal) Then Continue For
+            Dim sn As String = CType(para.Style, Word.Style).NameLocal
+            If IsStyleCaption(sn) OrElse hs.Any(Function(h) h.styleName = sn) OrElse Enumerable.Range(0, 9).Any(Function(i) GetTocStyleName(i) = sn) Then Continue For
+            If tocs.Any(Function(r) rng.End > r.Start AndAlso rng.Start < r.End) Then Continue For
             Dim styleName As String = ""
             Dim txt As String = Trim(rng.Text)
             If txt.Length <= 40 AndAlso Not Regex.IsMatch(txt, "[。；;，,]\s*$") Then
