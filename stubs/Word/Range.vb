@@ -225,6 +225,12 @@ Public Class WdRange
     Public Sub Paste() Implements Word.Range.Paste
         Dim frag = Doc.App.Clip
         If frag Is Nothing Then Return
+        Dim c0 = WdTable.CellAt(St, S)
+        If c0 IsNot Nothing AndAlso frag.Tag.Any(Function(t) TypeOf t Is CellTag) Then
+            Dim r = WdTable.PasteCells(c0, frag)
+            SetPos(r.Item1, r.Item2)
+            Return
+        End If
         Dim a = S
         St.Delete(S, E)
         St.InsertFragment(a, frag)

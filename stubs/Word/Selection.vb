@@ -337,7 +337,24 @@ Public Class WdSelection
     End Sub
 
     Public Sub Copy() Implements Word.Selection.Copy
-        R.Copy()
+        If Block Is Nothing Then
+            R.Copy()
+            Return
+        End If
+        ' A block of cells (a column) is copied without the cells beside it, its rows parted by end-of-row marks.
+        Dim frag As New Fragment, text = ""
+        Dim cells = BlockCells()
+        For Each c In cells
+            If c IsNot cells(0) AndAlso c.Row <> cells(cells.IndexOf(c) - 1).Row Then
+                frag.Text &= WdStory.CellMark : frag.Fmt.Add(FmtBag.Empty) : frag.Par.Add(FmtBag.Empty)
+                frag.Tag.Add(New CellTag With {.Table = c.Table, .RowEnd = True})
+            End If
+            Dim p = R.St.Copy(c.S, c.E + 1)
+            frag.Text &= p.Text : frag.Fmt.AddRange(p.Fmt) : frag.Par.AddRange(p.Par) : frag.Tag.AddRange(p.Tag)
+            text &= R.St.TextOf(c.S, c.E + 1)
+        Next
+        If Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row) Then frag.Columns = Math.Abs(Block.Item5 - Block.Item3) + 1
+        Doc.App.SetClipboard(frag, text)
     End Sub
 
     Public Sub Cut() Implements Word.Selection.Cut
@@ -356,7 +373,15 @@ Public Class WdSelection
             app.SetClipboard(Nothing, sysText)
         End If
         If app.Clip Is Nothing Then Return
-        Dim a = R.S
+        If Block IsNot Nothing AndAlso app.Clip.Columns > 0 AndAlso Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row) Then
+            ' Whole columns pasted on whole columns go in as new columns before them, as Word inserts them.
+            Dim col = Math.Min(Block.Item3, Block.Item5)
+            For k = 1 To app.Clip.Columns
+                WdTable.InsertColumn(Block.Item1, col)
+            Next
+            Dim c0 = WdTable.CellsOf(Block.Item1).First(Function(c) c.Col = col)
+            R.SetPos(c0.S, c0.S)
+        End If
         R.Paste()
         SetRange(R.St, R.E, R.E)
     End Sub
@@ -471,13 +496,15 @@ Public Class WdSelection
 
     Public ReadOnly Property Cells As Word.Cells Implements Word.Selection.Cells
         Get
-            If Block IsNot Nothing Then
-                Return New WdCells(WdTable.CellsOf(Block.Item1).Where(Function(c) c.Row >= Block.Item2 AndAlso c.Row <= Block.Item4 AndAlso
-                                                                          c.Col >= Math.Min(Block.Item3, Block.Item5) AndAlso c.Col <= Math.Max(Block.Item3, Block.Item5)).ToList)
-            End If
+            If Block IsNot Nothing Then Return New WdCells(BlockCells())
             Return R.Cells
         End Get
     End Property
+
+    Private Function BlockCells() As List(Of CellInfo)
+        Return WdTable.CellsOf(Block.Item1).Where(Function(c) c.Row >= Block.Item2 AndAlso c.Row <= Block.Item4 AndAlso
+                                                      c.Col >= Math.Min(Block.Item3, Block.Item5) AndAlso c.Col <= Math.Max(Block.Item3, Block.Item5)).ToList
+    End Function
 
     Public ReadOnly Property Sections As Word.Sections Implements Word.Selection.Sections
         Get

@@ -65,6 +65,12 @@ Public Class Fragment
     Public Fmt As New List(Of FmtBag)
     Public Par As New List(Of FmtBag)
     Public Tag As New List(Of Object)
+    ''' <summary>How many whole columns of a table it holds, copied from a selection of them (0: none).</summary>
+    Public Columns As Integer
+
+    Public Function Part(a As Integer, b As Integer) As Fragment
+        Return New Fragment With {.Text = Text.Substring(a, b - a), .Fmt = Fmt.GetRange(a, b - a), .Par = Par.GetRange(a, b - a), .Tag = Tag.GetRange(a, b - a)}
+    End Function
 End Class
 
 Public Class WdStory

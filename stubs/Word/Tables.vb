@@ -102,6 +102,30 @@ Public Class WdTable
         t.Anchor.SetPos(s0, e0)
     End Sub
 
+    ''' <summary>
+    ''' Pastes copied cells over the cells from first on, row by row, each replacing a cell's text, as Word pastes
+    ''' cells over cells; returns the start and end of the cells pasted.
+    ''' </summary>
+    Public Shared Function PasteCells(first As CellInfo, frag As Fragment) As Tuple(Of Integer, Integer)
+        Dim rows As New List(Of List(Of Fragment)) From {New List(Of Fragment)}
+        Dim a = 0
+        For i = 0 To frag.Text.Length - 1
+            Dim ct = TryCast(frag.Tag(i), CellTag)
+            If frag.Text(i) <> WdStory.CellMark OrElse ct Is Nothing Then Continue For
+            If ct.RowEnd Then rows.Add(New List(Of Fragment)) Else rows.Last.Add(frag.Part(a, i))
+            a = i + 1
+        Next
+        Dim t = first.Table, r0 = first.Row, c0 = first.Col
+        Dim inPaste = Function(c As CellInfo) c.Row >= r0 AndAlso c.Row - r0 < rows.Count AndAlso c.Col >= c0 AndAlso c.Col - c0 < rows(c.Row - r0).Count
+        For Each c In CellsOf(t).Where(inPaste).Reverse.ToList
+            t.Anchor.St.Delete(c.S, c.E)
+            t.Anchor.St.InsertFragment(c.S, rows(c.Row - r0)(c.Col - c0))
+        Next
+        Dim done = CellsOf(t).Where(inPaste).ToList
+        If done.Count = 0 Then Return Tuple.Create(first.S, first.S)
+        Return Tuple.Create(done.First.S, done.Last.E + 1)
+    End Function
+
     ''' <summary>Pastes tab/line separated text into the cells from the selection's first cell on.</summary>
     Public Shared Sub PasteGrid(sel As WdSelection, text As String)
         Dim c0 = CellAt(sel.R.St, sel.R.S)
@@ -451,12 +475,20 @@ End Class
 Public Class WdRow
     Implements Word.Row
     Private ReadOnly T As TableData
-    Private ReadOnly Idx As Integer
+    ''' <summary>At its end-of-row mark: a row stays itself when rows are added or removed before it, as Word's does.</summary>
+    Private ReadOnly Mark As New Span
 
     Public Sub New(t As TableData, idx As Integer)
         Me.T = t
-        Me.Idx = idx
+        Dim c = WdTable.CellsOf(t).LastOrDefault(Function(x) x.Row = idx)
+        If c IsNot Nothing Then Mark.Attach(t.Anchor.St, c.E + 1, c.E + 1)
     End Sub
+
+    Private ReadOnly Property Idx As Integer
+        Get
+            Return WdColumn.CellOf(T, Mark).Row
+        End Get
+    End Property
 
     Friend Function Cells0() As List(Of CellInfo)
         Return WdTable.CellsOf(T).Where(Function(c) c.Row = Idx).ToList
@@ -550,12 +582,25 @@ End Class
 Public Class WdColumn
     Implements Word.Column
     Private ReadOnly T As TableData
-    Private ReadOnly Idx As Integer
+    ''' <summary>At its first cell's mark: a column stays itself when columns are added or removed before it, as Word's does.</summary>
+    Private ReadOnly Mark As New Span
 
     Public Sub New(t As TableData, idx As Integer)
         Me.T = t
-        Me.Idx = idx
+        Dim c = WdTable.CellsOf(t).FirstOrDefault(Function(x) x.Col = idx)
+        If c IsNot Nothing Then Mark.Attach(t.Anchor.St, c.E, c.E)
     End Sub
+
+    Private ReadOnly Property Idx As Integer
+        Get
+            Return CellOf(T, Mark).Col
+        End Get
+    End Property
+
+    Friend Shared Function CellOf(t As TableData, mark As Span) As CellInfo
+        Dim c = If(mark.St Is Nothing, Nothing, WdTable.CellAt(mark.St, mark.S))
+        Return If(c IsNot Nothing AndAlso c.Table Is t, c, New CellInfo)
+    End Function
 
     Private Function Cells0() As List(Of CellInfo)
         Return WdTable.CellsOf(T).Where(Function(c) c.Col = Idx).ToList

@@ -304,18 +304,23 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J10_CellsSwitchedWhenSelectionMoves()
+    Public Sub J10_CellsThenRowsSwitchedWhenSelectionMoves()
         Dim w = Open("| 甲 | 乙 |", "| 丙 | 丁 |")
         SetMember(w.mf, "created4mRibbon", True)
         Dim tbl = w.doc.Tables(1)
-        tbl.Cell(1, 1).Range.Select()
-        Run(w.mf, "CommitSwitchRngTableCells")
-        Using New Dismisser
-            tbl.Cell(2, 2).Range.Select()
-        End Using
-        Assert.False(CBool(Member(w.mf, "autoRngSwitching")))
+        Dim switch = Sub(commit As String, from As Word.Cell, [to] As Word.Cell)
+                         from.Range.Select()
+                         Run(w.mf, commit)
+                         Using New Dismisser
+                             [to].Range.Select()
+                         End Using
+                         Assert.False(CBool(Member(w.mf, "autoRngSwitching")))
+                     End Sub
+        switch("CommitSwitchRngTableCells", tbl.Cell(1, 1), tbl.Cell(2, 2))
         Assert.StartsWith("丁", tbl.Cell(1, 1).Range.Text)
         Assert.StartsWith("甲", tbl.Cell(2, 2).Range.Text)
+        switch("CommitSwitchRngTableRows", tbl.Cell(1, 2), tbl.Cell(2, 1))
+        Assert.Equal({"丙", "甲", "丁", "乙"}, tbl.Range.Cells.Cast(Of Word.Cell).Select(Function(c) c.Range.Text.TrimEnd(ChrW(13), ChrW(7))))
     End Sub
 
 End Class
