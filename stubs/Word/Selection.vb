@@ -110,6 +110,14 @@ Public Class WdSelection
     End Sub
 
     Public Function Delete(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Selection.Delete
+        If Parts.Count > 1 Then
+            ' A selection of several parts loses them all, as Word deletes every part.
+            For Each p In Parts.Where(Function(x) x.E > x.S)
+                p.Delete()
+            Next
+            SetRange(R.St, R.S, R.S)
+            Return 1
+        End If
         Return R.DeleteIn(IntArg(Unit, 1), IntArg(Count, 1), True)
     End Function
 

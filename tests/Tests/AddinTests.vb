@@ -251,6 +251,15 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub HeadingTypedNumberCleared()
+        Dim doc = OpenDoc("@list 标题 1=第%1章;标题 2=%1.%2", "[标题 1]绪论", "[标题 2]1.2 研究背景")
+        Dim c = StartedCom()
+        SelectFound(doc, "1.2 研究背景")
+        RunJob(Sub() ClickCom(c, "rbClearTextNum"))
+        Assert.Contains("[标题 2]研究背景", doc.ToText())
+    End Sub
+
+    <Fact>
     Public Sub ChapterNumberingChinese()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
