@@ -301,7 +301,9 @@ Public Class WdSelection
 #Region "Insertions"
     Public Sub InsertBreak(Optional ByRef Type As Object = Nothing) Implements Word.Selection.InsertBreak
         Dim kind = IntArg(Type, 7)
-        If R.E > R.S Then R.St.Delete(R.S, R.E)
+        ' A section break goes just before the selection, which it keeps; other breaks replace it.
+        Dim keep = If(kind >= 2 AndAlso kind <= 5, R.E - R.S, 0)
+        If R.E > R.S AndAlso keep = 0 Then R.St.Delete(R.S, R.E)
         Dim st = R.St
         Dim p = Math.Min(R.S, st.Length - 1)
         If kind = 6 OrElse kind = 8 OrElse kind = 9 OrElse kind = 11 Then
@@ -325,7 +327,7 @@ Public Class WdSelection
         End If
         st.Insert(p, ChrW(12).ToString)
         st.Tag(p) = tag
-        SetRange(st, p + 1, p + 1)
+        SetRange(st, p + 1, p + 1 + keep)
     End Sub
 
     Public Sub InsertSymbol(CharacterNumber As Integer, Optional ByRef Font As Object = Nothing, Optional ByRef Unicode As Object = Nothing, Optional ByRef Bias As Object = Nothing) Implements Word.Selection.InsertSymbol

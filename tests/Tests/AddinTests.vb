@@ -348,9 +348,11 @@ Public Class AddinTests
     Public Sub PageLandscapeSection()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        PlaceCursor(doc, "本文的结论")
+        SelectFound(doc, "本文的结论")
         RunJob(Sub() ClickCom(c, "rbPageLandscape"))
         Assert.Contains("---section---", doc.ToText())
+        PlaceCursor(doc, "本文的结论")
+        Assert.Equal(1, CInt(WdApplication.Current.Selection.PageSetup.Orientation))
     End Sub
 
     <Fact>
