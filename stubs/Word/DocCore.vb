@@ -208,10 +208,14 @@ Partial Public Class WdDocument
                 Dim ns = n.Body.St
                 Dim a = n.Body.S, b = n.Body.E
                 n.Body.St = Nothing
+                Dim prev As Span = Nothing
                 If b >= ns.Length AndAlso a > 0 Then
+                    ' The last note goes with the mark before it: the note before ends in the story's last mark, its text whole.
+                    prev = NoteRefs(n.IsEndnote).Select(Function(kv) kv.Value.Body).FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.St Is ns AndAlso x.E = a)
                     a -= 1 : b -= 1
                 End If
                 ns.Delete(a, b)
+                If prev IsNot Nothing Then prev.E = a + 1
             End If
         End If
     End Sub

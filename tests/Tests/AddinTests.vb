@@ -436,6 +436,15 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub NoteDeleteTheLast()
+        Dim doc = OpenDoc("甲{fn 注一}乙{fn 注二}。")
+        Dim c = StartedCom()
+        doc.Range(3, 4).Select()
+        RunJob(Sub() ClickCom(c, "rbDelNote"))
+        Assert.Contains("甲{fn 注一}乙。", doc.ToText())
+    End Sub
+
+    <Fact>
     Public Sub NoteJumpToEndnote()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
