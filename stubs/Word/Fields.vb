@@ -48,6 +48,10 @@ Public Class WdField
         Set(value As Boolean)
             Info.ShowCodes = value
             St.Version += 1
+            ' A field in a shown code, showing its code, has the insertion point just after it move to its start.
+            Dim f = FieldEngine.FindSpan(St, Info), sel = St.Doc.App.Sel
+            If value AndAlso f?.Parent IsNot Nothing AndAlso f.Parent.Info.ShowCodes AndAlso f.S < f.Parent.CodeEnd AndAlso
+               sel.R.St Is St AndAlso sel.R.S = f.E + 1 AndAlso sel.R.E = f.E + 1 Then sel.SetRange(St, f.S, f.S)
         End Set
     End Property
 
@@ -144,7 +148,7 @@ Public Class WdFields
             If collapsed AndAlso selHere Then sel.SetRange(rr.St, s0 + 2, s0 + 2)
         Else
             Dim code = (kw & " " & txt).Trim
-            If Not Has(PreserveFormatting) OrElse CBool(PreserveFormatting) Then code &= " \* MERGEFORMAT"
+            If Has(PreserveFormatting) AndAlso CBool(PreserveFormatting) Then code &= " \* MERGEFORMAT"
             info = FieldEngine.Insert(rr.St, rr.S, rr.E, code)
         End If
         Return New WdField(rr.St, info)

@@ -376,6 +376,19 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub HeaderHeadingSwitchNestsItsFields()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectFound(doc, "研究内容")
+        RunJob(Sub() ClickCom(c, "rbRecordRef"))
+        doc.ActiveWindow.ActivePane.View.SeekView = Microsoft.Office.Interop.Word.WdSeekView.wdSeekCurrentPageHeader
+        RunJob(Sub() ClickCom(c, "rbHeadingSwitch"))
+        Dim header = doc.ToText().Split(vbLf(0)).Single(Function(l) l.StartsWith("@header "))
+        Assert.StartsWith("@header { IF { =MOD({ PageRef _TadHea", header)
+        Assert.EndsWith("{ StyleRef ""标题 2"" |研究背景}"" |第1章 绪论}", header)
+    End Sub
+
+    <Fact>
     Public Sub EditReferencesEndnoteStyle()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
