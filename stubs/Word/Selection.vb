@@ -110,6 +110,14 @@ Public Class WdSelection
     End Sub
 
     Public Function Delete(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Selection.Delete
+        If Parts.Count > 1 Then
+            ' A selection of several parts loses them all, as Word deletes every part.
+            For Each p In Parts.Where(Function(x) x.E > x.S)
+                p.Delete()
+            Next
+            SetRange(R.St, R.S, R.S)
+            Return 1
+        End If
         Return R.DeleteIn(IntArg(Unit, 1), IntArg(Count, 1), True)
     End Function
 
@@ -293,7 +301,9 @@ Public Class WdSelection
 #Region "Insertions"
     Public Sub InsertBreak(Optional ByRef Type As Object = Nothing) Implements Word.Selection.InsertBreak
         Dim kind = IntArg(Type, 7)
-        If R.E > R.S Then R.St.Delete(R.S, R.E)
+        ' A section break goes just before the selection, which it keeps; other breaks replace it.
+        Dim keep = If(kind >= 2 AndAlso kind <= 5, R.E - R.S, 0)
+        If R.E > R.S AndAlso keep = 0 Then R.St.Delete(R.S, R.E)
         Dim st = R.St
         Dim p = Math.Min(R.S, st.Length - 1)
         If kind = 6 OrElse kind = 8 OrElse kind = 9 OrElse kind = 11 Then
@@ -317,7 +327,7 @@ Public Class WdSelection
         End If
         st.Insert(p, ChrW(12).ToString)
         st.Tag(p) = tag
-        SetRange(st, p + 1, p + 1)
+        SetRange(st, p + 1, p + 1 + keep)
     End Sub
 
     Public Sub InsertSymbol(CharacterNumber As Integer, Optional ByRef Font As Object = Nothing, Optional ByRef Unicode As Object = Nothing, Optional ByRef Bias As Object = Nothing) Implements Word.Selection.InsertSymbol
@@ -337,7 +347,24 @@ Public Class WdSelection
     End Sub
 
     Public Sub Copy() Implements Word.Selection.Copy
-        R.Copy()
+        If Block Is Nothing Then
+            R.Copy()
+            Return
+        End If
+        ' A block of cells (a column) is copied without the cells beside it, its rows parted by end-of-row marks.
+        Dim frag As New Fragment, text = ""
+        Dim cells = BlockCells()
+        For Each c In cells
+            If c IsNot cells(0) AndAlso c.Row <> cells(cells.IndexOf(c) - 1).Row Then
+                frag.Text &= WdStory.CellMark : frag.Fmt.Add(FmtBag.Empty) : frag.Par.Add(FmtBag.Empty)
+                frag.Tag.Add(New CellTag With {.Table = c.Table, .RowEnd = True})
+            End If
+            Dim p = R.St.Copy(c.S, c.E + 1)
+            frag.Text &= p.Text : frag.Fmt.AddRange(p.Fmt) : frag.Par.AddRange(p.Par) : frag.Tag.AddRange(p.Tag)
+            text &= R.St.TextOf(c.S, c.E + 1)
+        Next
+        If Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row) Then frag.Columns = Math.Abs(Block.Item5 - Block.Item3) + 1
+        Doc.App.SetClipboard(frag, text)
     End Sub
 
     Public Sub Cut() Implements Word.Selection.Cut
@@ -356,7 +383,15 @@ Public Class WdSelection
             app.SetClipboard(Nothing, sysText)
         End If
         If app.Clip Is Nothing Then Return
-        Dim a = R.S
+        If Block IsNot Nothing AndAlso app.Clip.Columns > 0 AndAlso Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row) Then
+            ' Whole columns pasted on whole columns go in as new columns before them, as Word inserts them.
+            Dim col = Math.Min(Block.Item3, Block.Item5)
+            For k = 1 To app.Clip.Columns
+                WdTable.InsertColumn(Block.Item1, col)
+            Next
+            Dim c0 = WdTable.CellsOf(Block.Item1).First(Function(c) c.Col = col)
+            R.SetPos(c0.S, c0.S)
+        End If
         R.Paste()
         SetRange(R.St, R.E, R.E)
     End Sub
@@ -471,13 +506,15 @@ Public Class WdSelection
 
     Public ReadOnly Property Cells As Word.Cells Implements Word.Selection.Cells
         Get
-            If Block IsNot Nothing Then
-                Return New WdCells(WdTable.CellsOf(Block.Item1).Where(Function(c) c.Row >= Block.Item2 AndAlso c.Row <= Block.Item4 AndAlso
-                                                                          c.Col >= Math.Min(Block.Item3, Block.Item5) AndAlso c.Col <= Math.Max(Block.Item3, Block.Item5)).ToList)
-            End If
+            If Block IsNot Nothing Then Return New WdCells(BlockCells())
             Return R.Cells
         End Get
     End Property
+
+    Private Function BlockCells() As List(Of CellInfo)
+        Return WdTable.CellsOf(Block.Item1).Where(Function(c) c.Row >= Block.Item2 AndAlso c.Row <= Block.Item4 AndAlso
+                                                      c.Col >= Math.Min(Block.Item3, Block.Item5) AndAlso c.Col <= Math.Max(Block.Item3, Block.Item5)).ToList
+    End Function
 
     Public ReadOnly Property Sections As Word.Sections Implements Word.Selection.Sections
         Get

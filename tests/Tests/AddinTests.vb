@@ -264,6 +264,15 @@ Public Class AddinTests
     End Sub
 
     <Fact>
+    Public Sub HeadingTypedNumberCleared()
+        Dim doc = OpenDoc("@list 标题 1=第%1章;标题 2=%1.%2", "[标题 1]绪论", "[标题 2]1.2 研究背景")
+        Dim c = StartedCom()
+        SelectFound(doc, "1.2 研究背景")
+        RunJob(Sub() ClickCom(c, "rbClearTextNum"))
+        Assert.Contains("[标题 2]研究背景", doc.ToText())
+    End Sub
+
+    <Fact>
     Public Sub ChapterNumberingChinese()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
@@ -352,9 +361,11 @@ Public Class AddinTests
     Public Sub PageLandscapeSection()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
-        PlaceCursor(doc, "本文的结论")
+        SelectFound(doc, "本文的结论")
         RunJob(Sub() ClickCom(c, "rbPageLandscape"))
         Assert.Contains("---section---", doc.ToText())
+        PlaceCursor(doc, "本文的结论")
+        Assert.Equal(1, CInt(WdApplication.Current.Selection.PageSetup.Orientation))
     End Sub
 
     <Fact>
@@ -375,6 +386,19 @@ Public Class AddinTests
         PlaceCursor(doc, "本文的结论")
         RunJob(Sub() ClickCom(c, "rbInsertRef"))
         Assert.Contains("{ REF _TadHea", doc.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub HeaderHeadingSwitchNestsItsFields()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        SelectFound(doc, "研究内容")
+        RunJob(Sub() ClickCom(c, "rbRecordRef"))
+        doc.ActiveWindow.ActivePane.View.SeekView = Microsoft.Office.Interop.Word.WdSeekView.wdSeekCurrentPageHeader
+        RunJob(Sub() ClickCom(c, "rbHeadingSwitch"))
+        Dim header = doc.ToText().Split(vbLf(0)).Single(Function(l) l.StartsWith("@header "))
+        Assert.StartsWith("@header { IF { =MOD({ PageRef _TadHea", header)
+        Assert.EndsWith("{ StyleRef ""标题 2"" |研究背景}"" |第1章 绪论}", header)
     End Sub
 
     <Fact>
@@ -436,6 +460,15 @@ Public Class AddinTests
         PlaceCursor(doc, "系统结构")
         Dim dialogs = RunJob(Sub() ClickCom(c, "rbAddStyle"))
         Assert.Contains("题注", String.Join("", dialogs))
+    End Sub
+
+    <Fact>
+    Public Sub NoteDeleteTheLast()
+        Dim doc = OpenDoc("甲{fn 注一}乙{fn 注二}。")
+        Dim c = StartedCom()
+        doc.Range(3, 4).Select()
+        RunJob(Sub() ClickCom(c, "rbDelNote"))
+        Assert.Contains("甲{fn 注一}乙。", doc.ToText())
     End Sub
 
     <Fact>
