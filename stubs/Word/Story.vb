@@ -11,8 +11,8 @@ Public Class Span
 
     Friend Sub Attach(story As WdStory, s0 As Integer, e0 As Integer)
         If story IsNot St Then
+            story.Register(Me, St IsNot Nothing)
             St = story
-            story.Register(Me)
         End If
         SetPos(s0, e0)
     End Sub
@@ -107,7 +107,9 @@ Public Class WdStory
         Return Txt(i)
     End Function
 
-    Friend Sub Register(sp As Span)
+    ''' <summary>Keeps sp moving with edits; a span that comes back to this story is kept once.</summary>
+    Friend Sub Register(sp As Span, Optional again As Boolean = False)
+        If again AndAlso spans.Exists(Function(w) w.Target Is sp) Then Return
         If spans.Count > 256 AndAlso spans.Count Mod 256 = 0 Then spans.RemoveAll(Function(w) Not w.IsAlive)
         spans.Add(New WeakReference(sp))
     End Sub

@@ -392,9 +392,11 @@ Public Class AddinTests
     Public Sub HeaderHeadingSwitchNestsItsFields()
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
+        Dim view = doc.ActiveWindow.ActivePane.View
+        view.SeekView = Microsoft.Office.Interop.Word.WdSeekView.wdSeekCurrentPageHeader
         SelectFound(doc, "研究内容")
         RunJob(Sub() ClickCom(c, "rbRecordRef"))
-        doc.ActiveWindow.ActivePane.View.SeekView = Microsoft.Office.Interop.Word.WdSeekView.wdSeekCurrentPageHeader
+        view.SeekView = Microsoft.Office.Interop.Word.WdSeekView.wdSeekCurrentPageHeader
         RunJob(Sub() ClickCom(c, "rbHeadingSwitch"))
         Dim header = doc.ToText().Split(vbLf(0)).Single(Function(l) l.StartsWith("@header "))
         Assert.StartsWith("@header { IF { =MOD({ PageRef _TadHea", header)
