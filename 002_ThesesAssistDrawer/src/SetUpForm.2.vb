@@ -70,14 +70,7 @@ Partial Public Class SetUpForm
     Private Sub LoadAndSelItems4Caps(ByVal xBilinForFig As XElement, ByVal xBilinForTab As XElement)
         ' The combos must be filled before any SelectedIndex is set below. Setting an index beyond
         ' the item count throws.
-        Me.LoadItemsForFigCapLblCombo()
-        Me.LoadItemsForTabCapLblCombo()
-        Me.LoadItemsForEqCapLblCombo()
-        Me.SelItemForFigCapCombosAndChks()
-        Me.SelItemForTabCapCombosAndChks()
-        Me.SelItemForEqCapComboAndChks()
-        Me.LoadItemsForFigCapBilinCombos()
-        Me.LoadItemsForTabCapBilinCombos()
+        Me.SelItems4Caps()
 
         ' A missing isBilin or idxLbl1 element throws here, and on the import path that ends in
         ' the invalid-file message.

@@ -155,14 +155,7 @@ Partial Public Class SetUpForm
             chkChapNumLegal.Checked = .chapNumLegal
             chkAutoCapLvl.Checked = .autoCapLvl
             chkAutoCapUpdate.Checked = .autoCapUpdate
-            LoadItemsForFigCapLblCombo()
-            LoadItemsForTabCapLblCombo()
-            LoadItemsForEqCapLblCombo()
-            SelItemForFigCapCombosAndChks()
-            SelItemForTabCapCombosAndChks()
-            SelItemForEqCapComboAndChks()
-            LoadItemsForFigCapBilinCombos()
-            LoadItemsForTabCapBilinCombos()
+            SelItems4Caps()
             ShowBilin(.bilinForFig, chkFigCapBilingual, comboFigCapBilingual1, comboFigCapBilingual2, chkFigCapDelSpace)
             ShowBilin(.bilinForTab, chkTabCapBilingual, comboTabCapBilingual1, comboTabCapBilingual2, chkTabCapDelSpace)
         End With
