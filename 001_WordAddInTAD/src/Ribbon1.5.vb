@@ -56,7 +56,6 @@ Partial Public Class Ribbon1
         UpdateSbHeadingLvlN()
         mnuRefFormat.Visible = Not enVersion
         EnableCtrls(False)
-        If mf Is Nothing Then Return
         ChangeDrawerMat(mf.DrawerMat)
         SyncToggles()
         UpdateEditRefs()
@@ -163,12 +162,7 @@ Partial Public Class Ribbon1
     ''' Connect.StartTAD: the drawer program beside the add-in, with the argument "AddinWord".
     ''' </summary>
     Private Sub rbTAD_Click(ByVal sender As Object, ByVal e As RibbonControlEventArgs) Handles rbTAD.Click
-        Dim tadDir As String = Globals.ThisAddIn.GetTADdir()
-        If tadDir = "" Then
-            MessageBox.Show(My.Resources.AddinStrings.msgTadAlreadyUnhooked, TadStr.msgExceptionWord, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-            Return
-        End If
-        Dim exe As String = IO.Path.Combine(tadDir, "ThesesAssistDrawer.exe")
+        Dim exe As String = IO.Path.Combine(Globals.ThisAddIn.GetTADdir(), "ThesesAssistDrawer.exe")
         If IO.File.Exists(exe) Then
             Dim p As New Process
             p.StartInfo.FileName = exe

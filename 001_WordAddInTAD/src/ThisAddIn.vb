@@ -22,7 +22,6 @@ Namespace WordAddIn_TAD
         End Sub
 
         Private Sub ThisAddIn_Shutdown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shutdown
-            If mf Is Nothing Then Return
             mf.DisposeAddin()
             mf.Dispose()
         End Sub

@@ -259,7 +259,7 @@ Partial Public Class MainForm
             tsmiFrequentlyUsed.Enabled = True
         End If
     End Sub
-    Private Sub cmsFunctions_Closing(sender As Object, e As ToolStripDropDownClosingEventArgs) Handles cmsFunctions.Closing
+    Private Sub cmsFunctions_Closing(sender As Object, e As ToolStripDropDownClosingEventArgs)
     End Sub
     Private Sub tsmiMainFuncs_DropDownItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles tsmiMainFuncs.DropDownItemClicked
         If TypeOf e.ClickedItem Is ToolStripMenuItem Then
@@ -289,7 +289,7 @@ Partial Public Class MainForm
             End If
         End If
     End Sub
-    Private Sub cmsFunctions_VisibleChanged(sender As Object, e As EventArgs) Handles cmsFunctions.VisibleChanged
+    Private Sub cmsFunctions_VisibleChanged(sender As Object, e As EventArgs)
     End Sub
 #End Region
 

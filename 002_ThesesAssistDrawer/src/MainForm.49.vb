@@ -339,7 +339,7 @@ Partial Public Class MainForm
         Dim rect As New Rectangle(Point.Empty, bmp.Size)
         Dim mats = {"paint1", "paint2", "wood", "copper", "silver", "gold"}
         Dim matColors = {Color.SteelBlue, Color.IndianRed, Color.SaddleBrown, Color.Chocolate, Color.Silver, Color.Goldenrod}
-        Dim mat As Integer = Math.Abs(DrawerMat) Mod mats.Length
+        Dim mat As Integer = IIf(DrawerMat >= 0 AndAlso DrawerMat < 5, DrawerMat, 5)
         Using g As Graphics = Graphics.FromImage(bmp)
             g.Clear(Color.FromArgb(FormColor))
             If Not bPicFileNotFound AndAlso File.Exists(photoPath) Then

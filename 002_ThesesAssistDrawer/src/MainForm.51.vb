@@ -23,45 +23,12 @@ Partial Public Class MainForm
                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
     End Sub
 
-    ' Runs a whole-document layout job inside preTad/postTad and reports its end as the add-in twins do.
-    Private Sub RunLayoutJob(ByVal sender As Object, ByVal cmd As String, ByVal msgDone As String, ByVal job As Action)
+    ' The drawer's frame (message filter, pop-up) around an add-in twin, which keeps its own undo step and message.
+    Private Sub RunAddinJob(ByVal sender As Object, ByVal job As Action)
         MarkMenuItemUsed(sender)
-        Dim msg As String = msgDone
-        Dim ttl As String = IIf(wpsVersion, TadStrings.msgInfoWPS, TadStrings.msgInfoWord)
-        preTad(cmd)
-        Try
-            job()
-        Catch ex As Exception
-            msg = ex.Message
-            ttl = IIf(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-        End Try
-        postTad(False)
-        TadShowMsg(msg, ttl, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
-        ActivateWdObj2(wdObj)
-    End Sub
-
-    Private Sub RegulateDocParas()
-        Dim paras As Word.Paragraphs = wdObj.Selection.Range.Paragraphs
-        Dim sPrgS As String = TadStrings.msgRegulateDocLayoutsOn
-        Dim lCount As Integer = UL_GetPrgsMax(paras)
-        Dim lIndex As Integer
-        ShowPrgsForm(sPrgS, lCount, False, False)
-        Try
-            If IsDocScientific() Then
-                UpdateDocParasScience(wdObj.ActiveDocument, paras, sPrgS, lCount, lIndex)
-            Else
-                UpdateDocParasLiterature(wdObj.ActiveDocument, paras, sPrgS, lCount, lIndex)
-            End If
-        Finally
-            prgsForm.Close()
-            DisposeFormAndEmptySpace(prgsForm)
-        End Try
-    End Sub
-
-    Private Sub UpdateDocLayoutsAll()
-        UpdateDocLayoutsPre()
-        UpdateDocLayouts(wdObj.ActiveDocument)
-        UpdateDocLayoutsPost()
+        preTadNoUndoNoScreenUpdate()
+        job()
+        postTadNoUndoNoScreenUpdate()
     End Sub
 
     ' Closing is an event of the drop-down, not of its menu item, so it is joined here.
@@ -266,8 +233,7 @@ Partial Public Class MainForm
 
     Private Sub tsmiSelectAllFigs_Click(sender As Object, e As EventArgs) Handles tsmiSelectAllFigs.Click
         MarkMenuItemUsed(sender)
-        SelectAllFigures()
-        wdObj.ScreenUpdating = True
+        AddinSelectAllFigs()
         ActivateWdObj2(wdObj)
     End Sub
 #End Region
@@ -312,8 +278,7 @@ Partial Public Class MainForm
 
     Private Sub tsmiSelectAllTabs_Click(sender As Object, e As EventArgs) Handles tsmiSelectAllTabs.Click
         MarkMenuItemUsed(sender)
-        SelectAllTables()
-        wdObj.ScreenUpdating = True
+        AddinSelectAllTabs()
         ActivateWdObj2(wdObj)
     End Sub
 
@@ -541,31 +506,25 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tsmiUpdateTocFormat_Click(sender As Object, e As EventArgs) Handles tsmiUpdateTocFormat.Click
-        RunLayoutJob(sender, "TAD_UpdateTocFormat", TadStrings.msgUpdateTocFormatComplete,
-                     Sub() ModifyStyles4Tocs(wdObj.ActiveDocument))
+        RunAddinJob(sender, AddressOf AddinUpdateTocFormat)
     End Sub
 
     Private Sub tsmiUpdateCaptionFormat_Click(sender As Object, e As EventArgs) Handles tsmiUpdateCaptionFormat.Click
-        RunLayoutJob(sender, "TAD_UpdateCapFormat", TadStrings.msgUpdateCapFormatComplete,
-                     Sub() ModifyStyles4Captions(wdObj.ActiveDocument))
+        RunAddinJob(sender, AddressOf AddinUpdateCaptionFormat)
     End Sub
 
     Private Sub tsmiUpdateLayouts_Click(sender As Object, e As EventArgs) Handles tsmiUpdateLayouts.Click
-        RunLayoutJob(sender, "TAD_UpdateLayouts", TadStrings.msgUpdateDocLayoutsComplete, AddressOf UpdateDocLayoutsAll)
+        RunAddinJob(sender, AddressOf AddinUpdateLayouts)
     End Sub
 
     Private Sub tsmiRegulateLayouts_Click(sender As Object, e As EventArgs) Handles tsmiRegulateLayouts.Click
         If Not IsRegOrTry() Then Return
-        RunLayoutJob(sender, "TAD_RegulateLayouts", TadStrings.msgRegulateDocLayoutsComplete, AddressOf RegulateDocParas)
+        RunAddinJob(sender, AddressOf AddinRegulateLayouts)
     End Sub
 
     Private Sub tsmiRegUpdLayouts_Click(sender As Object, e As EventArgs) Handles tsmiRegUpdLayouts.Click
         If Not IsRegOrTry() Then Return
-        RunLayoutJob(sender, "TAD_RegUpdLayouts", TadStrings.msgRegUpdLayoutsComplete,
-                     Sub()
-                         UpdateDocLayoutsAll()
-                         RegulateDocParas()
-                     End Sub)
+        RunAddinJob(sender, AddressOf AddinRegUpdLayouts)
     End Sub
 #End Region
 
@@ -702,29 +661,13 @@ Partial Public Class MainForm
 
     Private Sub tsmiSortRefs_Click(sender As Object, e As EventArgs) Handles tsmiSortRefs.Click
         MarkMenuItemUsed(sender)
-        If Not IsRegOrTry() Then Return
-        If Not CheckBmExist("_RefsStartLoc") OrElse Not CheckBmExist("_RefsEndLoc") Then
-            TadShowMsg(TadStrings.msgFunctionActiveAfterBmExist, IIf(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord),
-                       MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
-            Return
-        End If
-        Try
-            Prepare4SortRefsForm()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
+        AddinSortRefs()
     End Sub
 
     Private Sub tsmiRegulateRefCR_Click(sender As Object, e As EventArgs) Handles tsmiRegulateRefCR.Click
         MarkMenuItemUsed(sender)
         If Not IsRegOrTry() Then Return
-        preTad("TAD_RegulateRefCRs")
-        Try
-            CommitRegulateRefCRs()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        CommitRegulateRefCRs()
     End Sub
 
     Private Sub tsmiConvertEN2LP_Click(sender As Object, e As EventArgs) Handles tsmiConvertEN2LP.Click
@@ -792,8 +735,7 @@ Partial Public Class MainForm
 
     Private Sub tsmiCircledNum_Click(sender As Object, e As EventArgs) Handles tsmiCircledNum.Click
         MarkMenuItemUsed(sender)
-        cniForm = New CircledNumInsForm()
-        cniForm.Show()
+        AddinCircledNumIns()
     End Sub
 
     Private Sub tsmiQuickCap_Click(sender As Object, e As EventArgs) Handles tsmiQuickCap.Click
@@ -877,14 +819,12 @@ Partial Public Class MainForm
 #Region "tsmiBmManagement"
     Private Sub tsmiBmShowList_Click(sender As Object, e As EventArgs) Handles tsmiBmShowList.Click
         MarkMenuItemUsed(sender)
-        bmForm = New BookMarkForm()
-        bmForm.Show()
+        AddinBmShowList()
     End Sub
 
     Private Sub tsmiBmAdd_Click(sender As Object, e As EventArgs) Handles tsmiBmAdd.Click
         MarkMenuItemUsed(sender)
-        bmAddForm = New BookMarkAddForm()
-        bmAddForm.Show()
+        AddinBmAdd()
     End Sub
 
     Private Sub tsmiBmInsert_Click(sender As Object, e As EventArgs) Handles tsmiBmInsert.Click
@@ -913,14 +853,7 @@ Partial Public Class MainForm
 #Region "tsmiMinorFuncs"
     Private Sub tsmiWildcardSearch_Click(sender As Object, e As EventArgs) Handles tsmiWildcardSearch.Click
         MarkMenuItemUsed(sender)
-        If Not IsRegOrTry() Then Return
-        If IsNothing(wsForm) Then
-            wsForm = New WildcardSearchForm()
-            wsForm.Show()
-        Else
-            TadShowMsg(TadStrings.msgWildcardSearchFormAlreadyOpened, IIf(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord),
-                       MessageBoxButtons.OK, MessageBoxIcon.Information, wsForm)
-        End If
+        AddinWildcardSearch()
     End Sub
 
     Private Sub tsmiDeleteFootNoteSeparator_Click(sender As Object, e As EventArgs) Handles tsmiDeleteFootNoteSeparator.Click

@@ -43,6 +43,7 @@ Public Class RegistrationTrialForm
             ElseIf .CheckData4Purch(sn, IIf(MainForm.enVersion, "E", "S"), .GetWordTWpsF(), .GetMisc(), .xmlCt) Then
                 If txtEmail.Text.Trim <> "" Then .mruObj.UpdateMruXmlFileEmailRC(txtEmail.Text.Trim)
                 If .registeringWhileTry AndAlso .TryIt Then .RegWhileTryIt = True Else .Registered = True
+                .timerCheckData4Purch.Start()
                 Accepted(sn)
             ElseIf .chkDataRefused Then
                 .ShowMsg4ChkData4PurchFailNormal()
@@ -60,6 +61,7 @@ Public Class RegistrationTrialForm
             ElseIf .CheckData4Trial(sn, .GetWordTWpsF(), .GetMisc()) Then
                 If txtEmail.Text.Trim <> "" Then .mruObj.UpdateMruXmlFileEmailTC(txtEmail.Text.Trim)
                 .TryIt = True
+                .timerCheckData4Trial.Start()
                 Accepted(sn)
             ElseIf .chkDataRefused Then
                 .ShowMsg4ChkData4TrialFailSN()

@@ -73,7 +73,7 @@ Public Class PremiumJobsTests
         Dim w = Open("@list 标题 1=第%1章;标题 2=%1.%2", "[目录 1]第1章 绪论", "{TOC \o ""1-2"" \h|1.1 研究背景}",
                      "第1章 绪论", "[标题 2]研究背景", "研究背景很重要，本文讨论它。")
         w.doc.Content.Select()
-        Run(w.mf, "RegulateDocParas")
+        Run(w.mf, "AddinRegulateLayouts")
         Dim styles = From p As Word.Paragraph In w.doc.Content.Paragraphs Select CType(p.Style, Word.Style).NameLocal
         Assert.Equal({"目录 1", "正文", "标题 1", "标题 2", "正文"}, styles.ToArray)
     End Sub

@@ -91,11 +91,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("msgHelpDocNotFound", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property msgTadAlreadyUnhooked() As String
-            Get
-                Return ResourceManager.GetString("msgTadAlreadyUnhooked", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property msgTadFailed2Start() As String
             Get
                 Return ResourceManager.GetString("msgTadFailed2Start", resourceCulture)
