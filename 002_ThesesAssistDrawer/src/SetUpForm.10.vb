@@ -110,26 +110,12 @@ Partial Public Class SetUpForm
         LoadItemsForTabCapBilinCombos()
     End Sub
 
-    Private Function FontNameCombos() As ComboBox()
-        Return {comboLvl1FontName, comboLvl2FontName, comboLvl3FontName, comboLvl4FontName, comboLvl5FontName,
-                comboLvl6FontName, comboLvl7FontName, comboLvl8FontName, comboLvl9FontName, comboNormalFontName,
-                comboHeaderFontName, comboFooterFontName, comboRefsListFontName, comboTocFontName,
-                comboFigCaptionFontName, comboTabCaptionFontName, comboEqCaptionFontName}
-    End Function
-
-    Private Function FontSizeCombos() As ComboBox()
-        Return {comboLvl1FontSize, comboLvl2FontSize, comboLvl3FontSize, comboLvl4FontSize, comboLvl5FontSize,
-                comboLvl6FontSize, comboLvl7FontSize, comboLvl8FontSize, comboLvl9FontSize, comboNormalFontSize,
-                comboHeaderFontSize, comboFooterFontSize, comboRefsListFontSize, comboTocFontSize,
-                comboFigCaptionFontSize, comboTabCaptionFontSize, comboEqCaptionFontSize}
-    End Function
-
     Private Sub LoadItems4FontCombos()
-        For Each cbo As ComboBox In FontNameCombos()
-            If cbo.Items.Count = 0 AndAlso fontNames IsNot Nothing Then cbo.Items.AddRange(fontNames)
+        For Each cbo As ComboBox In FontNameCbos14().Concat({comboFigCaptionFontName, comboTabCaptionFontName, comboEqCaptionFontName})
+            If cbo.Items.Count = 0 Then cbo.Items.AddRange(fontNames)
         Next
-        For Each cbo As ComboBox In FontSizeCombos()
-            If cbo.Items.Count = 0 AndAlso fontSizes IsNot Nothing Then cbo.Items.AddRange(fontSizes)
+        For Each cbo As ComboBox In FontSizeCbos14().Concat({comboFigCaptionFontSize, comboTabCaptionFontSize, comboEqCaptionFontSize})
+            If cbo.Items.Count = 0 Then cbo.Items.AddRange(fontSizes)
         Next
     End Sub
 #End Region
@@ -275,17 +261,11 @@ Partial Public Class SetUpForm
         ElseIf TypeOf ctrl Is RadioButton Then
             DirectCast(ctrl, RadioButton).Checked = CBool(v)
         ElseIf TypeOf ctrl Is NumericUpDown Then
-            With DirectCast(ctrl, NumericUpDown)
-                .Value = Math.Min(.Maximum, Math.Max(.Minimum, CDec(v)))
-            End With
+            SetNud(ctrl, CDec(v))
         ElseIf TypeOf ctrl Is ComboBox AndAlso DirectCast(ctrl, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList Then
-            With DirectCast(ctrl, ComboBox)
-                .SelectedIndex = IIf(CInt(v) < .Items.Count, CInt(v), -1)
-            End With
+            SetIdx(ctrl, CInt(v))
         ElseIf TypeOf ctrl Is TextBoxPrompt Then
-            With DirectCast(ctrl, TextBoxPrompt)
-                If CStr(v) = "" Then .ShowPrompt() Else .Text = CStr(v)
-            End With
+            SetPromptText(ctrl, CStr(v))
         ElseIf TypeOf ctrl Is Label Then
             DirectCast(ctrl, Label).BackColor = Color.FromArgb(CInt(v))
         ElseIf ctrl Is pnlScreen Then

@@ -189,8 +189,8 @@ Partial Public Class SetUpForm
                     Exit Sub
                 End If
             End With
-            SetCtrlValue(nudHeight, Math.Round(CDec(mf.wdObj.PointsToCentimeters(h)), 2))
-            SetCtrlValue(nudWidth, Math.Round(CDec(mf.wdObj.PointsToCentimeters(w)), 2))
+            SetNud(nudHeight, Math.Round(CDec(mf.wdObj.PointsToCentimeters(h)), 2))
+            SetNud(nudWidth, Math.Round(CDec(mf.wdObj.PointsToCentimeters(w)), 2))
         Catch ex As Exception
             mf.TadShowMsg(ex.Message, IIf(mf.wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
         End Try
@@ -305,21 +305,6 @@ Partial Public Class SetUpForm
 #End Region
 
 #Region "第 2 页：读取样式"
-    ''' <summary>
-    ''' 从文档样式名下拉框里选一个样式，就从文档读取该样式的格式。
-    ''' </summary>
-    Private Sub comboLvl1StyleName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-        comboLvl1StyleName.SelectedIndexChanged, comboLvl2StyleName.SelectedIndexChanged, comboLvl3StyleName.SelectedIndexChanged,
-        comboLvl4StyleName.SelectedIndexChanged, comboLvl5StyleName.SelectedIndexChanged, comboLvl6StyleName.SelectedIndexChanged,
-        comboLvl7StyleName.SelectedIndexChanged, comboLvl8StyleName.SelectedIndexChanged, comboLvl9StyleName.SelectedIndexChanged,
-        comboNormalStyleName.SelectedIndexChanged, comboHeaderStyleName.SelectedIndexChanged, comboFooterStyleName.SelectedIndexChanged,
-        comboRefsListStyleName.SelectedIndexChanged, comboFigCapStyleName.SelectedIndexChanged, comboTabCapStyleName.SelectedIndexChanged,
-        comboEqCapStyleName.SelectedIndexChanged
-        Dim cbo As ComboBox = DirectCast(sender, ComboBox)
-        If Not isFormLoaded OrElse isSetupChanging OrElse cbo.SelectedIndex < 0 Then Exit Sub
-        LoadStyleInfo4mStyle(DirectCast(cbo.Parent, GroupBox), cbo.Text)
-    End Sub
-
     Private Function GetStyleTarget(ByVal grp As GroupBox) As Object
         If grp Is grpPageMargin Then Return GetCurTS().thesisMargins
         ' 目录各级共用一组控件，显示与写回都以第一级为准。

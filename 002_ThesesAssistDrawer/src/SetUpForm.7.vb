@@ -241,9 +241,7 @@ Partial Public Class SetUpForm
     'have covered combo LVL1 FontSize
     Private Sub comboLvl1FontSize_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
     comboLvl1FontSize.Leave, comboLvl2FontSize.Leave, comboLvl3FontSize.Leave, comboLvl4FontSize.Leave, comboNormalFontSize.Leave, _
-comboTabCaptionFontSize.Leave, comboEqCaptionFontSize.Leave, comboFigCaptionFontSize.Leave, _
-    comboLvl5FontSize.Leave, comboLvl6FontSize.Leave, comboLvl7FontSize.Leave, comboLvl8FontSize.Leave, comboLvl9FontSize.Leave, _
-    comboHeaderFontSize.Leave, comboFooterFontSize.Leave, comboRefsListFontSize.Leave, comboTocFontSize.Leave
+comboTabCaptionFontSize.Leave, comboEqCaptionFontSize.Leave, comboFigCaptionFontSize.Leave
         Dim combo As ComboBox = DirectCast(sender, ComboBox)
         ' Text that matches a list item is accepted as it is. Other text must convert to a number
         ' from 1 to 1638. For example, "10.5" is kept, while "0.5", "2000" and "abc" go back to
@@ -267,9 +265,7 @@ comboTabCaptionFontSize.Leave, comboEqCaptionFontSize.Leave, comboFigCaptionFont
     'have covered combo LVL1 FontSize
     Private Sub comboLvl1FontSize_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
     comboLvl1FontSize.Enter, comboLvl2FontSize.Enter, comboLvl3FontSize.Enter, comboLvl4FontSize.Enter, comboNormalFontSize.Enter, _
-comboTabCaptionFontSize.Enter, comboEqCaptionFontSize.Enter, comboFigCaptionFontSize.Enter, _
-    comboLvl5FontSize.Enter, comboLvl6FontSize.Enter, comboLvl7FontSize.Enter, comboLvl8FontSize.Enter, comboLvl9FontSize.Enter, _
-    comboHeaderFontSize.Enter, comboFooterFontSize.Enter, comboRefsListFontSize.Enter, comboTocFontSize.Enter
+comboTabCaptionFontSize.Enter, comboEqCaptionFontSize.Enter, comboFigCaptionFontSize.Enter
         Dim combo As ComboBox = DirectCast(sender, ComboBox)
         oriText4FontSizeCombo = combo.Text
     End Sub
@@ -277,9 +273,7 @@ comboTabCaptionFontSize.Enter, comboEqCaptionFontSize.Enter, comboFigCaptionFont
     'have covered combo LVL1 FontSize
     Private Sub comboLvl1FontSize_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
     comboLvl1FontSize.SelectedValueChanged, comboLvl2FontSize.SelectedValueChanged, comboLvl3FontSize.SelectedValueChanged, comboLvl4FontSize.SelectedValueChanged, comboNormalFontSize.SelectedValueChanged, _
-comboTabCaptionFontSize.SelectedValueChanged, comboEqCaptionFontSize.SelectedValueChanged, comboFigCaptionFontSize.SelectedValueChanged, _
-    comboLvl5FontSize.SelectedValueChanged, comboLvl6FontSize.SelectedValueChanged, comboLvl7FontSize.SelectedValueChanged, comboLvl8FontSize.SelectedValueChanged, comboLvl9FontSize.SelectedValueChanged, _
-    comboHeaderFontSize.SelectedValueChanged, comboFooterFontSize.SelectedValueChanged, comboRefsListFontSize.SelectedValueChanged, comboTocFontSize.SelectedValueChanged
+comboTabCaptionFontSize.SelectedValueChanged, comboEqCaptionFontSize.SelectedValueChanged, comboFigCaptionFontSize.SelectedValueChanged
         Dim combo As ComboBox = DirectCast(sender, ComboBox)
         ' Selecting an item also updates the saved text, so a later bad entry goes back to the
         ' last chosen size, not to the value the box had on Enter.
