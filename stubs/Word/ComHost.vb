@@ -6,14 +6,11 @@ Imports Microsoft.Win32
 Public Class HostRibbonControl
     Implements IRibbonControl
 
-    Public Sub New(id As String, tag As String)
+    Public Sub New(id As String)
         Me.Id = id
-        Me.Tag = tag
     End Sub
 
     Public ReadOnly Property Id As String Implements IRibbonControl.Id
-    Public ReadOnly Property Tag As String
-    Public ReadOnly Property Context As Object = Nothing
 End Class
 
 ''' <summary>The IRibbonUI an add-in gets: Invalidate / InvalidateControl make the host ask the callbacks again.</summary>
@@ -66,10 +63,6 @@ Public Class ComHost
     Public Shared Sub WriteAddinKey()
         Dim dir = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
         Using k = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\Word\Addins\" & ProgId)
-            k.SetValue("FriendlyName", "论文抽屉")
-            k.SetValue("Description", "论文抽屉 Word 插件")
-            k.SetValue("LoadBehavior", 3)
-            k.SetValue("CommandLineSafe", 1)
             k.SetValue("AddinUrl", "file:///" & dir & "/WordRibbon/WordAddIn_TAD.dll")
         End Using
     End Sub
@@ -83,7 +76,7 @@ Public Class ComHost
         ext.OnConnection(form.App, Extensibility.ext_ConnectMode.ext_cm_Startup, addin, custom)
         Dim root = XDocument.Parse(DirectCast(addin, IRibbonExtensibility).GetCustomUI("Microsoft.Word.Document")).Root
         For Each tabEl In root.Descendants.Where(Function(x) x.Name.LocalName = "tab")
-            Dim panel = form.AddTab(If(Attr(tabEl, "label"), If(Attr(tabEl, "idMso"), Attr(tabEl, "id"))))
+            Dim panel = form.AddTab(If(Attr(tabEl, "label"), Attr(tabEl, "id")))
             For Each grp In tabEl.Elements.Where(Function(x) x.Name.LocalName = "group")
                 Dim strip = form.AddGroup(panel, If(Attr(grp, "label"), Attr(grp, "id")))
                 For Each c In grp.Elements
@@ -116,8 +109,8 @@ Public Class ComHost
     End Function
 
     Private Function Register(el As XElement, item As ToolStripItem, owner As Node) As Node
-        Dim id = If(Attr(el, "id"), If(Attr(el, "idMso"), If(Attr(el, "idQ"), "")))
-        Dim n As New Node With {.El = el, .Item = item, .Ctrl = New HostRibbonControl(id, Attr(el, "tag"))}
+        Dim id = Attr(el, "id")
+        Dim n As New Node With {.El = el, .Item = item, .Ctrl = New HostRibbonControl(id)}
         If Not nodes.ContainsKey(id) Then nodes(id) = New List(Of Node)
         nodes(id).Add(n)
         If owner IsNot Nothing Then owner.Children.Add(n)
@@ -131,22 +124,19 @@ Public Class ComHost
     Private Sub Add(items As ToolStripItemCollection, el As XElement, inMenu As Boolean, owner As Node)
         Dim kind = el.Name.LocalName
         Select Case kind
-            Case "button", "toggleButton", "checkBox", "labelControl"
-                Dim item As ToolStripItem = If(inMenu, New ToolStripMenuItem, If(kind = "labelControl", New ToolStripLabel, CType(New ToolStripButton, ToolStripItem)))
+            Case "button", "toggleButton"
+                Dim item As ToolStripItem = If(inMenu, New ToolStripMenuItem, CType(New ToolStripButton, ToolStripItem))
                 Dim n = Register(el, item, owner)
                 AddHandler item.Click, Sub() Act(n, Nothing, 0)
                 items.Add(item)
             Case "splitButton"
                 Dim inner = el.Elements.FirstOrDefault(Function(x) x.Name.LocalName.EndsWith("utton"))
                 Dim menu = el.Elements.FirstOrDefault(Function(x) x.Name.LocalName = "menu")
-                Dim dd As ToolStripDropDownItem = If(inMenu, New ToolStripMenuItem, CType(New ToolStripSplitButton, ToolStripDropDownItem))
+                Dim dd As New ToolStripSplitButton
                 Dim n = Register(el, dd, owner)
-                If inMenu Then
-                    If inner IsNot Nothing Then Add(dd.DropDownItems, inner, True, n)
-                    dd.DropDownItems.Add(New ToolStripSeparator)
-                ElseIf inner IsNot Nothing Then
+                If inner IsNot Nothing Then
                     Dim b = Register(inner, dd, n)
-                    AddHandler DirectCast(dd, ToolStripSplitButton).ButtonClick, Sub() Act(b, Nothing, 0)
+                    AddHandler dd.ButtonClick, Sub() Act(b, Nothing, 0)
                 End If
                 If menu IsNot Nothing Then
                     For Each c In menu.Elements
@@ -154,7 +144,7 @@ Public Class ComHost
                     Next
                 End If
                 items.Add(dd)
-            Case "menu", "dynamicMenu", "gallery", "dropDown", "comboBox"
+            Case "menu", "dynamicMenu", "gallery"
                 Dim dd As ToolStripDropDownItem = If(inMenu, New ToolStripMenuItem, CType(New ToolStripDropDownButton, ToolStripDropDownItem))
                 Dim n = Register(el, dd, owner)
                 Dim i = 0
@@ -172,12 +162,8 @@ Public Class ComHost
                     AddHandler dd.DropDownOpening, Sub() LoadDynamic(n)
                 End If
                 items.Add(dd)
-            Case "menuSeparator", "separator"
+            Case "menuSeparator"
                 items.Add(New ToolStripSeparator)
-            Case "box", "buttonGroup"
-                For Each c In el.Elements
-                    Add(items, c, inMenu, owner)
-                Next
             Case "dialogBoxLauncher"
                 For Each c In el.Elements
                     Add(items, c, inMenu, owner)
@@ -271,7 +257,7 @@ Public Class ComHost
         If vis IsNot Nothing Then t.Visible = CBool(vis)
         Dim pr = Ask(n, "pressed")
         If pr IsNot Nothing Then n.Pressed = CBool(pr)
-        If n.Kind = "toggleButton" OrElse n.Kind = "checkBox" Then
+        If n.Kind = "toggleButton" Then
             If TypeOf t Is ToolStripButton Then DirectCast(t, ToolStripButton).Checked = n.Pressed
             If TypeOf t Is ToolStripMenuItem Then DirectCast(t, ToolStripMenuItem).Checked = n.Pressed
             If TypeOf t Is ToolStripSplitButton Then t.BackColor = If(n.Pressed, Color.LightSteelBlue, SystemColors.Control)
@@ -309,10 +295,10 @@ Public Class ComHost
         form.RunCommand(cb & "(" & n.Ctrl.Id & ")",
                         Sub()
                             Select Case n.Kind
-                                Case "toggleButton", "checkBox"
+                                Case "toggleButton"
                                     n.Pressed = Not n.Pressed
                                     CallBack(cb, n.Ctrl, n.Pressed)
-                                Case "gallery", "dropDown", "comboBox"
+                                Case "gallery"
                                     CallBack(cb, n.Ctrl, itemId, index)
                                 Case Else
                                     CallBack(cb, n.Ctrl)

@@ -7,7 +7,6 @@ Public Class VstoHost
     Private ReadOnly form As HostForm
     Private addin As Object
     Private ribbons As RibbonBase() = {}
-    Private Const All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
     Public Sub New(form As HostForm)
         Me.form = form
@@ -18,23 +17,9 @@ Public Class VstoHost
         Dim asm = Assembly.LoadFrom(HostForm.Beside("WordAddIn_TAD_Vsto.dll"))
         Dim t = asm.GetType("WordAddIn_TAD.ThisAddIn", True)
         Dim factory As New Microsoft.Office.Tools.Word.ApplicationFactory
-        Dim ctor = t.GetConstructor({GetType(Microsoft.Office.Tools.Word.ApplicationFactory), GetType(Word.Application)})
-        If ctor IsNot Nothing Then
-            addin = ctor.Invoke({factory, form.App})
-        Else
-            addin = Activator.CreateInstance(t, True)
-            Dim g = asm.GetType("WordAddIn_TAD.Globals", True)
-            SetMember(g, Nothing, "Factory", factory)
-            SetMember(g, Nothing, "ThisAddIn", addin)
-            SetMember(t, addin, "Application", form.App)
-        End If
-        If Not CallIf("OnStartup") Then CallIf("ThisAddIn_Startup", addin, EventArgs.Empty)
-        Dim create = t.GetMethod("CreateRibbonObjects", All)
-        If create IsNot Nothing Then
-            ribbons = DirectCast(create.Invoke(addin, Nothing), RibbonBase())
-        Else
-            ribbons = {DirectCast(Activator.CreateInstance(asm.GetType("WordAddIn_TAD.Ribbon1", True)), RibbonBase)}
-        End If
+        addin = t.GetConstructor({GetType(Microsoft.Office.Tools.Word.ApplicationFactory), GetType(Word.Application)}).Invoke({factory, form.App})
+        CallAddIn("OnStartup")
+        ribbons = DirectCast(CallAddIn("CreateRibbonObjects"), RibbonBase())
         Dim ui As New HostRibbonUI(Sub(id) Sync())
         For Each r In ribbons
             form.RunCommand("Load", Sub() r.PerformLoad(ui))
@@ -43,26 +28,13 @@ Public Class VstoHost
         Sync()
     End Sub
 
-    Private Shared Sub SetMember(t As Type, obj As Object, name As String, value As Object)
-        Dim p = t.GetProperty(name, All)
-        If p IsNot Nothing Then
-            p.SetValue(obj, value)
-        Else
-            Dim f = t.GetField(name, All)
-            If f IsNot Nothing Then f.SetValue(obj, value)
-        End If
-    End Sub
-
-    Private Function CallIf(name As String, ParamArray args As Object()) As Boolean
-        Dim m = addin.GetType.GetMethod(name, All)
-        If m Is Nothing Then Return False
-        m.Invoke(addin, args)
-        Return True
+    Private Function CallAddIn(name As String) As Object
+        Return addin.GetType.GetMethod(name).Invoke(addin, Nothing)
     End Function
 
     Public Sub [Stop]() Implements IHostedAddIn.Stop
         If addin Is Nothing Then Return
-        If Not CallIf("OnShutdown") Then CallIf("ThisAddIn_Shutdown", addin, EventArgs.Empty)
+        CallAddIn("OnShutdown")
     End Sub
 
     Private Sub Build(r As RibbonBase)
@@ -77,15 +49,11 @@ Public Class VstoHost
                 If grp.DialogLauncher IsNot Nothing Then
                     Dim g = grp
                     Dim b As New ToolStripButton("↘") With {.Tag = grp.DialogLauncher}
-                    AddHandler b.Click, Sub() Raise(g.Name, Sub() g.PerformDialogLauncherClick())
+                    AddHandler b.Click, Sub() form.RunCommand(g.Name, Sub() g.PerformDialogLauncherClick())
                     strip.Items.Add(b)
                 End If
             Next
         Next
-    End Sub
-
-    Private Sub Raise(name As String, ev As Action)
-        form.RunCommand(name, ev)
     End Sub
 
     Private Shared Function ChildrenOf(c As RibbonControl) As IEnumerable(Of RibbonControl)
@@ -101,18 +69,8 @@ Public Class VstoHost
             items.Add(New ToolStripSeparator With {.Tag = c})
         ElseIf TypeOf c Is RibbonSplitButton Then
             Dim sb = DirectCast(c, RibbonSplitButton)
-            Dim dd As ToolStripDropDownItem
-            If inMenu Then
-                dd = New ToolStripMenuItem
-                Dim self As New ToolStripMenuItem With {.Tag = c}
-                AddHandler self.Click, Sub() Raise(c.Name, AddressOf sb.PerformClick)
-                dd.DropDownItems.Add(self)
-                dd.DropDownItems.Add(New ToolStripSeparator)
-            Else
-                dd = New ToolStripSplitButton
-                AddHandler DirectCast(dd, ToolStripSplitButton).ButtonClick, Sub() Raise(c.Name, AddressOf sb.PerformClick)
-            End If
-            dd.Tag = c
+            Dim dd As New ToolStripSplitButton With {.Tag = c}
+            AddHandler dd.ButtonClick, Sub() form.RunCommand(c.Name, AddressOf sb.PerformClick)
             For Each x In sb.Items
                 Add(dd.DropDownItems, x, True)
             Next
@@ -126,7 +84,7 @@ Public Class VstoHost
         Else
             Dim item As ToolStripItem = If(inMenu, New ToolStripMenuItem, CType(New ToolStripButton, ToolStripItem))
             item.Tag = c
-            AddHandler item.Click, Sub() Raise(c.Name, Sub() Perform(c))
+            AddHandler item.Click, Sub() form.RunCommand(c.Name, Sub() Perform(c))
             items.Add(item)
         End If
     End Sub
@@ -134,15 +92,15 @@ Public Class VstoHost
     ''' <summary>A menu or gallery lists its items as they are when it opens; a dynamic one raises ItemsLoading first.</summary>
     Private Sub Fill(dd As ToolStripDropDownItem, c As RibbonControl)
         Dim m = TryCast(c, RibbonMenu)
-        If m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
+        If m IsNot Nothing AndAlso m.Dynamic Then form.RunCommand(c.Name, AddressOf m.PerformItemsLoading)
         Dim g = TryCast(c, RibbonGallery)
-        If g IsNot Nothing Then Raise(c.Name, AddressOf g.PerformItemsLoading)
+        If g IsNot Nothing Then form.RunCommand(c.Name, AddressOf g.PerformItemsLoading)
         dd.DropDownItems.Clear()
         If g IsNot Nothing Then
             For i = 0 To g.Items.Count - 1
                 Dim item = g.Items(i)
                 Dim mi As New ToolStripMenuItem With {.Tag = item}
-                AddHandler mi.Click, Sub() Raise(g.Name, Sub() Choose(g, item))
+                AddHandler mi.Click, Sub() form.RunCommand(g.Name, Sub() Choose(g, item))
                 dd.DropDownItems.Add(mi)
             Next
         Else
@@ -156,8 +114,6 @@ Public Class VstoHost
 
     Private Shared Sub Choose(g As RibbonGallery, item As RibbonDropDownItem)
         g.SelectedItem = item
-        Dim p = g.GetType.GetProperty("SelectedItemIndex")
-        If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(g, g.Items.IndexOf(item))
         g.PerformClick()
     End Sub
 
@@ -191,12 +147,7 @@ Public Class VstoHost
             End If
             Dim sb = TryCast(c, RibbonSplitButton)
             If sb IsNot Nothing AndAlso sb.ButtonType = RibbonButtonType.ToggleButton Then
-                If TypeOf t Is ToolStripMenuItem Then DirectCast(t, ToolStripMenuItem).Checked = sb.Checked Else t.BackColor = If(sb.Checked, Color.LightSteelBlue, SystemColors.Control)
-            End If
-            Dim p = c.GetType.GetProperty("Checked")
-            If sb Is Nothing AndAlso p IsNot Nothing Then
-                If TypeOf t Is ToolStripButton Then DirectCast(t, ToolStripButton).Checked = CBool(p.GetValue(c))
-                If TypeOf t Is ToolStripMenuItem Then DirectCast(t, ToolStripMenuItem).Checked = CBool(p.GetValue(c))
+                t.BackColor = If(sb.Checked, Color.LightSteelBlue, SystemColors.Control)
             End If
         Next
     End Sub
@@ -219,12 +170,12 @@ Public Class VstoHost
         End If
         Dim g = TryCast(found, RibbonGroup)
         If g IsNot Nothing Then
-            Raise(id, AddressOf g.PerformDialogLauncherClick)
+            form.RunCommand(id, AddressOf g.PerformDialogLauncherClick)
         ElseIf TypeOf found Is RibbonGallery Then
             Dim gal = DirectCast(found, RibbonGallery)
-            If gal.Items.Count > 0 Then Raise(id, Sub() Choose(gal, gal.Items(0)))
+            If gal.Items.Count > 0 Then form.RunCommand(id, Sub() Choose(gal, gal.Items(0)))
         Else
-            Raise(id, Sub() Perform(found))
+            form.RunCommand(id, Sub() Perform(found))
         End If
         Return True
     End Function
@@ -232,12 +183,12 @@ Public Class VstoHost
     Private Function Find(c As RibbonControl, id As String, loadDynamic As Boolean) As RibbonControl
         If c.Name = id Then Return c
         Dim m = TryCast(c, RibbonMenu)
-        If loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
+        If loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then form.RunCommand(c.Name, AddressOf m.PerformItemsLoading)
         For Each x In ChildrenOf(c).ToList
             Dim f = Find(x, id, loadDynamic)
             If f IsNot Nothing Then
                 ' A user opens a dynamic menu before clicking in it: its ItemsLoading runs first.
-                If Not loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then Raise(c.Name, AddressOf m.PerformItemsLoading)
+                If Not loadDynamic AndAlso m IsNot Nothing AndAlso m.Dynamic Then form.RunCommand(c.Name, AddressOf m.PerformItemsLoading)
                 Return f
             End If
         Next
