@@ -251,9 +251,8 @@ Public Module FieldEngine
             s = If(s = "", rel, s & " " & rel)
         End If
         ' A numeric picture formats the number the result holds ("[1]" with \# [# reads "[1").
-        Dim pic = SwitchArg(t, "\#")
         Dim num = Regex.Match(s, "\d+")
-        If pic IsNot Nothing AndAlso num.Success Then Return CInt(num.Value).ToString(pic)
+        If SwitchArg(t, "\#") IsNot Nothing AndAlso num.Success Then Return FormatNumber(CInt(num.Value), t)
         Return FormatText(s, t)
     End Function
 

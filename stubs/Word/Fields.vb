@@ -126,7 +126,7 @@ Public Class WdFields
     Private Function Items() As List(Of FieldSpan)
         Dim all = St.Fields()
         If R Is Nothing Then Return all
-        If R.E > R.S Then Return all.Where(Function(f) f.S < R.E AndAlso f.E >= R.S AndAlso Not (f.S < R.S AndAlso R.E <= f.E)).ToList
+        If R.E > R.S Then Return all.Where(Function(f) f.CutBy(R.S, R.E)).ToList
         Return all.Where(Function(f) f.S < R.S AndAlso f.E >= R.S).ToList
     End Function
 

@@ -363,9 +363,14 @@ Public Class WdSelection
             frag.Text &= p.Text : frag.Fmt.AddRange(p.Fmt) : frag.Par.AddRange(p.Par) : frag.Tag.AddRange(p.Tag)
             text &= R.St.TextOf(c.S, c.E + 1)
         Next
-        If Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row) Then frag.Columns = Math.Abs(Block.Item5 - Block.Item3) + 1
+        If WholeColumns() Then frag.Columns = Math.Abs(Block.Item5 - Block.Item3) + 1
         Doc.App.SetClipboard(frag, text)
     End Sub
+
+    ''' <summary>The block of cells runs from the first row to the last: whole columns.</summary>
+    Private Function WholeColumns() As Boolean
+        Return Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row)
+    End Function
 
     Public Sub Cut() Implements Word.Selection.Cut
         R.Cut()
@@ -383,7 +388,7 @@ Public Class WdSelection
             app.SetClipboard(Nothing, sysText)
         End If
         If app.Clip Is Nothing Then Return
-        If Block IsNot Nothing AndAlso app.Clip.Columns > 0 AndAlso Block.Item2 = 1 AndAlso Block.Item4 = WdTable.CellsOf(Block.Item1).Max(Function(c) c.Row) Then
+        If Block IsNot Nothing AndAlso app.Clip.Columns > 0 AndAlso WholeColumns() Then
             ' Whole columns pasted on whole columns go in as new columns before them, as Word inserts them.
             Dim col = Math.Min(Block.Item3, Block.Item5)
             For k = 1 To app.Clip.Columns

@@ -57,6 +57,10 @@ Public Class FieldSpan
             Return If(Sep >= 0, Sep + 1, E)
         End Get
     End Property
+    ''' <summary>[a, b) overlaps the field and does not lie inside it.</summary>
+    Friend Function CutBy(a As Integer, b As Integer) As Boolean
+        Return S < b AndAlso E >= a AndAlso Not (S < a AndAlso b <= E)
+    End Function
 End Class
 
 ''' <summary>Text taken out of a story with its formatting and tags, for copy and paste.</summary>
@@ -375,7 +379,7 @@ Public Class WdStory
         If b <= a Then Return ""
         Dim hid(b - a - 1) As Boolean
         For Each f In Fields()
-            If f.S < b AndAlso f.E >= a AndAlso Not (f.S < a AndAlso b <= f.E) Then HideField(f, hid, a)
+            If f.CutBy(a, b) Then HideField(f, hid, a)
         Next
         Dim sb As New StringBuilder
         For i = a To b - 1
@@ -389,7 +393,7 @@ Public Class WdStory
     ''' <summary>Widens [a, b) to take in whole every field it cuts (not a field it lies inside).</summary>
     Friend Sub TakeInCutFields(ByRef a As Integer, ByRef b As Integer)
         For Each f In Fields()
-            If f.S < b AndAlso f.E >= a AndAlso Not (f.S < a AndAlso b <= f.E) Then a = Math.Min(a, f.S) : b = Math.Max(b, f.E + 1)
+            If f.CutBy(a, b) Then a = Math.Min(a, f.S) : b = Math.Max(b, f.E + 1)
         Next
     End Sub
 
