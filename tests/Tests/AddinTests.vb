@@ -1,34 +1,10 @@
 Imports System.Reflection
 Imports Microsoft.Office.Tools.Ribbon
-Imports Office = Microsoft.Office.Core
 Imports WordAddIn_TAD
 Imports WordStandIn
 Imports Xunit
 
 ' The tests share one Word stand-in (its running application) and the engine's global TAD.mf.
-
-Friend Class TestRibbonUI
-    Implements Office.IRibbonUI
-    Public ReadOnly Invalidated As New List(Of String)
-
-    Public Sub Invalidate() Implements Office.IRibbonUI.Invalidate
-        Invalidated.Add("")
-    End Sub
-
-    Public Sub InvalidateControl(ControlID As String) Implements Office.IRibbonUI.InvalidateControl
-        Invalidated.Add(ControlID)
-    End Sub
-End Class
-
-Friend Class TestControl
-    Implements Office.IRibbonControl
-
-    Public Sub New(id As String)
-        Me.Id = id
-    End Sub
-
-    Public ReadOnly Property Id As String Implements Office.IRibbonControl.Id
-End Class
 
 ''' <summary>
 ''' The two add-ins loaded the way Word loads them, in the Word stand-in, on a fresh machine: the
@@ -61,31 +37,27 @@ Friend Module AddinHost
         "[标题 1]结论",
         "本文的结论见 {REF 对比 \h|三种方法的对比}。"}
 
-    Function LoadCom(ui As TestRibbonUI) As Connect
+    Function LoadCom(Optional invalidated As List(Of String) = Nothing) As Connect
         If WdApplication.Current.DocumentList.Count = 0 Then OpenDoc(Thesis)
         Dim c As New Connect
         c.OnConnection(WdApplication.Current, Extensibility.ext_ConnectMode.ext_cm_Startup, Nothing, Custom)
         c.GetCustomUI("Microsoft.Word.Document")
-        c.Ribbon_Load(ui)
+        c.Ribbon_Load(New HostRibbonUI(Sub(id) invalidated?.Add(id)))
         c.OnStartupComplete(Custom)
         Return c
-    End Function
-
-    Function EngineOf(c As Connect) As ThesesAssistDrawer.MainForm
-        Return CType(GetType(Connect).GetField("mf", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c), ThesesAssistDrawer.MainForm)
     End Function
 
     ''' <summary>
     ''' Behind the licence gate: what Start add-in runs once the gate allows use.
     ''' </summary>
     Function StartedCom() As Connect
-        Dim c = LoadCom(New TestRibbonUI)
-        EngineOf(c).PrepareAddin()
+        Dim c = LoadCom()
+        Member(c, "mf").PrepareAddin()
         Return c
     End Function
 
     Sub ClickCom(c As Connect, id As String)
-        c.RibbonButton_OnAction(New TestControl(id))
+        c.RibbonButton_OnAction(New HostRibbonControl(id, Nothing))
     End Sub
 
     ''' <summary>
@@ -159,44 +131,42 @@ Friend Module AddinHost
     End Sub
 End Module
 
-<Collection("Word stand-in")>
 Public Class AddinTests
 
     <Fact>
     Public Sub ComAddinLoadsItsRibbonAndEveryCallbackExists()
-        Dim ui As New TestRibbonUI
-        Dim c = LoadCom(ui)
-        Assert.NotNull(EngineOf(c))
+        Dim c = LoadCom()
+        Assert.NotNull(Member(c, "mf"))
         Dim xml = XDocument.Parse(c.GetCustomUI("Microsoft.Word.Document"))
-        Assert.False(c.RibbonControl_GetEnabled(New TestControl("sbCreateTemplate__btn")))
-        Assert.True(c.RibbonControl_GetVisible(New TestControl("rbStartAddin")))
+        Assert.False(c.RibbonControl_GetEnabled(New HostRibbonControl("sbCreateTemplate__btn", Nothing)))
+        Assert.True(c.RibbonControl_GetVisible(New HostRibbonControl("rbStartAddin", Nothing)))
         Dim els = xml.Descendants().ToList()
-        EngineOf(c).PrepareAddin()
+        Member(c, "mf").PrepareAddin()
         For Each dm In xml.Descendants().Where(Function(x) x.Name.LocalName = "dynamicMenu").ToList()
-            els.AddRange(XDocument.Parse(c.DynamicMenu_GetContent(New TestControl(dm.@id))).Descendants())
+            els.AddRange(XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl(dm.@id, Nothing))).Descendants())
         Next
         Dim callbacks = els.SelectMany(Function(x) x.Attributes()).Where(Function(a) a.Name.LocalName.StartsWith("on") OrElse a.Name.LocalName.StartsWith("get"))
         For Each cb In callbacks.Select(Function(a) a.Value).Distinct()
             Assert.True(GetType(Connect).GetMethod(cb) IsNot Nothing, cb)
         Next
         For Each el In els.Where(Function(x) x.@getLabel IsNot Nothing)
-            Assert.False(String.IsNullOrEmpty(c.RibbonControl_GetLabel(New TestControl(el.@id))), el.@id)
+            Assert.False(String.IsNullOrEmpty(c.RibbonControl_GetLabel(New HostRibbonControl(el.@id, Nothing))), el.@id)
         Next
-        Assert.NotNull(c.RibbonControl_GetImage(New TestControl("sbTAD__btn")))
+        Assert.NotNull(c.RibbonControl_GetImage(New HostRibbonControl("sbTAD__btn", Nothing)))
         c.OnDisconnection(Extensibility.ext_DisconnectMode.ext_dm_HostShutdown, Custom)
     End Sub
 
     <Fact>
     Public Sub ComStartAddinRunsTheLicenceGate()
-        Dim ui As New TestRibbonUI
-        Dim c = LoadCom(ui)
+        Dim invalidated As New List(Of String)
+        Dim c = LoadCom(invalidated)
         ClickCom(c, "rbStartAddin")
-        Dim mf = EngineOf(c)
+        Dim mf = Member(c, "mf")
         Assert.True(mf.ribbonUseAllowed)
         Assert.True(mf.bUnreged)
-        Assert.True(c.RibbonControl_GetEnabled(New TestControl("sbCreateTemplate__btn")))
-        Assert.False(c.RibbonControl_GetVisible(New TestControl("rbStartAddin")))
-        Assert.Contains("", ui.Invalidated)
+        Assert.True(c.RibbonControl_GetEnabled(New HostRibbonControl("sbCreateTemplate__btn", Nothing)))
+        Assert.False(c.RibbonControl_GetVisible(New HostRibbonControl("rbStartAddin", Nothing)))
+        Assert.Contains(Nothing, invalidated)
     End Sub
 
     <Fact>
@@ -217,12 +187,12 @@ Public Class AddinTests
 
     <Fact>
     Public Sub ComRegulateLayoutsRefusedWhenUnregistered()
-        Dim c = LoadCom(New TestRibbonUI)
+        Dim c = LoadCom()
         ClickCom(c, "rbStartAddin")
-        Dim menu = XDocument.Parse(c.DynamicMenu_GetContent(New TestControl("mnuFormat")))
+        Dim menu = XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl("mnuFormat", Nothing)))
         For Each id In {"rbRegulateLayouts", "rbRegUpdLayouts"}
             Dim getEnabled = menu.Descendants().Single(Function(x) x.@id = id).@getEnabled
-            Assert.False(CBool(GetType(Connect).GetMethod(getEnabled).Invoke(c, {New TestControl(id)})))
+            Assert.False(CBool(GetType(Connect).GetMethod(getEnabled).Invoke(c, {New HostRibbonControl(id, Nothing)})))
         Next
     End Sub
 
@@ -230,11 +200,11 @@ Public Class AddinTests
 
     <Fact>
     Public Sub ShellDrawerSkinGallery()
-        Dim ui As New TestRibbonUI
-        Dim c = LoadCom(ui)
-        c.Gallery_OnAction(New TestControl("gryDrawerMat"), "matWood", 2)
-        Assert.Equal(2, EngineOf(c).DrawerMat)
-        Assert.Contains("sbTAD__btn", ui.Invalidated)
+        Dim invalidated As New List(Of String)
+        Dim c = LoadCom(invalidated)
+        c.Gallery_OnAction(New HostRibbonControl("gryDrawerMat", Nothing), "matWood", 2)
+        Assert.Equal(2, Member(c, "mf").DrawerMat)
+        Assert.Contains("sbTAD__btn", invalidated)
     End Sub
 
     <Fact>
@@ -331,10 +301,10 @@ Public Class AddinTests
     Public Sub ConsecutiveCitationsMerged()
         Dim doc = OpenDoc("见[{en 甲. 论文[J]. 2020.}][{en 乙. 专著[M]. 2019.}][{en 丙. 报告[R]. 2018.}]。")
         Dim c = StartedCom()
-        EngineOf(c).RefListPara = False
+        Member(c, "mf").RefListPara = False
         doc.Range(1, 1).Select()
-        c.DynamicMenu_GetContent(New TestControl("mnuConsec"))
-        Assert.Equal("连续引用 合并 (&D)", c.RibbonControl_GetLabel(New TestControl("rbConsecToggleMerge")))
+        c.DynamicMenu_GetContent(New HostRibbonControl("mnuConsec", Nothing))
+        Assert.Equal("连续引用 合并 (&D)", c.RibbonControl_GetLabel(New HostRibbonControl("rbConsecToggleMerge", Nothing)))
         Assert.Empty(RunJob(Sub() ClickCom(c, "rbConsecToggleMerge")))
         Assert.StartsWith("见[" & ChrW(2) & "-" & ChrW(2) & "]", doc.Content.Text)
     End Sub
@@ -439,8 +409,8 @@ Public Class AddinTests
         Dim c = StartedCom()
         Clipboard.SetText("_Tad对比 三种方法" & vbNewLine)
         PlaceCursor(doc, "本文的结论")
-        c.DynamicMenu_GetContent(New TestControl("mnuBmManagement"))
-        Assert.True(EngineOf(c).bBmList)
+        c.DynamicMenu_GetContent(New HostRibbonControl("mnuBmManagement", Nothing))
+        Assert.True(Member(c, "mf").bBmList)
         RunJob(Sub() ClickCom(c, "rbBmInsert"))
         Assert.Contains("{bm _Tad对比}三种方法{/bm _Tad对比}本文的结论见", doc.ToText())
     End Sub

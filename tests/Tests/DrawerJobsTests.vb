@@ -310,9 +310,7 @@ Public Class DrawerJobsTests
         SelectText(w.doc, p, p)
         Run(w.mf, "AddinRecInsRef")
         Assert.True(CBool(Member(w.mf, "autoRefInserting")))
-        Using New Dismisser
-            SelectText(w.doc, 0, 0)
-        End Using
+        RunJob(Sub() SelectText(w.doc, 0, 0))
         Assert.False(CBool(Member(w.mf, "autoRefInserting")))
         Dim f = w.doc.Fields.Cast(Of Word.Field).Single(Function(x) x.Code.Text.Contains("REF _TadHea"))
         Assert.Equal(p, f.Code.Start - 1)
@@ -346,9 +344,7 @@ Public Class DrawerJobsTests
         Dim switch = Sub(commit As String, from As Word.Cell, [to] As Word.Cell)
                          from.Range.Select()
                          Run(w.mf, commit)
-                         Using New Dismisser
-                             [to].Range.Select()
-                         End Using
+                         RunJob(Sub() [to].Range.Select())
                          Assert.False(CBool(Member(w.mf, "autoRngSwitching")))
                      End Sub
         switch("CommitSwitchRngTableCells", tbl.Cell(1, 1), tbl.Cell(2, 2))

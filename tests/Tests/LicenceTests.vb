@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports ThesesAssistDrawer
 Imports ThesesAssistDrawer.ModTypeDef
 Imports Xunit
@@ -41,34 +40,12 @@ Public Class LicenceTests
         mf.mruObj = New Mru(p, 10)
     End Sub
 
-    ''' <summary>
-    ''' Runs action while a timer closes every message box it opens; returns their captions and texts (Mono keeps the text in a field).
-    ''' </summary>
-    Private Function WithMessages(ByVal action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                       If f IsNot mf Then
-                                           Dim strs = f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly) _
-                                                       .Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
-                                           texts.Add(f.Text & " " & String.Join(" ", strs))
-                                           f.Close()
-                                       End If
-                                   Next
-                               End Sub
-            t.Start()
-            action()
-        End Using
-        Return texts
-    End Function
-
     <Fact>
     Public Sub FreshMachineIsUnregisteredAndMayUseTheFreeFunctions()
         UseStore("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX")
         Assert.False(mf.ChkPattern4PurchSN("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX"))
         Assert.False(mf.ChkPattern4TrialSN("XXXXX-XXXXX-XXXXX-XXXXX-XXXXX"))
-        Assert.Empty(WithMessages(AddressOf mf.RegTryAddin))
+        Assert.Empty(RunJob(AddressOf mf.RegTryAddin))
         Assert.True(mf.ribbonUseAllowed)
         Assert.False(mf.Registered OrElse mf.TryIt OrElse mf.RegWhileTryIt)
         Assert.True(mf.bUnreged)
@@ -89,12 +66,12 @@ Public Class LicenceTests
     <Fact>
     Public Sub StoredSerialIsRefusedAndTheNextStartIsBlocked()
         UseStore(PurchSN)
-        Dim msgs = WithMessages(AddressOf mf.RegTryAddin)
+        Dim msgs = RunJob(AddressOf mf.RegTryAddin)
         Assert.True(msgs.Any(Function(m) m.Contains(TadStrings.msg4ChkData4PurchFailNormal)), String.Join("|", msgs))
         Assert.False(mf.Registered OrElse mf.TryIt OrElse mf.RegWhileTryIt)
         Assert.True(mf.ribbonUseAllowed)
 
-        msgs = WithMessages(AddressOf mf.RegTryAddin)
+        msgs = RunJob(AddressOf mf.RegTryAddin)
         Assert.True(msgs.Any(Function(m) m.Contains(TadStrings.msg4PieryDectected)), String.Join("|", msgs))
         Assert.False(mf.ribbonUseAllowed)
         Assert.False(mf.Registered OrElse mf.TryIt)

@@ -17,10 +17,7 @@ Public Class PremiumJobsTests
                      "[参考文献]{bm _TadItm2}张三. 论文甲.{/bm _TadItm2}", "{bm _RefsEndLoc/}")
         Dim before = w.doc.Content.Text
         Assert.False(w.mf.Registered OrElse w.mf.RegWhileTryIt)
-        Using d As New Dismisser
-            w.mf.AddinSortRefs()
-            Assert.Equal(1, d.Count)
-        End Using
+        Assert.Equal(1, RunJob(AddressOf w.mf.AddinSortRefs).Count)
         Assert.Equal(before, w.doc.Content.Text)
     End Sub
 

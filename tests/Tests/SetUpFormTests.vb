@@ -1,16 +1,8 @@
 Imports System.IO
-Imports System.Reflection
 Imports ThesesAssistDrawer
 Imports Xunit
 
 Public Class SetUpFormTests
-
-    Private Shared Function Member(o As Object, name As String) As Object
-        Const bf As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p = o.GetType().GetProperty(name, bf)
-        If p IsNot Nothing Then Return p.GetValue(o, Nothing)
-        Return o.GetType().GetField(name, bf).GetValue(o)
-    End Function
 
     ''' <summary>
     ''' The drawer engine as the add-in creates it, with the stand-in Word and a new settings store in a

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
@@ -14,10 +13,6 @@ Public Class StartTests
         Return Path.Combine(Path.GetTempPath(), "tad_start_" & Guid.NewGuid().ToString("N"), "ThesesAssistDrawer", "1.0")
     End Function
 
-    Private Shared Function Field(ByVal mf As ThesesAssistDrawer.MainForm, ByVal name As String) As Object
-        Return GetType(ThesesAssistDrawer.MainForm).GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(mf)
-    End Function
-
     <Fact>
     Public Sub FirstRunDefaultsLoadAndSurviveSaveAndReload()
         Dim dir = NewDataDir()
@@ -25,8 +20,8 @@ Public Class StartTests
             Assert.True(File.Exists(Path.Combine(dir, "mru_tad.xdat")))
             Assert.Equal(12D, mf.PicSize.width)
             Assert.True(mf.LockAspectOn)
-            Assert.Equal(4, CType(Field(mf, "ThesisTemplateSetups"), IList).Count)
-            Assert.Equal(5, CType(Field(mf, "PlanetWheelSetups"), IList).Count)
+            Assert.Equal(4, CType(Member(mf, "ThesisTemplateSetups"), IList).Count)
+            Assert.Equal(5, CType(Member(mf, "PlanetWheelSetups"), IList).Count)
             mf.PicSize.width = 15.5D
             mf.DrawerMat = 3
             mf.LockAspectOn = False
@@ -36,7 +31,7 @@ Public Class StartTests
             Assert.Equal(15.5D, mf.PicSize.width)
             Assert.Equal(3, mf.DrawerMat)
             Assert.False(mf.LockAspectOn)
-            Assert.Equal("学位论文（理工类）", CType(Field(mf, "ThesisTemplateSetups"), IList)(0).caption)
+            Assert.Equal("学位论文（理工类）", CType(Member(mf, "ThesisTemplateSetups"), IList)(0).caption)
         End Using
     End Sub
 
@@ -49,10 +44,10 @@ Public Class StartTests
         Dim dir = NewDataDir()
         Using mf As New ThesesAssistDrawer.MainForm(dir, dir, False, app, Nothing)
             mf.PrepareAddin()
-            Assert.Same(app, Field(mf, "_wdObj"))
-            Assert.Equal("标题 1", CType(Field(mf, "snHeading"), String())(0))
-            Assert.Equal("正文", Field(mf, "snNormalUser"))
-            Assert.NotNull(Field(mf, "setUpForm"))
+            Assert.Same(app, Member(mf, "_wdObj"))
+            Assert.Equal("标题 1", CType(Member(mf, "snHeading"), String())(0))
+            Assert.Equal("正文", Member(mf, "snNormalUser"))
+            Assert.NotNull(Member(mf, "setUpForm"))
             mf.DisposeAddin()
         End Using
     End Sub

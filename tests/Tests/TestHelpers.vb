@@ -24,11 +24,11 @@ Friend Module TestHelpers
         Return (mf, doc)
     End Function
 
-    Friend Function Member(mf As MainForm, name As String) As Object
+    Friend Function Member(o As Object, name As String) As Object
         Const flags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim p = GetType(MainForm).GetProperty(name, flags)
-        If p IsNot Nothing Then Return p.GetValue(mf)
-        Return GetType(MainForm).GetField(name, flags).GetValue(mf)
+        Dim p = o.GetType().GetProperty(name, flags)
+        If p IsNot Nothing Then Return p.GetValue(o)
+        Return o.GetType().GetField(name, flags).GetValue(o)
     End Function
 
     Friend Sub SetMember(mf As MainForm, name As String, value As Object)
@@ -37,25 +37,21 @@ Friend Module TestHelpers
 
     ' Clicks a menu item or a drawer button; message boxes the job shows are answered OK.
     Friend Function Click(mf As MainForm, ParamArray names() As String) As Integer
-        Using d As New Dismisser
-            For Each n In names
-                Dim c = Member(mf, n)
-                If TypeOf c Is ToolStripItem Then
-                    DirectCast(c, ToolStripItem).PerformClick()
-                Else
-                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-                End If
-            Next
-            Return d.Count
-        End Using
+        Return RunJob(Sub()
+                          For Each n In names
+                              Dim c = Member(mf, n)
+                              If TypeOf c Is ToolStripItem Then
+                                  DirectCast(c, ToolStripItem).PerformClick()
+                              Else
+                                  GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+                              End If
+                          Next
+                      End Sub).Count
     End Function
 
     ' Calls a routine of the engine (Private ones too); message boxes it shows are answered OK.
     Friend Function Run(mf As MainForm, name As String, ParamArray args() As Object) As Integer
-        Using d As New Dismisser
-            GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(mf, args)
-            Return d.Count
-        End Using
+        Return RunJob(Sub() GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(mf, args)).Count
     End Function
 
     Friend Sub SelectText(doc As Word.Document, s As Integer, e As Integer)
@@ -69,27 +65,5 @@ Friend Module TestHelpers
     Friend Function StyleOf(doc As Word.Document, name As String) As Word.Style
         Return doc.Styles.Cast(Of Word.Style).First(Function(s) s.NameLocal = name)
     End Function
-
-    Friend NotInheritable Class Dismisser
-        Implements IDisposable
-        Private ReadOnly t As New Timer With {.Interval = 100}
-        Public Count As Integer
-
-        Public Sub New()
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                       If f.Modal Then
-                                           f.DialogResult = DialogResult.OK
-                                           Count += 1
-                                       End If
-                                   Next
-                               End Sub
-            t.Start()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            t.Dispose()
-        End Sub
-    End Class
 
 End Module
