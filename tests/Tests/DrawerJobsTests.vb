@@ -288,10 +288,9 @@ Public Class DrawerJobsTests
     <Fact>
     Public Sub J26_DrawerMaterialAndRecentCommand()
         Dim w = Open("a  b", "")
-        Click(w.mf, "tsmiPaint2")
-        Assert.Equal(1, CInt(Member(w.mf, "DrawerMat")))
-        Assert.True(DirectCast(Member(w.mf, "tsmiPaint2"), ToolStripMenuItem).Checked)
         Click(w.mf, "tsmiCopper")
+        Assert.Equal(3, CInt(Member(w.mf, "DrawerMat")))
+        Assert.True(DirectCast(Member(w.mf, "tsmiCopper"), ToolStripMenuItem).Checked)
         Assert.Equal(Color.Chocolate.ToArgb, DirectCast(w.mf.BackgroundImage, Bitmap).GetPixel(1, 1).ToArgb)
         SelectText(w.doc, 0, 4)
         Click(w.mf, "tsmiDelSpaces")
