@@ -190,10 +190,8 @@ Public Class AddinTests
         Dim c = LoadCom()
         ClickCom(c, "rbStartAddin")
         Dim menu = XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl("mnuFormat", Nothing)))
-        For Each id In {"rbRegulateLayouts", "rbRegUpdLayouts"}
-            Dim getEnabled = menu.Descendants().Single(Function(x) x.@id = id).@getEnabled
-            Assert.False(CBool(GetType(Connect).GetMethod(getEnabled).Invoke(c, {New HostRibbonControl(id, Nothing)})))
-        Next
+        Assert.Equal("RibbonControl_GetEnabled", menu.Descendants().Single(Function(x) x.@id = "rbRegulateLayouts").@getEnabled)
+        Assert.False(c.RibbonControl_GetEnabled(New HostRibbonControl("rbRegulateLayouts", Nothing)))
     End Sub
 
     ' One job a group through the COM ribbon's callbacks, behind the licence gate (PrepareAddin).
@@ -266,7 +264,7 @@ Public Class AddinTests
         Dim c = StartedCom()
         doc.Content.InlineShapes(1).Select()
         RunJob(Sub() ClickCom(c, "rbAdjustWidth"))
-        Assert.NotEqual(200.0F, doc.Content.InlineShapes(1).Width)
+        Assert.Equal(WdApplication.Current.CentimetersToPoints(Member(c, "mf").PicSize.width), doc.Content.InlineShapes(1).Width, 1)
     End Sub
 
     <Fact>
@@ -430,8 +428,10 @@ Public Class AddinTests
         Dim doc = OpenDoc(Thesis)
         Dim c = StartedCom()
         PlaceCursor(doc, "系统结构")
+        StyleOf(doc, "题注").QuickStyle = False
         Dim dialogs = RunJob(Sub() ClickCom(c, "rbAddStyle"))
         Assert.Contains("题注", String.Join("", dialogs))
+        Assert.True(StyleOf(doc, "题注").QuickStyle)
     End Sub
 
     <Fact>

@@ -42,7 +42,8 @@ Public Class DrawerJobsTests
         Click(w.mf, "tsmiHeadingNumLvl1")
         Assert.Equal("第1章 绪论" & vbCr, w.doc.Application.Selection.Text)
         Click(w.mf, "tsmiHeadingLvlN")
-        Assert.True(CBool(Member(w.mf, "bHeadingLvlNBatSelNum")))
+        Click(w.mf, "tsmiHeadingNumLvl1")
+        Assert.Equal("第1章 ", w.doc.Application.Selection.Text)
     End Sub
 
     <Fact>
