@@ -42,7 +42,8 @@ Public Class DrawerJobsTests
         Click(w.mf, "tsmiHeadingNumLvl1")
         Assert.Equal("第1章 绪论" & vbCr, w.doc.Application.Selection.Text)
         Click(w.mf, "tsmiHeadingLvlN")
-        Assert.True(CBool(Member(w.mf, "bHeadingLvlNBatSelNum")))
+        Click(w.mf, "tsmiHeadingNumLvl1")
+        Assert.Equal("第1章 ", w.doc.Application.Selection.Text)
     End Sub
 
     <Fact>
@@ -288,10 +289,9 @@ Public Class DrawerJobsTests
     <Fact>
     Public Sub J26_DrawerMaterialAndRecentCommand()
         Dim w = Open("a  b", "")
-        Click(w.mf, "tsmiPaint2")
-        Assert.Equal(1, CInt(Member(w.mf, "DrawerMat")))
-        Assert.True(DirectCast(Member(w.mf, "tsmiPaint2"), ToolStripMenuItem).Checked)
         Click(w.mf, "tsmiCopper")
+        Assert.Equal(3, CInt(Member(w.mf, "DrawerMat")))
+        Assert.True(DirectCast(Member(w.mf, "tsmiCopper"), ToolStripMenuItem).Checked)
         Assert.Equal(Color.Chocolate.ToArgb, DirectCast(w.mf.BackgroundImage, Bitmap).GetPixel(1, 1).ToArgb)
         SelectText(w.doc, 0, 4)
         Click(w.mf, "tsmiDelSpaces")
@@ -310,9 +310,7 @@ Public Class DrawerJobsTests
         SelectText(w.doc, p, p)
         Run(w.mf, "AddinRecInsRef")
         Assert.True(CBool(Member(w.mf, "autoRefInserting")))
-        Using New Dismisser
-            SelectText(w.doc, 0, 0)
-        End Using
+        RunJob(Sub() SelectText(w.doc, 0, 0))
         Assert.False(CBool(Member(w.mf, "autoRefInserting")))
         Dim f = w.doc.Fields.Cast(Of Word.Field).Single(Function(x) x.Code.Text.Contains("REF _TadHea"))
         Assert.Equal(p, f.Code.Start - 1)
@@ -346,9 +344,7 @@ Public Class DrawerJobsTests
         Dim switch = Sub(commit As String, from As Word.Cell, [to] As Word.Cell)
                          from.Range.Select()
                          Run(w.mf, commit)
-                         Using New Dismisser
-                             [to].Range.Select()
-                         End Using
+                         RunJob(Sub() [to].Range.Select())
                          Assert.False(CBool(Member(w.mf, "autoRngSwitching")))
                      End Sub
         switch("CommitSwitchRngTableCells", tbl.Cell(1, 1), tbl.Cell(2, 2))
