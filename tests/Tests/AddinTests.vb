@@ -57,7 +57,7 @@ Friend Module AddinHost
     End Function
 
     Sub ClickCom(c As Connect, id As String)
-        c.RibbonButton_OnAction(New HostRibbonControl(id, Nothing))
+        c.RibbonButton_OnAction(New HostRibbonControl(id))
     End Sub
 
     ''' <summary>
@@ -138,21 +138,21 @@ Public Class AddinTests
         Dim c = LoadCom()
         Assert.NotNull(Member(c, "mf"))
         Dim xml = XDocument.Parse(c.GetCustomUI("Microsoft.Word.Document"))
-        Assert.False(c.RibbonControl_GetEnabled(New HostRibbonControl("sbCreateTemplate__btn", Nothing)))
-        Assert.True(c.RibbonControl_GetVisible(New HostRibbonControl("rbStartAddin", Nothing)))
+        Assert.False(c.RibbonControl_GetEnabled(New HostRibbonControl("sbCreateTemplate__btn")))
+        Assert.True(c.RibbonControl_GetVisible(New HostRibbonControl("rbStartAddin")))
         Dim els = xml.Descendants().ToList()
         Member(c, "mf").PrepareAddin()
         For Each dm In xml.Descendants().Where(Function(x) x.Name.LocalName = "dynamicMenu").ToList()
-            els.AddRange(XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl(dm.@id, Nothing))).Descendants())
+            els.AddRange(XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl(dm.@id))).Descendants())
         Next
         Dim callbacks = els.SelectMany(Function(x) x.Attributes()).Where(Function(a) a.Name.LocalName.StartsWith("on") OrElse a.Name.LocalName.StartsWith("get"))
         For Each cb In callbacks.Select(Function(a) a.Value).Distinct()
             Assert.True(GetType(Connect).GetMethod(cb) IsNot Nothing, cb)
         Next
         For Each el In els.Where(Function(x) x.@getLabel IsNot Nothing)
-            Assert.False(String.IsNullOrEmpty(c.RibbonControl_GetLabel(New HostRibbonControl(el.@id, Nothing))), el.@id)
+            Assert.False(String.IsNullOrEmpty(c.RibbonControl_GetLabel(New HostRibbonControl(el.@id))), el.@id)
         Next
-        Assert.NotNull(c.RibbonControl_GetImage(New HostRibbonControl("sbTAD__btn", Nothing)))
+        Assert.NotNull(c.RibbonControl_GetImage(New HostRibbonControl("sbTAD__btn")))
         c.OnDisconnection(Extensibility.ext_DisconnectMode.ext_dm_HostShutdown, Custom)
     End Sub
 
@@ -164,8 +164,8 @@ Public Class AddinTests
         Dim mf = Member(c, "mf")
         Assert.True(mf.ribbonUseAllowed)
         Assert.True(mf.bUnreged)
-        Assert.True(c.RibbonControl_GetEnabled(New HostRibbonControl("sbCreateTemplate__btn", Nothing)))
-        Assert.False(c.RibbonControl_GetVisible(New HostRibbonControl("rbStartAddin", Nothing)))
+        Assert.True(c.RibbonControl_GetEnabled(New HostRibbonControl("sbCreateTemplate__btn")))
+        Assert.False(c.RibbonControl_GetVisible(New HostRibbonControl("rbStartAddin")))
         Assert.Contains(Nothing, invalidated)
     End Sub
 
@@ -189,9 +189,9 @@ Public Class AddinTests
     Public Sub ComRegulateLayoutsRefusedWhenUnregistered()
         Dim c = LoadCom()
         ClickCom(c, "rbStartAddin")
-        Dim menu = XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl("mnuFormat", Nothing)))
+        Dim menu = XDocument.Parse(c.DynamicMenu_GetContent(New HostRibbonControl("mnuFormat")))
         Assert.Equal("RibbonControl_GetEnabled", menu.Descendants().Single(Function(x) x.@id = "rbRegulateLayouts").@getEnabled)
-        Assert.False(c.RibbonControl_GetEnabled(New HostRibbonControl("rbRegulateLayouts", Nothing)))
+        Assert.False(c.RibbonControl_GetEnabled(New HostRibbonControl("rbRegulateLayouts")))
     End Sub
 
     ' One job a group through the COM ribbon's callbacks, behind the licence gate (PrepareAddin).
@@ -200,7 +200,7 @@ Public Class AddinTests
     Public Sub ShellDrawerSkinGallery()
         Dim invalidated As New List(Of String)
         Dim c = LoadCom(invalidated)
-        c.Gallery_OnAction(New HostRibbonControl("gryDrawerMat", Nothing), "matWood", 2)
+        c.Gallery_OnAction(New HostRibbonControl("gryDrawerMat"), "matWood", 2)
         Assert.Equal(2, Member(c, "mf").DrawerMat)
         Assert.Contains("sbTAD__btn", invalidated)
     End Sub
@@ -301,8 +301,8 @@ Public Class AddinTests
         Dim c = StartedCom()
         Member(c, "mf").RefListPara = False
         doc.Range(1, 1).Select()
-        c.DynamicMenu_GetContent(New HostRibbonControl("mnuConsec", Nothing))
-        Assert.Equal("连续引用 合并 (&D)", c.RibbonControl_GetLabel(New HostRibbonControl("rbConsecToggleMerge", Nothing)))
+        c.DynamicMenu_GetContent(New HostRibbonControl("mnuConsec"))
+        Assert.Equal("连续引用 合并 (&D)", c.RibbonControl_GetLabel(New HostRibbonControl("rbConsecToggleMerge")))
         Assert.Empty(RunJob(Sub() ClickCom(c, "rbConsecToggleMerge")))
         Assert.StartsWith("见[" & ChrW(2) & "-" & ChrW(2) & "]", doc.Content.Text)
     End Sub
@@ -407,7 +407,7 @@ Public Class AddinTests
         Dim c = StartedCom()
         Clipboard.SetText("_Tad对比 三种方法" & vbNewLine)
         PlaceCursor(doc, "本文的结论")
-        c.DynamicMenu_GetContent(New HostRibbonControl("mnuBmManagement", Nothing))
+        c.DynamicMenu_GetContent(New HostRibbonControl("mnuBmManagement"))
         Assert.True(Member(c, "mf").bBmList)
         RunJob(Sub() ClickCom(c, "rbBmInsert"))
         Assert.Contains("{bm _Tad对比}三种方法{/bm _Tad对比}本文的结论见", doc.ToText())
