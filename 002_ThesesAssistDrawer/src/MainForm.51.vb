@@ -23,6 +23,18 @@ Partial Public Class MainForm
                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
     End Sub
 
+    ' A menu job in one undo step; an exception is shown, as the drawer's own handlers do.
+    Private Sub RunTadJob(ByVal sender As Object, ByVal cmd As String, ByVal job As Action)
+        MarkMenuItemUsed(sender)
+        preTad(cmd)
+        Try
+            job()
+        Catch ex As Exception
+            ShowTadException(ex)
+        End Try
+        postTad(True)
+    End Sub
+
     ' The drawer's frame (message filter, pop-up) around an add-in twin, which keeps its own undo step and message.
     Private Sub RunAddinJob(ByVal sender As Object, ByVal job As Action)
         MarkMenuItemUsed(sender)
@@ -240,25 +252,11 @@ Partial Public Class MainForm
 
 #Region "tsmiTab"
     Private Sub tsmiThreeLineTab_Click(sender As Object, e As EventArgs) Handles tsmiThreeLineTab.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_CreateThreeLineTable")
-        Try
-            CreateThreeLineTable()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_CreateThreeLineTable", AddressOf CreateThreeLineTable)
     End Sub
 
     Private Sub tsmiConvert2ThreeLine_Click(sender As Object, e As EventArgs) Handles tsmiConvert2ThreeLine.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_Convert2ThreeLineTable")
-        Try
-            Convert2ThreeLineTable()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_Convert2ThreeLineTable", AddressOf Convert2ThreeLineTable)
     End Sub
 
     Private Sub tsmiSwitchCell_Click(sender As Object, e As EventArgs) Handles tsmiSwitchCell.Click
@@ -339,14 +337,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tsmiConvert2Normal_Click(sender As Object, e As EventArgs) Handles tsmiConvert2Normal.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_ParaConv2Norm")
-        Try
-            ParaConvert2Normal()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_ParaConv2Norm", AddressOf ParaConvert2Normal)
     End Sub
 
     Private Sub tsmiSelectPara_Click(sender As Object, e As EventArgs) Handles tsmiSelectPara.Click
@@ -560,36 +551,15 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tsmiConsecBookmark_Click(sender As Object, e As EventArgs) Handles tsmiConsecBookmark.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_ConsecBookmark")
-        Try
-            CommitConsecBookmark()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_ConsecBookmark", AddressOf CommitConsecBookmark)
     End Sub
 
     Private Sub tsmiConsecToggleMerge_Click(sender As Object, e As EventArgs) Handles tsmiConsecToggleMerge.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_ConsecToggleMerge")
-        Try
-            CommitConsecToggleMerge()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_ConsecToggleMerge", AddressOf CommitConsecToggleMerge)
     End Sub
 
     Private Sub tsmiConsecUpdate_Click(sender As Object, e As EventArgs) Handles tsmiConsecUpdate.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_ConsecUpdate")
-        Try
-            CommitConsecUpdate()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_ConsecUpdate", AddressOf CommitConsecUpdate)
     End Sub
 
     Private Sub tsmiSelectAllRefs_Click(sender As Object, e As EventArgs) Handles tsmiSelectAllRefs.Click
@@ -614,25 +584,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tsmiSameRefAddSuffix_Click(sender As Object, e As EventArgs) Handles tsmiSameRefAddSuffix.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_SameRefsAddSuffix")
-        Try
-            CommitSameRefsAddSuffix()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_SameRefsAddSuffix", AddressOf CommitSameRefsAddSuffix)
     End Sub
 
     Private Sub tsmiSameRefDelSuffix_Click(sender As Object, e As EventArgs) Handles tsmiSameRefDelSuffix.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_SameRefsDelSuffix")
-        Try
-            CommitSameRefsDelSuffix()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_SameRefsDelSuffix", AddressOf CommitSameRefsDelSuffix)
     End Sub
 
     Private Sub tsmiSameRefMerge_Click(sender As Object, e As EventArgs) Handles tsmiSameRefMerge.Click
@@ -671,14 +627,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tsmiConvertEN2LP_Click(sender As Object, e As EventArgs) Handles tsmiConvertEN2LP.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_ConvertEN2LP")
-        Try
-            ConvertEndnotes2ListParas()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_ConvertEN2LP", AddressOf ConvertEndnotes2ListParas)
     End Sub
 
     ' Endnote references become "[n]" in the text; the notes become the list paragraphs "[n] text"
@@ -794,25 +743,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tsmiDeleteStyle_Click(sender As Object, e As EventArgs) Handles tsmiDeleteStyle.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_DeleteStyle")
-        Try
-            CommitDeleteStyle()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_DeleteStyle", AddressOf CommitDeleteStyle)
     End Sub
 
     Private Sub tsmiClearStyle_Click(sender As Object, e As EventArgs) Handles tsmiClearStyle.Click
-        MarkMenuItemUsed(sender)
-        preTad("TAD_ClearStyles")
-        Try
-            CommitClearStyles()
-        Catch ex As Exception
-            ShowTadException(ex)
-        End Try
-        postTad(True)
+        RunTadJob(sender, "TAD_ClearStyles", AddressOf CommitClearStyles)
     End Sub
 #End Region
 
