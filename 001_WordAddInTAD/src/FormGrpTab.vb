@@ -5,8 +5,10 @@ Partial Public Class FormGrpTab
     Private mf As ThesesAssistDrawer.MainForm
 
     Private Sub SetCtrls2Default()
-        nudRowCnt.Value = 3
-        nudColCnt.Value = 2
+        If Not flag Then
+            nudRowCnt.Value = 3
+            nudColCnt.Value = 2
+        End If
         nudThinRowNum.Value = 1
         cboThinWidth.SelectedIndex = 0
         cboThickWidth.SelectedIndex = 4
