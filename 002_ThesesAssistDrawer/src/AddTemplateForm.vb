@@ -49,7 +49,7 @@ Public Class AddTemplateForm
                                       My.Resources.TadStrings.msgPromptWPS,
                                       My.Resources.TadStrings.msgPromptWord)
 
-        If Me.txtNewName.Text = "" Then
+        If Trim(Me.txtNewName.Text) = "" Then
             mf.TadShowMsg(My.Resources.TadStrings.msgTemplateNameEmpty, CStr(msgPrompt), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
             '恢复原文本
             Me.txtNewName.Text = Me.oriText
