@@ -39,12 +39,18 @@ Partial Public Class BookMarkForm
         With mf
             If .created4mRibbon Then
                 .AddinPreTadNoUndo()
-                wdObj.ActiveDocument.Bookmarks(bookMark).Select()
-                .AddinPostTadNoUndo(False)
+                Try
+                    wdObj.ActiveDocument.Bookmarks(bookMark).Select()
+                Finally
+                    .AddinPostTadNoUndo(False)
+                End Try
             Else
                 .preTadNoUndo()
-                wdObj.ActiveDocument.Bookmarks(bookMark).Select()
-                .postTadNoUndo(True)
+                Try
+                    wdObj.ActiveDocument.Bookmarks(bookMark).Select()
+                Finally
+                    .postTadNoUndo(True)
+                End Try
             End If
         End With
     End Sub

@@ -86,7 +86,7 @@ Public Class BookMarkForm
     Private Sub RefreshBmList()
         bmList.Clear()
         Dim bm As Word.Bookmark
-        Dim bms As Word.Bookmarks = wdObj.Selection.Range.Bookmarks
+        Dim bms As Word.Bookmarks = wdObj.ActiveDocument.Content.Bookmarks
         bms.ShowHidden = True
         For Each bm In bms
             bmList.Add(bm.Name)
@@ -387,16 +387,22 @@ Public Class BookMarkForm
                 ' preTadNoUndo/postTadNoUndo pair is used.
                 If .created4mRibbon Then
                     .AddinPreTadNoUndo()
-                    .ReturnRefCRLocBookmark(bookMark)
-                    .AddinPostTadNoUndo(False)
+                    Try
+                        .ReturnRefCRLocBookmark(bookMark)
+                    Finally
+                        .AddinPostTadNoUndo(False)
+                    End Try
                 Else
                     .preTadNoUndo()
-                    .ReturnRefCRLocBookmark(bookMark)
-                    .postTadNoUndo(True)
+                    Try
+                        .ReturnRefCRLocBookmark(bookMark)
+                    Finally
+                        .postTadNoUndo(True)
+                    End Try
                 End If
             End With
         Catch ex As Exception
-
+            MessageBox.Show(Me, ex.Message, IIf(mf.wpsVersion, My.Resources.TadStrings.msgPromptWPS, My.Resources.TadStrings.msgPromptWord), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
             Cursor.Current = Cursors.Default
         End Try
