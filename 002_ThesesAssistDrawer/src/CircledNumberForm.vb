@@ -104,6 +104,7 @@ Public Class CircledNumberForm
             numColor = System.Drawing.Color.FromArgb(mf.FormColor)
         End If
         Dim bBrush As New System.Drawing.SolidBrush(cColor)
+        Dim numBrush As New System.Drawing.SolidBrush(numColor)
         Dim numFont As Drawing.Font
         If boldNormal Then
             numFont = New System.Drawing.Font(fontName, fontSize, Drawing.FontStyle.Bold)
@@ -126,7 +127,7 @@ Public Class CircledNumberForm
         If numLen = 1 Then
             g.FillEllipse(bBrush, New Rectangle(circleOffsetX, circleOffsetY, circleX, circleY))
             g.DrawEllipse(p, New Rectangle(circleOffsetX, circleOffsetY, circleX, circleY))
-            g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+            g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
         Else
             ' The long shape is a left half pie (90 to 270 degrees), a rectangle from the centre
             ' of that half to the centre of the right half, and a right half pie shifted by
@@ -138,8 +139,12 @@ Public Class CircledNumberForm
             g.DrawLine(p, circleOffsetX + circleX / 2.0F, circleOffsetY, circleOffsetX + circleX / 2.0F + posY1_99, circleOffsetY)
             g.DrawArc(p, New Rectangle(circleOffsetX + posY1_99, circleOffsetY, circleX, circleY), 270.0F, 180.0F)
             g.DrawLine(p, circleOffsetX + circleX / 2.0F + posY1_99, circleOffsetY + circleY, circleOffsetX + circleX / 2.0F, circleOffsetY + circleY)
-            g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+            g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
         End If
+        numBrush.Dispose()
+        bBrush.Dispose()
+        numFont.Dispose()
+        p.Dispose()
 
     End Sub
 
@@ -215,6 +220,7 @@ Public Class CircledNumberForm
             numColor = System.Drawing.Color.FromArgb(mf.FormColor)
         End If
         Dim bBrush As New System.Drawing.SolidBrush(cColor)
+        Dim numBrush As New System.Drawing.SolidBrush(numColor)
 
 
         Dim numFont As Drawing.Font
@@ -245,10 +251,10 @@ Public Class CircledNumberForm
                 ' start at 26 * 0.8 = 20.8 px. The transform stays on g, so the string must be the
                 ' last thing drawn.
                 g.ScaleTransform(f, 1.0F)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             Else
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             End If
         ElseIf numLen = 3 Then
             ' nudShrink3Digits allows 0, 1 or 2. A value of 1 gives 68 pt at 60% width; 2 gives 80
@@ -258,21 +264,25 @@ Public Class CircledNumberForm
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
                 f = Me.GetScale3Digits1(numFont, g)
                 g.ScaleTransform(f, 1.0F)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             ElseIf shrink3Digits = 2.0F Then
                 Me.UpdateParams3Digits2(fontSize, posX, posY, s)
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
                 f = Me.GetScale3Digits2(numFont, g)
                 g.ScaleTransform(f, 1.0F)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             Else
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             End If
         Else
             numFont = Me.GetFont(boldNormal, fontName, fontSize)
-            g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+            g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
         End If
+        numBrush.Dispose()
+        bBrush.Dispose()
+        numFont.Dispose()
+        p.Dispose()
 
     End Sub
 
@@ -355,6 +365,7 @@ Public Class CircledNumberForm
         ' p and dIncr come back through ByRef. dIncr is only set when doubleCircle is True and is
         ' only read in that case.
         Me.FillParams4DoubleCircle(doubleCircle, boldTypeCircle, cColor, s, p, dIncr)
+        Dim numBrush As New System.Drawing.SolidBrush(numColor)
         'draw
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
@@ -369,7 +380,7 @@ Public Class CircledNumberForm
                 circleY -= 2 * dIncr
                 g.DrawEllipse(p, New Rectangle(circleOffsetX, circleOffsetY, circleX, circleY))
             End If
-            g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+            g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
         Else
             g.DrawArc(p, New Rectangle(circleOffsetX, circleOffsetY, circleX, circleY), 90.0F, 180.0F)
             g.DrawLine(p, circleOffsetX + circleX / 2.0F, circleOffsetY, circleOffsetX + circleX / 2.0F + posY1_99, circleOffsetY)
@@ -388,8 +399,11 @@ Public Class CircledNumberForm
                 g.DrawLine(p, circleOffsetX + circleX / 2.0F + posY1_99, circleOffsetY + circleY, circleOffsetX + circleX / 2.0F, circleOffsetY + circleY)
             End If
 
-            g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+            g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
         End If
+        numBrush.Dispose()
+        numFont.Dispose()
+        p.Dispose()
 
     End Sub
 
@@ -515,6 +529,7 @@ Public Class CircledNumberForm
         Dim p As Pen = Nothing
         Dim dIncr As Integer
         FillParams4DoubleCircle(doubleCircle, boldTypeCircle, cColor, s, p, dIncr)
+        Dim numBrush As New System.Drawing.SolidBrush(numColor)
 
         'draw
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
@@ -536,10 +551,10 @@ Public Class CircledNumberForm
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
                 f = Me.GetScale2Digits(numFont, g)
                 g.ScaleTransform(f, 1.0F)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             Else
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             End If
         ElseIf numLen = 3 Then
             If shrink3Digits = 1.0F Then
@@ -547,21 +562,24 @@ Public Class CircledNumberForm
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
                 f = Me.GetScale3Digits1(numFont, g)
                 g.ScaleTransform(f, 1.0F)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             ElseIf shrink3Digits = 2.0F Then
                 Me.UpdateParams3Digits2(fontSize, posX, posY, s)
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
                 f = Me.GetScale3Digits2(numFont, g)
                 g.ScaleTransform(f, 1.0F)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             Else
                 numFont = Me.GetFont(boldNormal, fontName, fontSize)
-                g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+                g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
             End If
         Else
             numFont = Me.GetFont(boldNormal, fontName, fontSize)
-            g.DrawString(num, numFont, New SolidBrush(numColor), New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
+            g.DrawString(num, numFont, numBrush, New PointF(posX + moveRight, posY + moveDown), StringFormat.GenericTypographic)
         End If
+        p.Dispose()
+        numFont.Dispose()
+        numBrush.Dispose()
 
 
     End Sub
