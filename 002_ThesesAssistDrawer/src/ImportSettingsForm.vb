@@ -34,23 +34,29 @@ Public Class ImportSettingsForm
     End Sub
 
     ''' <summary>
-    ''' Runs on a worker thread and writes the list and search controls directly. The cross-thread
-    ''' check is off for that time and switched back on at the end.
+    ''' Runs on a worker thread and updates the list and search controls on the UI thread. The
+    ''' cross-thread check is off for that time and switched back on at the end.
     ''' </summary>
     Private Sub ThreadInitTadSettings()
         Control.CheckForIllegalCrossThreadCalls = False
         Dim sRet As String = GetTadSettings()
-        lstSettings.Items.Clear()
-        If sRet <> "" Then
-            ' The list is split on CRLF only, with empty entries dropped. "a.xml\r\nb.xml\r\n"
-            ' gives two items, while a reply using bare LF stays one item.
-            settings = sRet.Split(New String() {"" & vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-            lstSettings.Items.AddRange(settings)
-            txtSearch.Enabled = True
-            btnSearch.Enabled = True
-        Else
-            lstSettings.Items.Add(My.Resources.TadStrings.tttLstSettings2)
-        End If
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                                            If Me.IsDisposed Then Return
+                                            lstSettings.Items.Clear()
+                                            If sRet <> "" Then
+                                                ' The list is split on CRLF only, with empty entries dropped. "a.xml\r\nb.xml\r\n"
+                                                ' gives two items, while a reply using bare LF stays one item.
+                                                settings = sRet.Split(New String() {"" & vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                                                lstSettings.Items.AddRange(settings)
+                                                txtSearch.Enabled = True
+                                                btnSearch.Enabled = True
+                                            Else
+                                                lstSettings.Items.Add(My.Resources.TadStrings.tttLstSettings2)
+                                            End If
+                                        End Sub))
+        Catch ex As InvalidOperationException
+        End Try
         Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
@@ -68,15 +74,18 @@ Public Class ImportSettingsForm
             wrGetTadSettingsList.Timeout = 1000
             ' Bypasses the system proxy and connects directly.
             wrGetTadSettingsList.Proxy = Nothing
-            Dim wrpGetTadSettingsList As Net.HttpWebResponse = wrGetTadSettingsList.GetResponse()
-            Dim wrpstreamGetTadSettingsList As IO.Stream = wrpGetTadSettingsList.GetResponseStream()
-            wrpstreamGetTadSettingsList.ReadTimeout = 10000
-            Dim srGetTadSettingsList As New IO.StreamReader(wrpstreamGetTadSettingsList)
-            Dim sTadSettingsList As String = srGetTadSettingsList.ReadToEnd()
-            srGetTadSettingsList.Close()
-            wrpstreamGetTadSettingsList.Close()
-            wrpGetTadSettingsList.Close()
-            Return sTadSettingsList
+            Using wrpGetTadSettingsList As Net.HttpWebResponse = wrGetTadSettingsList.GetResponse()
+                Using wrpstreamGetTadSettingsList As IO.Stream = wrpGetTadSettingsList.GetResponseStream()
+                    wrpstreamGetTadSettingsList.ReadTimeout = 10000
+                    Using srGetTadSettingsList As New IO.StreamReader(wrpstreamGetTadSettingsList)
+                        Dim sTadSettingsList As String = srGetTadSettingsList.ReadToEnd()
+                        srGetTadSettingsList.Close()
+                        wrpstreamGetTadSettingsList.Close()
+                        wrpGetTadSettingsList.Close()
+                        Return sTadSettingsList
+                    End Using
+                End Using
+            End Using
         Catch ex As Exception
             Return ""
         End Try
@@ -124,9 +133,9 @@ Public Class ImportSettingsForm
                                     My.Resources.TadStrings.msgPromptWord)
                 mF.TadShowMsg(My.Resources.TadStrings.msgImportedSettingPathEmpty, strMsgPromptTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing)
             End If
-        ElseIf lstSettings.Items.Count > 1 AndAlso lstSettings.SelectedIndex > -1 Then
-            ' A list holding one item is taken as the placeholder text, so only lists of two or
-            ' more items with a selection get here. The selected text is appended as a file name
+        ElseIf settings IsNot Nothing AndAlso lstSettings.SelectedIndex > -1 Then
+            ' A list is taken as placeholder text until server entries were loaded, so only server
+            ' lists with a selection get here. The selected text is appended as a file name
             ' under the settings folder.
             sF.pathImportLayout = mainForm.urlHome2 & "/prod_tad/ch/settings/" & lstSettings.SelectedItem.ToString
             Me.DialogResult = Windows.Forms.DialogResult.OK
