@@ -76,7 +76,7 @@ Partial Public Class MainForm
                 .WrapFormat.Type = Microsoft.Office.Interop.Word.WdWrapType.wdWrapNone
                 .TextFrame.VerticalAnchor = Microsoft.Office.Core.MsoVerticalAnchor.msoAnchorBottom
                 .TextFrame.MarginBottom = 0
-                .Fill.BackColor.RGB = Color.White.ToArgb
+                .Fill.ForeColor.RGB = ColorTranslator.ToOle(Color.White)
             End With
         Catch ex As Exception
 
@@ -437,13 +437,20 @@ Partial Public Class MainForm
             End If
 
             ' Check write permission for the current user
-            For Each rule As FileSystemAccessRule In dSecurity.GetAccessRules(True, True, GetType(NTAccount))
-                ' True at the first rule that is not a Deny and holds every Write bit; any failure
+            Dim allowed As Boolean = False, denied As Boolean = False
+            For Each rule As FileSystemAccessRule In dSecurity.GetAccessRules(True, True, GetType(SecurityIdentifier))
+                ' Only rules for the user or the user's groups count: any Deny holding a Write bit
+                ' gives False, else an Allow holding every Write bit gives True; any failure
                 ' reading the folder's rules returns False.
-                If (rule.FileSystemRights And FileSystemRights.Write) = FileSystemRights.Write And Not rule.AccessControlType = AccessControlType.Deny Then
-                    Return True
+                If rule.IdentityReference.Equals(wId.User) OrElse (wId.Groups IsNot Nothing AndAlso wId.Groups.Contains(rule.IdentityReference)) Then
+                    If rule.AccessControlType = AccessControlType.Deny Then
+                        If (rule.FileSystemRights And FileSystemRights.Write) <> 0 Then denied = True
+                    ElseIf (rule.FileSystemRights And FileSystemRights.Write) = FileSystemRights.Write Then
+                        allowed = True
+                    End If
                 End If
             Next
+            Return allowed AndAlso Not denied
         Catch ex As UnauthorizedAccessException
             Return False
         Catch ex As Exception

@@ -163,7 +163,7 @@ Public Class WdFillFormat
         Me.S = s
     End Sub
 
-    Public ReadOnly Property BackColor As Word.ColorFormat Implements Word.FillFormat.BackColor
+    Public ReadOnly Property ForeColor As Word.ColorFormat Implements Word.FillFormat.ForeColor
         Get
             Return New WdColorFormat(Function() S.FillRgb, Sub(v) S.FillRgb = v)
         End Get

@@ -45,7 +45,7 @@ Namespace Global.Microsoft.Office.Interop.Word
 
     <ComImport(), Guid("000209C8-0000-0000-C000-000000000046")>
     Public Interface FillFormat
-        ReadOnly Property BackColor As ColorFormat
+        ReadOnly Property ForeColor As ColorFormat
     End Interface
 
     <ComImport(), Guid("000209C6-0000-0000-C000-000000000046")>
