@@ -205,14 +205,15 @@ Partial Public Class MainForm
             .Wrap = Word.WdFindWrap.wdFindStop
             Do While .Execute
                 Dim foundRng As Word.Range = rng.Duplicate
+                If foundRng.Start >= rngOrigin.End Then
+                    Exit Do
+                End If
+                If foundRng.End > rngOrigin.End Then foundRng.End = rngOrigin.End
+
                 If halfWidth Then
                     foundRng.CharacterWidth = Word.WdCharacterWidth.wdWidthHalfWidth
                 Else
                     foundRng.CharacterWidth = Word.WdCharacterWidth.wdWidthFullWidth
-                End If
-
-                If Not foundRng.InRange(rngOrigin) Then
-                    Exit Do
                 End If
 
             Loop
