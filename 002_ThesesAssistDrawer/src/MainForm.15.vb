@@ -124,8 +124,8 @@ Partial Public Class MainForm
                             tRng.InsertBefore(placeHolder)
                         End If
                     End If
-                    ' Each enabled batch option adds its own copy of the match, so rngList holds
-                    ' one entry per option per match and every later pass walks all of them.
+                    ' The first enabled batch option adds one copy of the match, so rngList holds
+                    ' one entry per match and every later pass walks all of them.
                     If bBatchReplace Then
                         rngList.Add(tRng.Duplicate)
                     End If
@@ -133,7 +133,7 @@ Partial Public Class MainForm
                     ' With bBatchCB the bookmark is added after the paste or delete below, not
                     ' here.
                     If bBatchCB Then
-                        rngList.Add(tRng.Duplicate)
+                        If Not bBatchReplace Then rngList.Add(tRng.Duplicate)
                     ElseIf bmPrefix <> "" Then
                         Dim bmName As String = GetBmNameRandom(bmPrefix)
                         wdObj.ActiveDocument.Bookmarks.Add(bmName, tRng)
@@ -141,10 +141,10 @@ Partial Public Class MainForm
                         ' the bookmark name.
                         bmNameList &= DelSpacesInText(tRng.Text) & vbTab & bmName & vbCrLf
                     End If
-                    If bBatchRef Then
+                    If bBatchRef AndAlso Not (bBatchReplace OrElse bBatchCB) Then
                         rngList.Add(tRng.Duplicate)
                     End If
-                    If bBatchFieldBraces OrElse bBatchFigSizeAdjust Then
+                    If (bBatchFieldBraces OrElse bBatchFigSizeAdjust) AndAlso Not (bBatchReplace OrElse bBatchCB OrElse bBatchRef) Then
                         rngList.Add(tRng.Duplicate)
                     End If
                     ' Marking the match as editable is how it gets selected at the end. A failure
@@ -211,16 +211,16 @@ Partial Public Class MainForm
                     End If
 
                     If bBatchCB Then
-                        rngList.Add(tRng.Duplicate)
+                        If Not bBatchReplace Then rngList.Add(tRng.Duplicate)
                     ElseIf bmPrefix <> "" Then
                         Dim bmName As String = GetBmNameRandom(bmPrefix)
                         wdObj.ActiveDocument.Bookmarks.Add(bmName, tRng)
                         bmNameList &= DelSpacesInText(tRng.Text) & vbTab & bmName & vbCrLf
                     End If
-                    If bBatchRef Then
+                    If bBatchRef AndAlso Not (bBatchReplace OrElse bBatchCB) Then
                         rngList.Add(tRng.Duplicate)
                     End If
-                    If bBatchFieldBraces OrElse bBatchFigSizeAdjust Then
+                    If (bBatchFieldBraces OrElse bBatchFigSizeAdjust) AndAlso Not (bBatchReplace OrElse bBatchCB OrElse bBatchRef) Then
                         rngList.Add(tRng.Duplicate)
                     End If
                     Try

@@ -149,7 +149,7 @@ Partial Public Class MainForm
                         If bBatchReplace Then rngList.Add(rngTmp.Duplicate)
                         ''魹ｽ魹ｽ魹ｽ魹ｽﾗｨ魹ｽ魹ｽ
                         If bBatchCB Then
-                            rngList.Add(rngTmp.Duplicate)
+                            If Not bBatchReplace Then rngList.Add(rngTmp.Duplicate)
                         Else
                             ' Outside clipboard mode, each match is bookmarked at once with a
                             ' random name, and a "text, Tab, name" line is added to the list that
@@ -161,9 +161,9 @@ Partial Public Class MainForm
                             End If
                         End If
                         ''魹ｽ魹ｽﾌｬ魹ｽ魹ｽ魹ｽ魹ｽ
-                        If bBatchRef Then rngList.Add(rngTmp.Duplicate)
+                        If bBatchRef AndAlso Not (bBatchReplace OrElse bBatchCB) Then rngList.Add(rngTmp.Duplicate)
                         ''魹ｽ魹ｽ魹ｽ魹ｽﾗｨ魹ｽ 魹ｽ魹ｽ 魹ｽ魹ｽ魹ｽ魹ｽﾓｦ魹ｽ魹ｽ魹ｽ魹ｽ
-                        If bBatchFieldBraces OrElse bBatchFigSizeAdjust Then rngList.Add(rngTmp.Duplicate)
+                        If (bBatchFieldBraces OrElse bBatchFigSizeAdjust) AndAlso Not (bBatchReplace OrElse bBatchCB OrElse bBatchRef) Then rngList.Add(rngTmp.Duplicate)
 
                         ' A failure to mark the range is ignored. The match is still counted, but
                         ' it is neither selected at the end nor kept for the next search.
@@ -225,7 +225,7 @@ Partial Public Class MainForm
                         If bBatchReplace Then rngList.Add(rngTmp.Duplicate)
                         ''魹ｽ魹ｽ魹ｽ魹ｽﾗｨ魹ｽ魹ｽ
                         If bBatchCB Then
-                            rngList.Add(rngTmp.Duplicate)
+                            If Not bBatchReplace Then rngList.Add(rngTmp.Duplicate)
                         Else
                             If bmPrefix <> "" Then
                                 Dim newBmName As String = GetBmNameRandom(bmPrefix)
@@ -234,9 +234,9 @@ Partial Public Class MainForm
                             End If
                         End If
                         '魹ｽ魹ｽ魹ｽ魹ｽ
-                        If bBatchRef Then rngList.Add(rngTmp.Duplicate)
+                        If bBatchRef AndAlso Not (bBatchReplace OrElse bBatchCB) Then rngList.Add(rngTmp.Duplicate)
                         ''魹ｽ魹ｽ魹ｽ魹ｽﾗｨ 魹ｽ魹ｽ 魹ｽ魹ｽ魹ｽ魹ｽﾓｦ魹ｽ魹ｽ魹ｽ魹ｽ
-                        If bBatchFieldBraces OrElse bBatchFigSizeAdjust Then rngList.Add(rngTmp.Duplicate)
+                        If (bBatchFieldBraces OrElse bBatchFigSizeAdjust) AndAlso Not (bBatchReplace OrElse bBatchCB OrElse bBatchRef) Then rngList.Add(rngTmp.Duplicate)
 
                         Try
                             rngTmp.Editors.Add(Word.WdEditorType.wdEditorEveryone)
