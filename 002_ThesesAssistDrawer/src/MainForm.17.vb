@@ -229,7 +229,11 @@ Partial Public Class MainForm
       End If
       If TadShowDialog(OpenFileDialog1, Me) = DialogResult.OK Then
         ' Nothing is opened when the dialog is cancelled.
-        wdObj.Documents.Open(.FileName)
+        Try
+          wdObj.Documents.Open(.FileName)
+        Catch ex As Exception
+          TadShowMsg(ex.Message, IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Stop, Nothing)
+        End Try
       End If
     End With
 
