@@ -265,7 +265,7 @@ Partial Public Class MainForm
     Private Sub CommitAddStyle()
         Dim sty As Word.Style = wdObj.Selection.Style
 
-        ' Any failure in this block, including reading the style name, ends silently with no
+        ' Any failure in this block, including reading the style name, ends with the error
         ' message shown.
         Try
             sty.QuickStyle = True
@@ -284,6 +284,16 @@ Partial Public Class MainForm
                    MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
             End If
         Catch ex As Exception
+            Dim promptErr As Object
+            promptErr = IIf(wpsVersion,
+                            My.Resources.TadStrings.msgPromptWPS,
+                            My.Resources.TadStrings.msgPromptWord)
+            If created4mRibbon Then
+                MessageBox.Show(ex.Message, promptErr,
+                                MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Else : TadShowMsg(ex.Message, promptErr,
+                   MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
+            End If
         End Try
     End Sub
     ''' <summary>
@@ -308,6 +318,16 @@ Partial Public Class MainForm
                    MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
             End If
         Catch ex As Exception
+            Dim promptErr As Object
+            promptErr = IIf(wpsVersion,
+                            My.Resources.TadStrings.msgPromptWPS,
+                            My.Resources.TadStrings.msgPromptWord)
+            If created4mRibbon Then
+                MessageBox.Show(ex.Message, promptErr,
+                                MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Else : TadShowMsg(ex.Message, promptErr,
+                   MessageBoxButtons.OK, MessageBoxIcon.Warning, Me)
+            End If
         End Try
     End Sub
     ''' <summary>
