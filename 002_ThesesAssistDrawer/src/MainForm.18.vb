@@ -661,10 +661,10 @@ Partial Public Class MainForm
 
     Friend Sub AddinPostTadNoScreenUpdate(Optional ByVal activate As Boolean = False)
         If wpsVersion Then 'check version information
-            If String.Compare(wdObj.Version, "12.0") >= 0 Then
+            If Val(wdObj.Version) >= 12 Then
                 wdObj.UndoRecord.EndCustomRecord()
             End If
-        ElseIf String.Compare(wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(wdObj.Version) >= 15 Then
             wdObj.UndoRecord.EndCustomRecord()
         End If
         If activate Then ActivateWdObj(wdObj)
@@ -675,23 +675,23 @@ Partial Public Class MainForm
     ''' updating is not touched.
     ''' </summary>
     Friend Sub AddinPreTadNoScreenUpdate(ByVal cmd As String)
-        ' Custom undo records are used only when Version compares at or above "12.0" for WPS or
-        ' "15.0" for Word. Below that, the edits are not grouped into one undo step.
+        ' Custom undo records are used only when Version is numerically at or above 12 for WPS or
+        ' 15 for Word. Below that, the edits are not grouped into one undo step.
         If wpsVersion Then 'check version information
-            If String.Compare(wdObj.Version, "12.0") >= 0 Then
+            If Val(wdObj.Version) >= 12 Then
                 wdObj.UndoRecord.StartCustomRecord(cmd)
             End If
-        ElseIf String.Compare(wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(wdObj.Version) >= 15 Then
             wdObj.UndoRecord.StartCustomRecord(cmd)
         End If
     End Sub
     Friend Sub AddinPostTad(Optional ByVal activate As Boolean = False)
         wdObj.ScreenUpdating = True
         If wpsVersion Then 'check version information
-            If String.Compare(wdObj.Version, "12.0") >= 0 Then
+            If Val(wdObj.Version) >= 12 Then
                 wdObj.UndoRecord.EndCustomRecord()
             End If
-        ElseIf String.Compare(wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(wdObj.Version) >= 15 Then
             wdObj.UndoRecord.EndCustomRecord()
         End If
         If activate Then
@@ -704,10 +704,10 @@ Partial Public Class MainForm
     ''' </summary>
     Friend Sub AddinPreTad(ByVal cmd As String)
         If wpsVersion Then 'check version information
-            If String.Compare(wdObj.Version, "12.0") >= 0 Then
+            If Val(wdObj.Version) >= 12 Then
                 wdObj.UndoRecord.StartCustomRecord(cmd)
             End If
-        ElseIf String.Compare(wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(wdObj.Version) >= 15 Then
             wdObj.UndoRecord.StartCustomRecord(cmd)
         End If
         wdObj.ScreenUpdating = False
@@ -719,10 +719,10 @@ Partial Public Class MainForm
     ''' </summary>
     Friend Sub preTadNoOle(Optional ByVal cmd As String = "")
         If wpsVersion Then 'check version information
-            If String.Compare(wdObj.Version, "12.0") >= 0 Then
+            If Val(wdObj.Version) >= 12 Then
                 wdObj.UndoRecord.StartCustomRecord(cmd)
             End If
-        ElseIf String.Compare(wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(wdObj.Version) >= 15 Then
             wdObj.UndoRecord.StartCustomRecord(cmd)
         End If
         wdObj.ScreenUpdating = False
@@ -736,10 +736,10 @@ Partial Public Class MainForm
         isDrawerPopUpAllowed = True 'allow pop-up
         wdObj.ScreenUpdating = True
         If wpsVersion Then 'check version information
-            If String.Compare(wdObj.Version, "12.0") >= 0 Then
+            If Val(wdObj.Version) >= 12 Then
                 wdObj.UndoRecord.EndCustomRecord()
             End If
-        ElseIf String.Compare(wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(wdObj.Version) >= 15 Then
             wdObj.UndoRecord.EndCustomRecord()
         End If
         If activate Then

@@ -71,10 +71,10 @@ Partial Public Class MainForm
             ' The custom undo record is started only on WPS 12.0 and later or Word 15.0 and later.
             ' The post routines use the same tests, so Start and End always pair for a given
             ' application.
-            If String.Compare(Me.wdObj.Version, "12.0") >= 0 Then
+            If Val(Me.wdObj.Version) >= 12 Then
                 Me.wdObj.UndoRecord.StartCustomRecord(cmd)
             End If
-        ElseIf String.Compare(Me.wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(Me.wdObj.Version) >= 15 Then
             Me.wdObj.UndoRecord.StartCustomRecord(cmd)
         End If
         Me.isDrawerPopUpAllowed = False
@@ -85,10 +85,10 @@ Partial Public Class MainForm
     Friend Sub postTadNoScreenUpdate(Optional ByVal activate As Boolean = True)
         Me.isDrawerPopUpAllowed = True
         If Me.wpsVersion Then
-            If String.Compare(Me.wdObj.Version, "12.0") >= 0 Then
+            If Val(Me.wdObj.Version) >= 12 Then
                 Me.wdObj.UndoRecord.EndCustomRecord()
             End If
-        ElseIf String.Compare(Me.wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(Me.wdObj.Version) >= 15 Then
             Me.wdObj.UndoRecord.EndCustomRecord()
         End If
         ' The filter is revoked after the last call to wdObj in this routine, so EndCustomRecord
@@ -104,10 +104,10 @@ Partial Public Class MainForm
     Friend Sub preTad(Optional ByVal cmd As String = "")
         OleMessageFilter.Register()
         If Me.wpsVersion Then
-            If String.Compare(Me.wdObj.Version, "12.0") >= 0 Then
+            If Val(Me.wdObj.Version) >= 12 Then
                 Me.wdObj.UndoRecord.StartCustomRecord(cmd)
             End If
-        ElseIf String.Compare(Me.wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(Me.wdObj.Version) >= 15 Then
             Me.wdObj.UndoRecord.StartCustomRecord(cmd)
         End If
         Me.wdObj.ScreenUpdating = False
@@ -120,10 +120,10 @@ Partial Public Class MainForm
         Me.isDrawerPopUpAllowed = True
         Me.wdObj.ScreenUpdating = True
         If Me.wpsVersion Then
-            If String.Compare(Me.wdObj.Version, "12.0") >= 0 Then
+            If Val(Me.wdObj.Version) >= 12 Then
                 Me.wdObj.UndoRecord.EndCustomRecord()
             End If
-        ElseIf String.Compare(Me.wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(Me.wdObj.Version) >= 15 Then
             Me.wdObj.UndoRecord.EndCustomRecord()
         End If
         OleMessageFilter.Revoke()
@@ -138,10 +138,10 @@ Partial Public Class MainForm
     Friend Sub preTadNoSetPopUpAllowed(Optional ByVal cmd As String = "")
         OleMessageFilter.Register()
         If Me.wpsVersion Then
-            If String.Compare(Me.wdObj.Version, "12.0") >= 0 Then
+            If Val(Me.wdObj.Version) >= 12 Then
                 Me.wdObj.UndoRecord.StartCustomRecord(cmd)
             End If
-        ElseIf String.Compare(Me.wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(Me.wdObj.Version) >= 15 Then
             Me.wdObj.UndoRecord.StartCustomRecord(cmd)
         End If
         Me.wdObj.ScreenUpdating = False
@@ -152,10 +152,10 @@ Partial Public Class MainForm
     Friend Sub postTadNoSetPopUpAllowed(Optional ByVal activate As Boolean = True)
         Me.wdObj.ScreenUpdating = True
         If Me.wpsVersion Then
-            If String.Compare(Me.wdObj.Version, "12.0") >= 0 Then
+            If Val(Me.wdObj.Version) >= 12 Then
                 Me.wdObj.UndoRecord.EndCustomRecord()
             End If
-        ElseIf String.Compare(Me.wdObj.Version, "15.0") >= 0 Then
+        ElseIf Val(Me.wdObj.Version) >= 15 Then
             Me.wdObj.UndoRecord.EndCustomRecord()
         End If
         OleMessageFilter.Revoke()
@@ -592,8 +592,10 @@ Partial Public Class MainForm
             Me.delRng4CircledNum = False
             Me.postTad(False)
         End Try
-        Me.prgsForm.Close()
-        Me.DisposeFormAndEmptySpace(Me.prgsForm)
+        If Not IsNothing(Me.prgsForm) Then
+            Me.prgsForm.Close()
+            Me.DisposeFormAndEmptySpace(Me.prgsForm)
+        End If
         Me.TadShowMsg(strSubject, strPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
         Me.ActivateWdObj2(Me.wdObj)
     End Sub

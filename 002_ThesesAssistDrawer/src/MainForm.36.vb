@@ -78,8 +78,10 @@ Partial Public Class MainForm
 
         ' The progress form is closed and disposed only after the Finally block, so it stays up
         ' until AddinPostTad and the screen refresh have run.
-        prgsForm.Close()
-        Me.DisposeFormAndEmptySpace(prgsForm)
+        If Not IsNothing(prgsForm) Then
+            prgsForm.Close()
+            Me.DisposeFormAndEmptySpace(prgsForm)
+        End If
 
         ' Both the success text and the exception text reach the status bar and the message. The
         ' status bar is cleared only after the message call returns.
@@ -118,8 +120,10 @@ Partial Public Class MainForm
             End If
         End Try
 
-        prgsForm.Close()
-        Me.DisposeFormAndEmptySpace(prgsForm)
+        If Not IsNothing(prgsForm) Then
+            prgsForm.Close()
+            Me.DisposeFormAndEmptySpace(prgsForm)
+        End If
 
         wdObj.StatusBar = sStatusBar
         TadShowMsg(sStatusBar, sProduct, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)

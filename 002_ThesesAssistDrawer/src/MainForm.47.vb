@@ -940,8 +940,10 @@ Partial Public Class MainForm
             wdObj.ActiveWindow.View.ShowFieldCodes = False
             postTad(False)
         End Try
-        prgsForm.Close()
-        DisposeFormAndEmptySpace(prgsForm)
+        If Not IsNothing(prgsForm) Then
+            prgsForm.Close()
+            DisposeFormAndEmptySpace(prgsForm)
+        End If
         TadShowMsg(strSubject, strPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
         ActivateWdObj2(wdObj)
     End Sub
