@@ -866,12 +866,7 @@ namespace WordAddIn_TAD
 			RegistryKey rk;
 			try
 			{
-				rk = Registry.CurrentUser.OpenSubKey("Software")
-											.OpenSubKey("Microsoft")
-											.OpenSubKey("Office")
-											.OpenSubKey("Word")
-											.OpenSubKey("Addins")
-											.OpenSubKey("WordAddIn_TAD.Connect");
+				rk = Registry.CurrentUser.OpenSubKey(@"Software\Microsoft\Office\Word\Addins\WordAddIn_TAD.Connect");
 			}
 			catch (Exception)
 			{
@@ -884,6 +879,7 @@ namespace WordAddIn_TAD
 			}
 
 			string strLocation = rk.GetValue("AddinUrl").ToString();
+			rk.Close();
 			if(strLocation.StartsWith("file:///"))
 			{
 				strLocation = strLocation.Substring(8);

@@ -154,9 +154,9 @@ Partial Public Class MainForm
     Private Sub RemoveRegistry4WpsAddin1()
         Dim regBaseKey As RegistryKey
         Try
-            ' OpenSubKey returns Nothing for a missing level, so the chained call throws. That
+            ' OpenSubKey returns Nothing for a missing key, so the delete below throws. That
             ' case is treated as nothing to remove.
-            regBaseKey = Registry.CurrentUser.OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Office").OpenSubKey("Word").OpenSubKey("Addins", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
+            regBaseKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Word\Addins", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -166,12 +166,13 @@ Partial Public Class MainForm
             regBaseKey.DeleteSubKey("WpsAddIn_TAD.WpsAddIn2016")
         Catch ex As Exception
         End Try
+        If regBaseKey IsNot Nothing Then regBaseKey.Close()
     End Sub
 
     Private Sub RemoveRegistry4WpsAddin2()
         Dim regBaseKey As RegistryKey
         Try
-            regBaseKey = Registry.CurrentUser.OpenSubKey("Software").OpenSubKey("Kingsoft").OpenSubKey("Office").OpenSubKey("WPS").OpenSubKey("AddinsWL", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
+            regBaseKey = Registry.CurrentUser.OpenSubKey("Software\Kingsoft\Office\WPS\AddinsWL", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -181,29 +182,29 @@ Partial Public Class MainForm
             regBaseKey.DeleteValue("WpsAddIn_TAD.WpsAddIn2016")
         Catch ex As Exception
         End Try
+        If regBaseKey IsNot Nothing Then regBaseKey.Close()
     End Sub
 
     Private Sub AddRegistry4WpsAddin1()
         ' CreateSubKey opens or creates each level in turn, so existing values under this key are
         ' overwritten.
-        Dim wpsKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software").
-                CreateSubKey("Microsoft").CreateSubKey("Office").CreateSubKey("Word").CreateSubKey("Addins").
-                CreateSubKey("WpsAddIn_TAD.WpsAddIn2016")
-        wpsKey.SetValue("FriendlyName", "WpsAddIn_TAD", RegistryValueKind.String)
-        wpsKey.SetValue("Description", "Add ThesesAssistDrawer to WPS Ribbon.", RegistryValueKind.String)
-        ' The WPS entry uses LoadBehavior 1, while the Word entries use 3, which loads the add-in
-        ' at startup.
-        wpsKey.SetValue("LoadBehavior", 1, RegistryValueKind.DWord)
-        wpsKey.SetValue("CommandLineSafe", 1, RegistryValueKind.DWord)
-        wpsKey.SetValue("AddinUrl", "file:///" & curDir.Replace("\", "/") & "/WpsRibbon/WpsAddIn_TAD.dll", RegistryValueKind.String)
+        Using wpsKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\Word\Addins\WpsAddIn_TAD.WpsAddIn2016")
+            wpsKey.SetValue("FriendlyName", "WpsAddIn_TAD", RegistryValueKind.String)
+            wpsKey.SetValue("Description", "Add ThesesAssistDrawer to WPS Ribbon.", RegistryValueKind.String)
+            ' The WPS entry uses LoadBehavior 1, while the Word entries use 3, which loads the add-in
+            ' at startup.
+            wpsKey.SetValue("LoadBehavior", 1, RegistryValueKind.DWord)
+            wpsKey.SetValue("CommandLineSafe", 1, RegistryValueKind.DWord)
+            wpsKey.SetValue("AddinUrl", "file:///" & curDir.Replace("\", "/") & "/WpsRibbon/WpsAddIn_TAD.dll", RegistryValueKind.String)
+        End Using
     End Sub
 
     Private Sub AddRegistry4WpsAddin2()
-        Dim wpsKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software").
-                CreateSubKey("Kingsoft").CreateSubKey("Office").CreateSubKey("WPS").CreateSubKey("AddinsWL")
-        ' The value name matches the key name written by AddRegistry4WpsAddin1. The data is left
-        ' empty.
-        wpsKey.SetValue("WpsAddIn_TAD.WpsAddIn2016", "", RegistryValueKind.String)
+        Using wpsKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Kingsoft\Office\WPS\AddinsWL")
+            ' The value name matches the key name written by AddRegistry4WpsAddin1. The data is left
+            ' empty.
+            wpsKey.SetValue("WpsAddIn_TAD.WpsAddIn2016", "", RegistryValueKind.String)
+        End Using
     End Sub
 
     Private Sub RegisterDllWordAddin(ByVal regAsmPath32 As String, ByVal regAsmPath64 As String)
@@ -266,7 +267,7 @@ Partial Public Class MainForm
     Private Sub RemoveRegistry4WordAddin1()
         Dim regBaseKey As RegistryKey
         Try
-            regBaseKey = Registry.CurrentUser.OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Office").OpenSubKey("Word").OpenSubKey("Addins", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
+            regBaseKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Word\Addins", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -274,6 +275,7 @@ Partial Public Class MainForm
             regBaseKey.DeleteSubKey("WordAddIn_TAD.Connect")
         Catch ex As Exception
         End Try
+        If regBaseKey IsNot Nothing Then regBaseKey.Close()
     End Sub
 
     ''' <summary>
@@ -283,7 +285,7 @@ Partial Public Class MainForm
     Private Sub RemoveRegistry4WordAddin2()
         Dim regBaseKey As RegistryKey
         Try
-            regBaseKey = Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Microsoft").OpenSubKey("Office").OpenSubKey("Word").OpenSubKey("Addins", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
+            regBaseKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Office\Word\Addins", RegistryKeyPermissionCheck.ReadWriteSubTree, Security.AccessControl.RegistryRights.WriteKey)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -291,17 +293,17 @@ Partial Public Class MainForm
             regBaseKey.DeleteSubKey("WordAddIn_TAD.Connect")
         Catch ex As Exception
         End Try
+        If regBaseKey IsNot Nothing Then regBaseKey.Close()
     End Sub
 
     Private Sub AddRegistry4WordAddin1()
-        Dim wordKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software").
-                CreateSubKey("Microsoft").CreateSubKey("Office").CreateSubKey("Word").CreateSubKey("Addins").
-                CreateSubKey("WordAddIn_TAD.Connect")
-        wordKey.SetValue("FriendlyName", "WordAddIn_TAD", RegistryValueKind.String)
-        wordKey.SetValue("Description", "Add ThesesAssistDrawer to Word Ribbon.", RegistryValueKind.String)
-        wordKey.SetValue("LoadBehavior", 3, RegistryValueKind.DWord)
-        wordKey.SetValue("CommandLineSafe", 1, RegistryValueKind.DWord)
-        wordKey.SetValue("AddinUrl", "file:///" & curDir.Replace("\", "/") & "/WordRibbon/WordAddIn_TAD.dll", RegistryValueKind.String)
+        Using wordKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\Word\Addins\WordAddIn_TAD.Connect")
+            wordKey.SetValue("FriendlyName", "WordAddIn_TAD", RegistryValueKind.String)
+            wordKey.SetValue("Description", "Add ThesesAssistDrawer to Word Ribbon.", RegistryValueKind.String)
+            wordKey.SetValue("LoadBehavior", 3, RegistryValueKind.DWord)
+            wordKey.SetValue("CommandLineSafe", 1, RegistryValueKind.DWord)
+            wordKey.SetValue("AddinUrl", "file:///" & curDir.Replace("\", "/") & "/WordRibbon/WordAddIn_TAD.dll", RegistryValueKind.String)
+        End Using
 
     End Sub
 
@@ -310,14 +312,13 @@ Partial Public Class MainForm
     ''' failure.
     ''' </summary>
     Private Sub AddRegistry4WordAddin2()
-        Dim wordKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE").
-                CreateSubKey("Microsoft").CreateSubKey("Office").CreateSubKey("Word").CreateSubKey("Addins").
-                CreateSubKey("WordAddIn_TAD.Connect")
-        wordKey.SetValue("FriendlyName", "WordAddIn_TAD", RegistryValueKind.String)
-        wordKey.SetValue("Description", "Add ThesesAssistDrawer to Word Ribbon.", RegistryValueKind.String)
-        wordKey.SetValue("LoadBehavior", 3, RegistryValueKind.DWord)
-        wordKey.SetValue("CommandLineSafe", 1, RegistryValueKind.DWord)
-        wordKey.SetValue("AddinUrl", "file:///" & curDir.Replace("\", "/") & "/WordRibbon/WordAddIn_TAD.dll", RegistryValueKind.String)
+        Using wordKey As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Office\Word\Addins\WordAddIn_TAD.Connect")
+            wordKey.SetValue("FriendlyName", "WordAddIn_TAD", RegistryValueKind.String)
+            wordKey.SetValue("Description", "Add ThesesAssistDrawer to Word Ribbon.", RegistryValueKind.String)
+            wordKey.SetValue("LoadBehavior", 3, RegistryValueKind.DWord)
+            wordKey.SetValue("CommandLineSafe", 1, RegistryValueKind.DWord)
+            wordKey.SetValue("AddinUrl", "file:///" & curDir.Replace("\", "/") & "/WordRibbon/WordAddIn_TAD.dll", RegistryValueKind.String)
+        End Using
 
     End Sub
 
