@@ -474,8 +474,8 @@ Partial Public Class MainForm
         ' step gives "1," (marks, then a separator), the right step gives "1,2" (one separator
         ' with marks on both sides), and both steps keep that shape out to the brackets.
         Do While getStart OrElse getEnd
+            If getStart AndAlso rng.MoveStart(WdUnits.wdCharacter, -1) = 0 Then getStart = False
             If getStart Then
-                rng.MoveStart(WdUnits.wdCharacter, -1)
                 selText = rng.Text
                 If gotComma2 Then
                     If Not comma2.IsMatch(selText) Then

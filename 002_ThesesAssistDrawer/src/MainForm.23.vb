@@ -66,9 +66,9 @@ Partial Public Class MainForm
         '第二步：判断起点向左是否与Selection合适
         Do Until flaggedBegin = False And flaggedEnd = False
 
+            If flaggedBegin AndAlso rng.MoveStart(WdUnits.wdCharacter, -1) = 0 Then flaggedBegin = False
             If flaggedBegin Then
                 With rng
-                    .MoveStart(WdUnits.wdCharacter, -1)
                     rngStrStart = .Text
                     '一旦标记终点后，现在是起点到终点之间的符号，尽可能先判断完整符号，非完整符号和标记起点都①结束这个起点，②调整Selection；否则③就调整Selection。与终点的判断相反
                     If flaggedStartMark Then
@@ -280,9 +280,9 @@ Partial Public Class MainForm
         'rng的起点调整到：终点adStart向前包括计数符号和逗号到完整符号之间的终点。终点adEnd向后包括计数符号和逗号到完整符号之间的一个终点。
         Do Until flaggedBegin = False And flaggedEnd = False
 
+            If flaggedBegin AndAlso rng.MoveStart(WdUnits.wdCharacter, -1) = 0 Then flaggedBegin = False
             If flaggedBegin Then
                 With rng
-                    .MoveStart(WdUnits.wdCharacter, -1)
                     rngStrStart = .Text
                     '一旦标记终点后，现在是起点到终点之间的符号，尽可能先判断完整符号，非完整符号和标记起点都①结束这个起点，②调整Selection；否则③就调整Selection。与终点的判断相反
                     If flaggedStartMark Then
