@@ -658,9 +658,9 @@ Partial Public Class MainForm
                     Dim fld2T As Field
                     If wpsVersion Then
                         ' Each nested field is pasted at the same spot right after the first
-                        ' field, so taking them from last to second leaves them in ascending
+                        ' field, so taking them from last to first leaves them in ascending
                         ' order.
-                        For i = j To 2 Step -1
+                        For i = j To 1 Step -1
                             fld2T = flds2(i)
                             fld2T.Cut()
                             rngToInsert = fldFirst.Result.Duplicate
