@@ -35,15 +35,16 @@ Partial Public Class MainForm
 
         If iCntFld <> 0 Then
 
-            ' Field codes are shown before the loop reads each field's code range. This is not
-            ' switched back here.
+            ' Field codes are shown before the loop reads each field's code range. The display is
+            ' switched back after the loop.
             fields.ToggleShowCodes()
 
 
             '为了解决在一个合并引用中第一个元素尚未超出文字的右括号】，
             '第二个元素却因为文字的复制粘贴无意中跑到【】范围内部的情况，
             '用循环来修补成对的缺损。。。
-            For Each field In fields
+            For iFld As Integer = iCntFld To 1 Step -1
+                field = fields(iFld)
 
                 rngField = field.Code
 
@@ -65,6 +66,8 @@ Partial Public Class MainForm
                 rngPart2paste.PasteAndFormat(WdRecoveryType.wdFormatOriginalFormatting)
 
             Next
+
+            If rngFind.Fields.Count <> 0 Then rngFind.Fields.ToggleShowCodes()
         End If
 
         '需要根据符合要求的尾注的数量，来完成一连串操作。
