@@ -292,9 +292,10 @@ Partial Public Class MainForm
         rngResult.MoveEnd(Word.WdUnits.wdCharacter, 1)
 
         If IsRngTxtLeftModi(rngResult) Then
-            ' One bracket plus two more characters, e.g. "[1]", so the point lands just after the
-            ' closing bracket.
-            rngResult.MoveEnd(Word.WdUnits.wdCharacter, 2)
+            ' Extends up to and including the closing bracket, e.g. "[1]" or "[12]", so the point
+            ' lands just after the closing bracket.
+            rngResult.MoveEndUntil(Cset:="]】)）")
+            rngResult.MoveEnd(Word.WdUnits.wdCharacter, 1)
             rngResult.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
         ElseIf rngResult.InlineShapes.Count <> 0 Then
             rngResult.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
@@ -444,8 +445,8 @@ Partial Public Class MainForm
 
         Dim rng As Word.Range = rngConsec.Duplicate
         rng = ConsecFindSepRng(rng)
+        fldCnt = flds.Count
         If Not IsNothing(rng) Then
-            fldCnt = flds.Count
             ' Three or more fields get "-" as the visible separator and two fields get ",", the
             ' same rule as for endnotes.
             If fldCnt > 2 Then

@@ -66,6 +66,19 @@ Public Class WdRange
         Return n
     End Function
 
+    ''' <summary>Moves the end forward up to the first of Cset's characters within Count; none found: no move, 0.</summary>
+    Public Function MoveEndUntil(ByRef Cset As Object, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Range.MoveEndUntil
+        Dim last = Math.Min(St.Length, E + IntArg(Count, St.Length))
+        For p = E To last - 1
+            If CStr(Cset).IndexOf(St.Ch(p)) >= 0 Then
+                Dim n = p - E + 1
+                E = p
+                Return n
+            End If
+        Next
+        Return 0
+    End Function
+
     Public Function MoveStart(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Range.MoveStart
         Dim p = S
         Dim n = Nav.MovePos(St, p, IntArg(Unit, 1), IntArg(Count, 1), True)

@@ -35,6 +35,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ReadOnly Property ListFormat As ListFormat
         Function Move(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer
         Function MoveEnd(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer
+        Function MoveEndUntil(ByRef Cset As Object, Optional ByRef Count As Object = Nothing) As Integer
         Function MoveStart(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer
         Function [Next](Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Range
         ReadOnly Property OMaths As OMaths
