@@ -138,7 +138,7 @@ Partial Public Class MainForm
                 rngB4Jump = sel.Range
                 If togglemanually Then
                     refview.ShowFieldCodes = False
-                Else
+                ElseIf locintoc Then
                     TocToggleShowFieldCodes(False)
                 End If
                 Dim aBm = GetConsecBM4mRng(rng)
@@ -160,7 +160,7 @@ Partial Public Class MainForm
             Else
                 If togglemanually Then
                     refview.ShowFieldCodes = False
-                Else
+                ElseIf locintoc Then
                     TocToggleShowFieldCodes(False)
                 End If
                 If normalview Then orgGoToRefview.Activate()
