@@ -180,12 +180,14 @@ Partial Public Class MainForm
             End If
         End With
 
-        ' Any failure while adding the field is dropped, and postTad(True) below still runs.
+        ' A failure while adding the field is shown, and postTad(False) closes the step.
         Try
             AddFieldForCrossReference(wdObj.Selection)
+            postTad(True)
         Catch ex As Exception
+            TadShowMsg(ex.Message, CStr(IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
+            postTad(False)
         End Try
-        postTad(True)
     End Sub
     Friend Sub CommitRecInsRange()
         If IsNothing(autoInsertRngForm) Then
