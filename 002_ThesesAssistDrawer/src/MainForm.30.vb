@@ -34,12 +34,12 @@ Partial Public Class MainForm
         ' "1." and leave "2.3 Intro". At least two number groups are needed, so "1 Intro" falls
         ' through to that pattern.
         rtn.Add(New String() {"^" & mdf & "(\d{1,3}\.){1,8}\d{1,3}" & mdf})
-        rtn.Add(New String() {"^" & mdf & "chapter\s*[0-9a-z]{1,3}" & mdf})
+        rtn.Add(New String() {"^" & mdf & "chapter\s*[0-9a-z]+" & mdf})
         rtn.Add(New String() {"^" & mdf & "第\s*[0-9一二三四五六七八九十零〇]{1,3}\s*章" & mdf})
         ' This matches any paragraph that starts with one to three digits or numerals.
         rtn.Add(New String() {"^" & mdf & "[0-9一二三四五六七八九十零〇]{1,3}" & mdf})
         rtn.Add(New String() {"^" & mdf & "附\s*录\s*([0-9a-z一二三四五六七八九十零〇]{1,3}\s*){0,1}" & mdf})
-        rtn.Add(New String() {"^" & mdf & "appendix\s*([0-9a-z]{1,3}\s*){0,1}" & mdf})
+        rtn.Add(New String() {"^" & mdf & "appendix\s*([0-9a-z]+\s*){0,1}" & mdf})
 
         Return rtn
     End Function
