@@ -69,26 +69,22 @@ Partial Public Class MainForm
     Private Sub RemoveCurDirFromEnvironPath()
         Dim tvariable = EnvironmentVariableTarget.User
         Dim environmentValues = Environment.GetEnvironmentVariable("Path", tvariable)
-        ' When curDir leads the list, it is removed together with the following separator;
-        ' otherwise it is removed together with the preceding one.
-        If environmentValues.StartsWith(curDir) Then
-            environmentValues = environmentValues.Replace(curDir & ";", "")
-        ElseIf environmentValues.Contains(curDir) Then
-            environmentValues = environmentValues.Replace(";" + curDir, "")
-        Else
-            Return
-        End If
+        If environmentValues Is Nothing Then Return
+        ' Only entries equal to curDir are removed, each with its separator; other entries,
+        ' even ones that contain curDir, are kept.
+        If Array.IndexOf(environmentValues.Split(";"c), curDir) < 0 Then Return
+        environmentValues = String.Join(";", Array.FindAll(environmentValues.Split(";"c), Function(p) p <> curDir))
         Environment.SetEnvironmentVariable("Path", environmentValues, tvariable)
     End Sub
     Private Sub AddCurDirToEnvironPath()
         Dim tvariable = EnvironmentVariableTarget.User
         Dim environmentValues = Environment.GetEnvironmentVariable("Path", tvariable)
-        ' This is a substring test, so a longer entry that contains curDir also counts as already
-        ' present and nothing is appended.
-        If environmentValues.Contains(curDir) Then Exit Sub
+        If environmentValues Is Nothing Then environmentValues = ""
+        ' Only an entry equal to curDir counts as already present; then nothing is appended.
+        If Array.IndexOf(environmentValues.Split(";"c), curDir) >= 0 Then Exit Sub
 
         ' Only the per-user Path is changed; the machine Path is left alone.
-        environmentValues += ";" & curDir
+        environmentValues = If(String.IsNullOrEmpty(environmentValues), curDir, environmentValues & ";" & curDir)
         Environment.SetEnvironmentVariable("Path", environmentValues, tvariable)
     End Sub
 
@@ -101,6 +97,11 @@ Partial Public Class MainForm
         Dim subKey4TadInstall As RegistryKey = keySub4Inclusion.CreateSubKey("79c8d071-7db0-4a83-a510-9c4a3c18639f")
         subKey4TadInstall.SetValue("Url", "file:///" + curDir.Replace("\", "/") + "/WordRibbon/WordAddIn_TAD.vsto", RegistryValueKind.String)
         subKey4TadInstall.SetValue("PublicKey", "<RSAKeyValue><Modulus>82vVpRyUdM4lqi/6acCjBWnMexickV2eBtE4vZTBwB3NlMBcf/Y5y33XeBb2dVamb5K98Fnrj1bsB+XQU58uML4bcoOOLDx8y77X9NQdrKuGA3HMiE64zaw5qCbhegLxdAaq2iY6r1GJYadYG4JYu/3kPF1VjLf8A1cManjx6utbMemnrBeGKiL99VPLKtVG7yWFHwubGv86q55qVMrA7wWPTs8Swsneb2hjmNenuUy8WR4MLrAzwMy0BYhN2VEDtPVl5hKdpekkfmTRmFc7oeqtIn2nBgvOwGQSHhP2E1HMVVqcZDGR2MOxaRECLK+/45s0JaRKcL4uWiabZjPMf21TTonMRkTqTdef5P+iBAkZy0FdcOijzHEon09uWT/JffPplAavfGY0fT0/hbTwNEIXSoYPX9l2pvj1QUISirvwZSlvbsxHrgkULOLZx65Add+tJN61Oy7gObl5Mujdbmsd1f+3Tj8tFC/G+94PwuR+DXVAw3XMTt8a7IJBF+1J</Modulus><Exponent>AQAB</Exponent></RSAKeyValue>", RegistryValueKind.String)
+        subKey4TadInstall.Close()
+        keySub4Inclusion.Close()
+        keySub4Security.Close()
+        keySub4VSTO.Close()
+        key.Close()
     End Sub
 
     Private Sub UninstallVstoWordAddin(ByVal vstoInstallerPath As String)
@@ -147,13 +148,13 @@ Partial Public Class MainForm
     Private Function CheckRegistry4VSI() As Boolean
         Dim key, keySub4VSTO, keySub4Security, keySub4Inclusion, sbKey As RegistryKey
         Try
-            key = Registry.CurrentUser.CreateSubKey("Software")
-            keySub4VSTO = key.CreateSubKey("Microsoft").CreateSubKey("VSTO")
-            keySub4Security = keySub4VSTO.CreateSubKey("Security")
-            keySub4Inclusion = keySub4Security.CreateSubKey("Inclusion")
-            ' CreateSubKey creates the key if it is missing, so this returns False only when an
-            ' exception is thrown.
-            sbKey = keySub4Inclusion.CreateSubKey("15e55016-eb02-4e63-812c-a0005eceb932")
+            key = Registry.CurrentUser.OpenSubKey("Software")
+            keySub4VSTO = key.OpenSubKey("Microsoft").OpenSubKey("VSTO")
+            keySub4Security = keySub4VSTO.OpenSubKey("Security")
+            keySub4Inclusion = keySub4Security.OpenSubKey("Inclusion")
+            ' OpenSubKey returns Nothing for a missing key, so a missing link makes the next call
+            ' throw and the Catch returns False.
+            sbKey = keySub4Inclusion.OpenSubKey("79c8d071-7db0-4a83-a510-9c4a3c18639f")
         Catch ex As Exception
             Return False
         End Try
@@ -165,38 +166,24 @@ Partial Public Class MainForm
 
     End Function
     Private Function CheckRegistry4WordAddInTAD() As Boolean
-        Dim key4TAD, keyWordAddIn4TAD, keyAddIns4TAD, key4TadConnect As RegistryKey
         Try
-            key4TAD = Registry.CurrentUser.OpenSubKey("Software")
-            keyWordAddIn4TAD = key4TAD.OpenSubKey("Microsoft").OpenSubKey("Office").OpenSubKey("Word")
-            keyAddIns4TAD = keyWordAddIn4TAD.OpenSubKey("Addins")
-            key4TadConnect = keyAddIns4TAD.OpenSubKey("WordAddIn_TAD.Connect")
+            Using key4TadConnect As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Word\Addins\WordAddIn_TAD.Connect")
+                Return key4TadConnect IsNot Nothing
+            End Using
         Catch ex As Exception
             Return False
         End Try
-        If IsNothing(key4TadConnect) Then
-            Return False
-        Else
-            Return True
-        End If
     End Function
     Private Function CheckRegistry4WpsAddInTAD() As Boolean
-        Dim key4TAD, keyWordAddIn4TAD, keyAddIns4TAD, key4TadConnect As RegistryKey
         Try
-            key4TAD = Registry.CurrentUser.OpenSubKey("Software")
-            keyWordAddIn4TAD = key4TAD.OpenSubKey("Microsoft").OpenSubKey("Office").OpenSubKey("Word")
-            keyAddIns4TAD = keyWordAddIn4TAD.OpenSubKey("Addins")
-            ' Only NullReferenceException, which a missing key in the chain causes, is turned into
-            ' False. Any other exception reaches the caller.
-            key4TadConnect = keyAddIns4TAD.OpenSubKey("WpsAddIn_TAD.WpsAddIn2016")
+            ' A missing key gives Nothing and so False. Only NullReferenceException is turned into
+            ' False; any other exception reaches the caller.
+            Using key4TadConnect As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Word\Addins\WpsAddIn_TAD.WpsAddIn2016")
+                Return key4TadConnect IsNot Nothing
+            End Using
         Catch ex As NullReferenceException
             Return False
         End Try
-        If IsNothing(key4TadConnect) Then
-            Return False
-        Else
-            Return True
-        End If
     End Function
 
     ''' <summary>
