@@ -403,6 +403,7 @@ Partial Public Class MainForm
             tsmiPatent.ToolTipText = My.Resources.TadStrings.tttPatentDetail
             tsmiStandard.ToolTipText = My.Resources.TadStrings.tttStandardDetail
 
+            tsmiMonographSub.ToolTipText = My.Resources.TadStrings.tttMonographDetail
             tsmiJournalSub.ToolTipText = My.Resources.TadStrings.tttJournalSubDetail
             tsmiNewspaperSub.ToolTipText = My.Resources.TadStrings.tttNewspaperSubDetail
 
@@ -467,7 +468,7 @@ Partial Public Class MainForm
                 tsmiChild = CType(tsiChild, ToolStripMenuItem)
             Catch ex
                 ' Handle a separator ToolStripSeparator. 
-                Exit Sub
+                Continue For
             End Try
             ' Disable the menu item. 
             tsmiChild.Enabled = False
@@ -486,7 +487,7 @@ Partial Public Class MainForm
                 tsmiChild = CType(tsiChild, ToolStripMenuItem)
             Catch ex
                 ' Handle a separator ToolStripSeparator. 
-                Exit Sub
+                Continue For
             End Try
             ' Enable the menu item. 
             tsmiChild.Enabled = True
