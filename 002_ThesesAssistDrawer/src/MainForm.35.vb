@@ -581,11 +581,15 @@ Partial Public Class MainForm 'this part is for actions issued from WPS ThesesAs
     Public Sub AddinDeleteEndNoteSeparator()
         AddinPreTad("TAD_ToggleEndnoteSep") 'check the doc and disable screen updating
         ' The separator is toggled only when the document has at least one endnote. Any exception
-        ' from the toggle is discarded without a message.
+        ' from the toggle is shown to the user.
         If wdObj.ActiveDocument.Endnotes.Count <> 0 Then
             Try
                 ToggleEndNoteSeparator(wdObj.ActiveWindow)
             Catch exp As Exception
+                Dim elabel As String
+                elabel = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+                TadShowMsg(exp.Message, elabel, MessageBoxButtons.OK,
+                           MessageBoxIcon.Information, Me)
             End Try
         Else    'ShowMsgNoEndnoteFound
             TadShowMsg(My.Resources.TadStrings.msgNoEndnoteFoundWord,
@@ -599,11 +603,15 @@ Partial Public Class MainForm 'this part is for actions issued from WPS ThesesAs
     Public Sub AddinDeleteFootNoteSeparator()
         AddinPreTad("TAD_ToggleFootnoteSep") 'check the doc and disable screen updating
         ' Same rule for footnotes: toggled only when at least one footnote exists, and exceptions
-        ' are discarded.
+        ' are shown to the user.
         If wdObj.ActiveDocument.Footnotes.Count <> 0 Then
             Try
                 ToggleFootNoteSeparator(wdObj.ActiveWindow)
             Catch exp As Exception
+                Dim elabel As String
+                elabel = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+                TadShowMsg(exp.Message, elabel, MessageBoxButtons.OK,
+                           MessageBoxIcon.Information, Me)
             End Try
         Else    'ShowMsgNoFootnoteFound
             TadShowMsg(My.Resources.TadStrings.msgNoFootnoteFoundWord,
@@ -617,14 +625,14 @@ Partial Public Class MainForm 'this part is for actions issued from WPS ThesesAs
     Public Sub AddinInsertCheckBox()
         If wpsVersion Then
             ' Minimum versions are 12.0 for WPS and 15.0 for Word. Version strings are compared
-            ' with the current culture's string comparison, not as numbers.
-            If CultureInfo.CurrentCulture.CompareInfo.Compare(wdObj.Version, "12.0") < 0 Then
+            ' as numbers.
+            If Val(wdObj.Version) < 12 Then
                 TadShowMsg(My.Resources.TadStrings.msgVersionNotSupport4InsertCheckBoxWPS,
                            My.Resources.TadStrings.msgInfoWPS,
                            MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing)
                 Return
             End If
-        ElseIf CultureInfo.CurrentCulture.CompareInfo.Compare(wdObj.Version, "15.0") < 0 Then
+        ElseIf Val(wdObj.Version) < 15 Then
             TadShowMsg(My.Resources.TadStrings.msgVersionNotSupport4InsertCheckBoxWord,
                        My.Resources.TadStrings.msgInfoWord,
                        MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing)

@@ -801,6 +801,7 @@ Partial Public Class MainForm
         Try
             ToggleFootNoteSeparator(wdObj.ActiveWindow)
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
     End Sub
@@ -815,6 +816,7 @@ Partial Public Class MainForm
         Try
             ToggleEndNoteSeparator(wdObj.ActiveWindow)
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
     End Sub
