@@ -295,11 +295,12 @@ Partial Public Class MainForm
     '页脚: 总页数
     Public Sub AddinFooterPageTotal()
         AddinPreTad("TAD_AddField")
-        ' Any exception is discarded, so AddinPostTad still runs and no message is shown. The
+        ' Any exception is shown in a message, and AddinPostTad still runs afterwards. The
         ' other header and footer commands below do the same.
         Try
             AddFieldPageTotal()
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         End Try
         AddinPostTad(False)
@@ -310,6 +311,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageNum()
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         End Try
         AddinPostTad(False)
@@ -320,6 +322,7 @@ Partial Public Class MainForm
         Try
             AppendAppendixHeadSwitchFields4Header()
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         End Try
         AddinPostTad(False)
@@ -330,6 +333,7 @@ Partial Public Class MainForm
         Try
             AppendHeadingSwitchFields4Header()
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         End Try
         AddinPostTad(False)
@@ -346,6 +350,7 @@ Partial Public Class MainForm
                 AppendAppendixHead1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         End Try
         AddinPostTad(False)
@@ -360,6 +365,7 @@ Partial Public Class MainForm
                 AppendHeading1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         End Try
         AddinPostTad(False)
@@ -525,13 +531,14 @@ Partial Public Class MainForm
         Try
             ' RefFormatSimplified chooses the short routine when True and the Detail routine
             ' otherwise. Every reference-format command below makes the same choice, and
-            ' exceptions are discarded before AddinPostTad runs.
+            ' exceptions are shown in a message before AddinPostTad runs.
             If RefFormatSimplified = True Then
                 InsertRefFormatOtherRef()
             Else
                 InsertRefFormatOtherRefDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -547,6 +554,7 @@ Partial Public Class MainForm
                 InsertRefFormatElectronicResourceDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -562,6 +570,7 @@ Partial Public Class MainForm
                 InsertRefFormatNewspaperSubDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -577,6 +586,7 @@ Partial Public Class MainForm
                 InsertRefFormatJournalSubDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -592,6 +602,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographSubDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -607,6 +618,7 @@ Partial Public Class MainForm
                 InsertRefFormatStandardDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -622,6 +634,7 @@ Partial Public Class MainForm
                 InsertRefFormatPatentDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -637,6 +650,7 @@ Partial Public Class MainForm
                 InsertRefFormatReportDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -652,6 +666,7 @@ Partial Public Class MainForm
                 InsertRefFormatDissertationDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -667,6 +682,7 @@ Partial Public Class MainForm
                 InsertRefFormatPaperCollectionDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
@@ -682,6 +698,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographDetail()
             End If
         Catch ex As Exception
+            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
 
         Finally
             AddinPostTad(False)
