@@ -110,12 +110,13 @@ Partial Public Class MainForm
             Return
         End If
         ' AddinPreTad is outside the Try. Exceptions from CommitPasteDataInTable are caught and
-        ' dropped, so AddinPostTad is still reached after them.
+        ' shown in a message, so AddinPostTad is still reached after them.
         AddinPreTad("TAD_PasteTableData")
         Try
             CommitPasteDataInTable()
         Catch ex As Exception
-
+            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         End Try
         AddinPostTad(False)
     End Sub
@@ -126,13 +127,14 @@ Partial Public Class MainForm
             TadShowMsg(TadStrings.msgFunctionActiveAfterRegistered, CStr(info), MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing)
             Return
         End If
-        ' Errors from CreateTabCapConti are dropped without a message, and AddinPostTad still
+        ' Errors from CreateTabCapConti are shown in a message, and AddinPostTad still
         ' runs.
         AddinPreTad("TAD_TabCapConti")
         Try
             CreateTabCapConti()
         Catch ex As Exception
-
+            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         End Try
         AddinPostTad(False)
     End Sub
