@@ -68,7 +68,7 @@ Partial Public Class MainForm
 
     Public Sub AddinReturnLoc()
         ' Requires an earlier AddinRecordLoc; recordedLoc starts as Nothing.
-        recordedLoc.Select()
+        If recordedLoc IsNot Nothing Then recordedLoc.Select()
     End Sub
 
     Public Sub AddinRecordLoc()
@@ -163,9 +163,12 @@ Partial Public Class MainForm
         End With
         'is it OK to insert?
         Try
-            ' Any error from inserting is ignored so that AddinPostTad below still runs.
+            ' An error from inserting is shown and ends the call through AddinPostTad(True).
             AddFieldForCrossReference(wdObj.Selection)
         Catch ex As Exception
+            TadShowMsg(ex.Message, CStr(IIf(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)), MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing)
+            AddinPostTad(True)
+            Exit Sub
         End Try
         AddinPostTad(False)
     End Sub
@@ -338,8 +341,8 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Deletes notes at the selection. In footnote or endnote text it removes the reference mark of
     ''' every note in the selection; in the main text it removes the note whose mark is at the start
-    ''' of the selection. Errors inside are swallowed, and the progress form is closed in every
-    ''' case.
+    ''' of the selection. Errors inside are passed to the caller, and the progress form is closed
+    ''' in every case.
     ''' </summary>
     Private Sub NoteDel()
         Try
@@ -464,7 +467,8 @@ Partial Public Class MainForm
                     End If
                 End With
             Catch ex As Exception
-
+                If fnrng IsNot Nothing OrElse edrng IsNot Nothing Then wdObj.ActiveWindow.View.ShowFieldCodes = False
+                Throw
             End Try
 
             '=====
