@@ -431,15 +431,17 @@ Partial Public Class MainForm
         End With
 
         ' Update the content in table of contents.
-        With wdObj.ActiveDocument.TablesOfContents(1)
-            .TabLeader = WdTabLeader.wdTabLeaderDots
-            .Update()
-            If Not wpsVersion Then
-                ' Updating the table can change its length and shift later pages, so a second pass
-                ' refreshes the numbers it lists.
+        If wdObj.ActiveDocument.TablesOfContents.Count > 0 Then
+            With wdObj.ActiveDocument.TablesOfContents(1)
+                .TabLeader = WdTabLeader.wdTabLeaderDots
                 .Update()
-            End If
-        End With
+                If Not wpsVersion Then
+                    ' Updating the table can change its length and shift later pages, so a second pass
+                    ' refreshes the numbers it lists.
+                    .Update()
+                End If
+            End With
+        End If
 
         For Each sctn As Word.Section In wdObj.ActiveDocument.Sections
             ' IIf evaluates both Footers and Headers and returns Object, so this loop is
@@ -567,7 +569,7 @@ Partial Public Class MainForm
     Private Function GetFontSizeAsSingle(ByVal fontSize As String) As Single
         ' Names found in dicFontSize map to their point value. Anything else is converted as a
         ' number, and CSng throws on text that is not numeric.
-        If dicFontSize.Keys.Contains(fontSize) Then
+        If dicFontSize.Keys.Contains(Trim(fontSize)) Then
             Return dicFontSize(Trim(fontSize))
         Else
             Return CSng(Trim(fontSize))

@@ -458,6 +458,12 @@ Public Class WdTocs
         End Get
     End Property
 
+    Public ReadOnly Property Count As Integer Implements Word.TablesOfContents.Count
+        Get
+            Return Items().Count
+        End Get
+    End Property
+
     Public ReadOnly Property ItemF(Index As Integer) As Word.TableOfFigures Implements Word.TablesOfFigures.Item
         Get
             Return Get1(Index)

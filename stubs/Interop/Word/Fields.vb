@@ -76,6 +76,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         Inherits IEnumerable
         <DispId(-4)> Shadows Function GetEnumerator() As IEnumerator
         <DispId(0)> Default ReadOnly Property Item(Index As Integer) As TableOfContents
+        ReadOnly Property Count As Integer
         Function Add(Range As Range, Optional ByRef UseHeadingStyles As Object = Nothing, Optional ByRef UpperHeadingLevel As Object = Nothing, Optional ByRef LowerHeadingLevel As Object = Nothing, Optional ByRef UseFields As Object = Nothing, Optional ByRef TableID As Object = Nothing, Optional ByRef RightAlignPageNumbers As Object = Nothing, Optional ByRef IncludePageNumbers As Object = Nothing, Optional ByRef AddedStyles As Object = Nothing, Optional ByRef UseHyperlinks As Object = Nothing, Optional ByRef HidePageNumbersInWeb As Object = Nothing, Optional ByRef UseOutlineLevels As Object = Nothing) As TableOfContents
     End Interface
 
