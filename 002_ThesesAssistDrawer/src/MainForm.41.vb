@@ -62,9 +62,9 @@ Partial Public Class MainForm
                     End If
 
                     ' The ratio is taken before ScaleHeight changes, since the new height would
-                    ' alter Width / Height. Example: a 200 × 100 pt picture with a count of 3
-                    ' raises ScaleHeight by 3 and ScaleWidth by 6.
-                    Dim width2Height As Single = .Width / .Height
+                    ' alter ScaleWidth / ScaleHeight. Example: scale percentages of 100 and 100
+                    ' with a count of 3 raise both ScaleHeight and ScaleWidth by 3.
+                    Dim width2Height As Single = .ScaleWidth / .ScaleHeight
                     .ScaleHeight += mmbCounter
                     .ScaleWidth += width2Height * mmbCounter '保持图片长宽比不变
                 End With
@@ -488,6 +488,18 @@ Partial Public Class MainForm
             ToggleAddinHook2Word()
         End If
     End Sub
+    Private Shared Function IsVersionNewer(ByVal newer As String, ByVal older As String) As Boolean
+        Dim a() As String = newer.Split("."c)
+        Dim b() As String = older.Split("."c)
+        For i As Integer = 0 To Math.Max(a.Length, b.Length) - 1
+            Dim x As Integer = 0
+            Dim y As Integer = 0
+            If i < a.Length Then Integer.TryParse(a(i), x)
+            If i < b.Length Then Integer.TryParse(b(i), y)
+            If x <> y Then Return x > y
+        Next
+        Return False
+    End Function
     '检查更新
     Private Sub tsmiCheckUpdate_Click(sender As Object, e As EventArgs) _
             Handles tsmiCheckUpdate.Click
@@ -499,9 +511,9 @@ Partial Public Class MainForm
                        MessageBoxButtons.OK, MessageBoxIcon.Information, Nothing)
         Else
             Dim ctstr1 As String = GetProdVer()
-            ' A plain string comparison of the two version strings decides whether to offer the
+            ' A numeric comparison of the dot-separated version parts decides whether to offer the
             ' update.
-            If ctstr > ctstr1 Then
+            If IsVersionNewer(ctstr, ctstr1) Then
                 If TadShowMsg(My.Resources.TadStrings.msgVersionCurrent + ctstr1 + vbCrLf + _
                            My.Resources.TadStrings.msgVersionNewest + ctstr + vbCrLf + vbCrLf + _
                            My.Resources.TadStrings.msgVersionIfUpdateOrNot, My.Resources.TadStrings.msgConfirm, _
