@@ -297,6 +297,8 @@ Partial Public Class MainForm
                 InsertRefFormatMonographDetail()
             End If
         Catch ex As Exception
+            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         Finally
             postTad(True)
         End Try
@@ -317,6 +319,8 @@ Partial Public Class MainForm
                 InsertRefFormatPaperCollectionDetail()
             End If
         Catch ex As Exception
+            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         Finally
             postTad(True)
         End Try
@@ -337,6 +341,7 @@ Partial Public Class MainForm
                 InsertRefFormatDissertationDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -357,6 +362,7 @@ Partial Public Class MainForm
                 InsertRefFormatReportDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -377,6 +383,7 @@ Partial Public Class MainForm
                 InsertRefFormatPatentDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -397,6 +404,7 @@ Partial Public Class MainForm
                 InsertRefFormatStandardDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -417,6 +425,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographSubDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -437,6 +446,7 @@ Partial Public Class MainForm
                 InsertRefFormatJournalSubDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -457,6 +467,7 @@ Partial Public Class MainForm
                 InsertRefFormatNewspaperSubDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -477,6 +488,7 @@ Partial Public Class MainForm
                 InsertRefFormatElectronicResourceDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -497,6 +509,7 @@ Partial Public Class MainForm
                 InsertRefFormatOtherRefDetail()
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -840,7 +853,7 @@ Partial Public Class MainForm
         UpdateDropDown4tsmiRecentlyUsed(sender)
         UpdateDropDown4tsmiFrequentlyUsed(sender)
 
-        ' Every header and footer handler uses this same call pattern; the empty Catch means
+        ' Every header and footer handler uses this same call pattern; the Catch means
         ' postTad below is always reached.
         preTad("TAD_AddFields")
         Try
@@ -851,6 +864,8 @@ Partial Public Class MainForm
                 AppendHeading1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
+            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         End Try
         postTad(True)
 
@@ -868,6 +883,7 @@ Partial Public Class MainForm
             ' The same routine serves both WPS and Word, unlike the Heading1 item.
             AppendHeadingSwitchFields4Header()
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
 
@@ -888,6 +904,7 @@ Partial Public Class MainForm
                 AppendAppendixHead1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
 
@@ -904,6 +921,7 @@ Partial Public Class MainForm
         Try
             AppendAppendixHeadSwitchFields4Header()
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
 
@@ -923,6 +941,8 @@ Partial Public Class MainForm
         Try
             AddFieldPageNum()
         Catch ex As Exception
+            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         End Try
         postTad(True)
 

@@ -287,6 +287,7 @@ Partial Public Class MainForm
         Try
             CreateTabCapConti()
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
     End Sub
@@ -532,6 +533,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageTotal()
         Catch ex As Exception
+            ShowTadException(ex)
         End Try
         postTad(True)
     End Sub
