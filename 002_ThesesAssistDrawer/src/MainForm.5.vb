@@ -81,14 +81,22 @@ Partial Public Class MainForm
                         bPicFileNotFound = False
                         ChangeBkImage()
                         mruObj.AddMenuItems(fileName, tsmiMruPics)
-                    Catch ex As Exception
+                    Catch ex As IOException When File.Exists(photoPath)
                         If TadShowMsg(My.Resources.TadStrings.msgPhotoFileAlreadyInFavorites, titleText, MessageBoxButtons.OKCancel, MessageBoxIcon.Asterisk, Nothing) = _
                             DialogResult.OK Then
-                            File.Copy(OpenFileDialog1.FileName, photoPath, True)
-                            bPicFileNotFound = False
-                            ChangeBkImage()
-                            mruObj.AddMenuItems(fileName, tsmiMruPics)
+                            Try
+                                File.Copy(OpenFileDialog1.FileName, photoPath, True)
+                                bPicFileNotFound = False
+                                ChangeBkImage()
+                                mruObj.AddMenuItems(fileName, tsmiMruPics)
+                            Catch ex2 As Exception
+                                Dim titleText3 = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+                                TadShowMsg(ex2.Message, titleText3, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing)
+                            End Try
                         End If
+                    Catch ex As Exception
+                        Dim titleText4 = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+                        TadShowMsg(ex.Message, titleText4, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing)
                     End Try
                 End If
             End If
