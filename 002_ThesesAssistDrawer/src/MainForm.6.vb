@@ -291,6 +291,7 @@ Partial Public Class MainForm
                 ' An empty paragraph's text is only its paragraph mark, and such a paragraph is
                 ' skipped.
                 If selRng.Text = Chr(13) Then
+                    idxOfPara = idxOfPara + 1
                     Continue For
                 End If
                 ' Outline level 10 is body text. Any heading-level paragraph stops the whole loop,
