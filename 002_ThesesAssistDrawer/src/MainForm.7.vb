@@ -45,9 +45,9 @@ Partial Public Class MainForm
                     End If
                     If addEN94mNormal Then
                         refCappedRng.Fields.ToggleShowCodes()
+                        doc.Range(curENrefEndInENlist,
+                                  curENrefEndInENlist).Select()
                         If wpsVersion Then
-                            doc.Range(curENrefEndInENlist,
-                                      curENrefEndInENlist).Select()
 
                             ' In WPS the character after the reference in the list reads as "}".
                             ' In Word it is ChrW(21), the field end mark. Either one means the new
@@ -240,6 +240,7 @@ Partial Public Class MainForm
         ' white instead.
         If co = co2 Then clr2 = Color.White
         Dim brush As New SolidBrush(clr)
+        Dim brush2 As New SolidBrush(clr2)
         Dim font As System.Drawing.Font
 
         If boldNormal Then
@@ -264,7 +265,7 @@ Partial Public Class MainForm
         If l = 1 Then
             mg.FillEllipse(brush, New System.Drawing.Rectangle(left, toP, diaW, diaH))
             mg.DrawEllipse(pen, New System.Drawing.Rectangle(left, toP, diaW, diaH))
-            If Not noNum Then mg.DrawString(num, font, New SolidBrush(clr2),
+            If Not noNum Then mg.DrawString(num, font, brush2,
                                     FontSize + mr, textTop + md, StringFormat.GenericTypographic)
         Else
             ' A multi-digit shape is a capsule: the left half-disc spans 90 to 270 degrees, then a
@@ -281,7 +282,7 @@ Partial Public Class MainForm
             mg.DrawArc(pen, New System.Drawing.Rectangle(left + midW, toP, diaW, diaH), 270, 180)
             mg.DrawLine(pen, left + diaW / 2.0F + midW + scaleF, toP + diaH, left + diaW / 2.0F - scaleF, toP + diaH)
 
-            If Not noNum Then mg.DrawString(num, font, New SolidBrush(clr2),
+            If Not noNum Then mg.DrawString(num, font, brush2,
                                     FontSize + mr, textTop + md, StringFormat.GenericTypographic)
         End If
 
@@ -292,20 +293,29 @@ Partial Public Class MainForm
         mg.Dispose()
         g.Dispose()
         mf.Dispose()
+        bm.Dispose()
+        brush.Dispose()
+        brush2.Dispose()
+        font.Dispose()
+        pen.Dispose()
 
-        ' With this flag set, the selected content is replaced by the picture instead of having it
-        ' inserted beside it.
-        If delRng4CircledNum Then
-            rng.Delete()
-        End If
+        Dim inlineShape As InlineShape
+        Dim curWidthPoint As Single
+        Try
+            ' With this flag set, the selected content is replaced by the picture instead of having it
+            ' inserted beside it.
+            If delRng4CircledNum Then
+                rng.Delete()
+            End If
 
-        ' The picture is embedded rather than linked, so the temporary file can be deleted right
-        ' after insertion.
-        Dim inlineShape As InlineShape = rng.InlineShapes.AddPicture(tmpFn, False, True, rng)
+            ' The picture is embedded rather than linked, so the temporary file can be deleted right
+            ' after insertion.
+            inlineShape = rng.InlineShapes.AddPicture(tmpFn, False, True, rng)
 
-        Dim curWidthPoint As Single = wdObj.CentimetersToPoints(width)
-
-        File.Delete(tmpFn)
+            curWidthPoint = wdObj.CentimetersToPoints(width)
+        Finally
+            File.Delete(tmpFn)
+        End Try
 
         Try
             inlineShape.LockAspectRatio = MsoTriState.msoTrue
@@ -401,6 +411,7 @@ Partial Public Class MainForm
         ' No fill is drawn in this outlined form, so co2 is used as given even when it equals co.
         Dim clr As Color = Color.FromArgb(co)
         Dim clr2 As Color = Color.FromArgb(co2)
+        Dim brush2 As New SolidBrush(clr2)
         Dim pen As Pen = Nothing, margin As Integer
         Dim font As System.Drawing.Font
 
@@ -428,7 +439,7 @@ Partial Public Class MainForm
                 diaH -= 2 * margin
                 mg.DrawEllipse(pen, New System.Drawing.Rectangle(left, toP, diaW, diaH))
             End If
-            If Not noNum Then mg.DrawString(num, font, New SolidBrush(clr2),
+            If Not noNum Then mg.DrawString(num, font, brush2,
                                         FontSize + mr, textTop + md, StringFormat.GenericTypographic)
         Else
             mg.DrawArc(pen, New System.Drawing.Rectangle(left, toP, diaW, diaH), 90, 180)
@@ -449,7 +460,7 @@ Partial Public Class MainForm
                 mg.DrawLine(pen, left + diaW / 2.0F + midW + scaleF, toP + diaH, left + diaW / 2.0F - scaleF, toP + diaH)
             End If
 
-            If Not noNum Then mg.DrawString(num, font, New SolidBrush(clr2),
+            If Not noNum Then mg.DrawString(num, font, brush2,
                                     FontSize + mr, textTop + md, StringFormat.GenericTypographic)
         End If
 
@@ -458,16 +469,24 @@ Partial Public Class MainForm
         mg.Dispose()
         g.Dispose()
         mf.Dispose()
+        bm.Dispose()
+        brush2.Dispose()
+        font.Dispose()
+        pen.Dispose()
 
-        If delRng4CircledNum Then
-            rng.Delete()
-        End If
+        Dim inlineShape As InlineShape
+        Dim curWidthPoint As Single
+        Try
+            If delRng4CircledNum Then
+                rng.Delete()
+            End If
 
-        Dim inlineShape As InlineShape = rng.InlineShapes.AddPicture(tmpFn, False, True, rng)
+            inlineShape = rng.InlineShapes.AddPicture(tmpFn, False, True, rng)
 
-        Dim curWidthPoint As Single = wdObj.CentimetersToPoints(width)
-
-        File.Delete(tmpFn)
+            curWidthPoint = wdObj.CentimetersToPoints(width)
+        Finally
+            File.Delete(tmpFn)
+        End Try
 
         Try
             inlineShape.LockAspectRatio = MsoTriState.msoTrue
