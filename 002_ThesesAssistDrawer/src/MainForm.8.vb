@@ -121,6 +121,7 @@ Partial Public Class MainForm
         End If
 
         Dim br As New SolidBrush(foreC)
+        Dim br2 As New SolidBrush(foreC2)
         Dim f As Font
         If boldNormal Then
             f = New Font(fontName, fx, FontStyle.Bold)
@@ -144,7 +145,7 @@ Partial Public Class MainForm
             g.DrawEllipse(p, New Rectangle(q7, q8, q6, q5))
 
             If Not noNum Then
-                g.DrawString(num, f, New SolidBrush(foreC2), New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br2, New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
             End If
         Else
             ' The left half sweeps from 90 to 270 degrees. The right half starts q3 further right.
@@ -162,7 +163,7 @@ Partial Public Class MainForm
             g.DrawLine(p, q7 + q6 / 2.0F + q3 + scale, q8 + q5, q7 + q6 / 2.0F - scale, q8 + q5)
 
             If Not noNum Then
-                g.DrawString(num, f, New SolidBrush(foreC2), New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br2, New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
             End If
         End If
         ' The graphics and then the metafile must be disposed before AddPicture so the temp file
@@ -171,17 +172,27 @@ Partial Public Class MainForm
         g.Dispose()
         dc.Dispose()
         mf.Dispose()
+        cb.Dispose()
+        br.Dispose()
+        br2.Dispose()
+        f.Dispose()
+        p.Dispose()
 
-        ' When set, the text in rng is removed so the picture replaces it.
-        If delRng4CircledNum Then rng.Delete()
-        Dim inshp As Word.InlineShape = rng.InlineShapes.AddPicture(tempPath4ImgFile, False, True, rng)
-        ' The canvas is about twice as tall as the circle, so the height is twice the width
-        ' setting. The width then follows the canvas ratio. Example: width 0.5 with one digit
-        ' gives a height of 1 cm and a width of 0.5 cm.
-        Dim size As Single = wdObj.CentimetersToPoints(width * 2) '1.07pt=0.037674175203748
-        ' The picture is inserted with LinkToFile False and SaveWithDocument True, so the temp
-        ' file is deleted right after insertion.
-        File.Delete(tempPath4ImgFile)
+        Dim inshp As Word.InlineShape
+        Dim size As Single
+        Try
+            ' When set, the text in rng is removed so the picture replaces it.
+            If delRng4CircledNum Then rng.Delete()
+            inshp = rng.InlineShapes.AddPicture(tempPath4ImgFile, False, True, rng)
+            ' The canvas is about twice as tall as the circle, so the height is twice the width
+            ' setting. The width then follows the canvas ratio. Example: width 0.5 with one digit
+            ' gives a height of 1 cm and a width of 0.5 cm.
+            size = wdObj.CentimetersToPoints(width * 2) '1.07pt=0.037674175203748
+        Finally
+            ' The picture is inserted with LinkToFile False and SaveWithDocument True, so the temp
+            ' file is deleted right after insertion.
+            File.Delete(tempPath4ImgFile)
+        End Try
         ' Sizing errors are ignored. The picture is already inserted and keeps its natural size.
         Try
             inshp.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue
@@ -287,6 +298,7 @@ Partial Public Class MainForm
         Dim foreC As Color = Color.FromArgb(co)
         Dim foreC2 As Color = Color.FromArgb(co2)
         Dim q9 As Integer
+        Dim br2 As New SolidBrush(foreC2)
         Dim p As Pen = Nothing
         Dim f As Font
         If boldNormal Then
@@ -316,7 +328,7 @@ Partial Public Class MainForm
             End If
 
             If Not noNum Then
-                g.DrawString(num, f, New SolidBrush(foreC2), New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br2, New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
             End If
         Else
             g.DrawArc(p, New Rectangle(q7, q8, q6, q5), 90, 180)
@@ -335,18 +347,27 @@ Partial Public Class MainForm
             End If
 
             If Not noNum Then
-                g.DrawString(num, f, New SolidBrush(foreC2), New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br2, New PointF(fs + mr, fy + md), StringFormat.GenericTypographic)
             End If
         End If
         g.Save()
         g.Dispose()
         dc.Dispose()
         mf.Dispose()
+        cb.Dispose()
+        f.Dispose()
+        p.Dispose()
+        br2.Dispose()
 
-        If delRng4CircledNum Then rng.Delete()
-        Dim inshp As Word.InlineShape = rng.InlineShapes.AddPicture(tempPath4ImgFile, False, True, rng)
-        Dim size As Single = wdObj.CentimetersToPoints(width * 2) '1.07pt=0.037674175203748
-        File.Delete(tempPath4ImgFile)
+        Dim inshp As Word.InlineShape
+        Dim size As Single
+        Try
+            If delRng4CircledNum Then rng.Delete()
+            inshp = rng.InlineShapes.AddPicture(tempPath4ImgFile, False, True, rng)
+            size = wdObj.CentimetersToPoints(width * 2) '1.07pt=0.037674175203748
+        Finally
+            File.Delete(tempPath4ImgFile)
+        End Try
         Try
             inshp.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue
             inshp.Height = size
@@ -470,14 +491,22 @@ Partial Public Class MainForm
         g.Dispose()
         dc.Dispose()
         mf.Dispose()
+        cb.Dispose()
+        br.Dispose()
+        p.Dispose()
 
-        If delRng4CircledNum Then rng.Delete()
-        Dim inshp As Word.InlineShape = rng.InlineShapes.AddPicture(tempPath4ImgFile, False, True, rng)
+        Dim inshp As Word.InlineShape
+        Dim size As Single
+        Try
+            If delRng4CircledNum Then rng.Delete()
+            inshp = rng.InlineShapes.AddPicture(tempPath4ImgFile, False, True, rng)
 
-        ' The width is set directly and the height follows the canvas ratio, which is square apart
-        ' from rounding.
-        Dim size As Single = wdObj.CentimetersToPoints(width)
-        File.Delete(tempPath4ImgFile)
+            ' The width is set directly and the height follows the canvas ratio, which is square apart
+            ' from rounding.
+            size = wdObj.CentimetersToPoints(width)
+        Finally
+            File.Delete(tempPath4ImgFile)
+        End Try
         Try
             inshp.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue
             inshp.Width = size
@@ -492,6 +521,7 @@ Partial Public Class MainForm
         ' s2d 1, or s3d 1 or 2, picks a compressed layout with its own font size and position. Any
         ' other value, or a length other than 2 or 3, draws with fs, fx and fy as passed.
         Dim f As Font
+        Dim br As New SolidBrush(c2)
         If len = 2 Then
             If s2d = 1 Then
                 UpdateParams2DigitsSS(fs, fx, fy, sd, sc, boldCircle, superScriptLoc, aa)
@@ -502,10 +532,10 @@ Partial Public Class MainForm
                 ' method returns.
                 g.ScaleTransform(0.8, 1)
 
-                g.DrawString(num, f, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
             Else
                 f = GetFont(boldNormal, fontName, fs)
-                g.DrawString(num, f, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
             End If
         ElseIf len = 3 Then
             If s3d = 1 Then
@@ -513,21 +543,23 @@ Partial Public Class MainForm
 
                 f = GetFont(boldNormal, fontName, fs)
                 g.ScaleTransform(0.6, 1)
-                g.DrawString(num, f, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
             ElseIf s3d = 2 Then
                 UpdateParams3Digits2SS(fs, fx, fy, sd, sc, boldCircle, superScriptLoc, aa)
 
                 f = GetFont(boldNormal, fontName, fs)
                 g.ScaleTransform(0.5, 1)
-                g.DrawString(num, f, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
             Else
                 f = GetFont(boldNormal, fontName, fs)
-                g.DrawString(num, f, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                g.DrawString(num, f, br, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
             End If
         Else
             f = GetFont(boldNormal, fontName, fs)
-            g.DrawString(num, f, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+            g.DrawString(num, f, br, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
         End If
+        f.Dispose()
+        br.Dispose()
     End Sub
 
     Private Sub UpdateParams3Digits2SS(ByRef fs As Single, ByRef fx As Single, ByRef fy As Single, ByVal sd As Single, ByVal sc As Single, ByVal boldCircle As Boolean, ByVal superScriptLoc As Integer, ByVal aa As Single)
