@@ -27,34 +27,40 @@ Partial Public Class MainForm
                 ' When s2d is 1, the passed fs, fx and fy are thrown away and replaced by fixed
                 ' values. Only mr and md still move the digits.
                 Call UpdateParams2Digits(fs, fx, fy, sd, sc, boldCircle)
-                Dim myFont As Font = GetFont(boldNormal, fontName, fs)
-                ' The squeeze stays on g after DrawString, so x positions are in squeezed space;
-                ' this is why UpdateParams2Digits divides sc by 0.8. Callers dispose g right
-                ' after, so nothing else is drawn under this transform.
-                g.ScaleTransform(0.8, 1)
-                g.DrawString(num, myFont, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                Using myFont As Font = GetFont(boldNormal, fontName, fs), myBrush As New SolidBrush(c2)
+                    ' The squeeze stays on g after DrawString, so x positions are in squeezed space;
+                    ' this is why UpdateParams2Digits divides sc by 0.8. Callers dispose g right
+                    ' after, so nothing else is drawn under this transform.
+                    g.ScaleTransform(0.8, 1)
+                    g.DrawString(num, myFont, myBrush, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                End Using
             Else
-                Dim myFont As Font = GetFont(boldNormal, fontName, fs)
-                g.DrawString(num, myFont, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                Using myFont As Font = GetFont(boldNormal, fontName, fs), myBrush As New SolidBrush(c2)
+                    g.DrawString(num, myFont, myBrush, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                End Using
             End If
         ElseIf len = 3 Then
             If s3d = 1 Then
                 Call UpdateParams3Digits1(fs, fx, fy, sd, sc, boldCircle)
-                Dim myFont As Font = GetFont(boldNormal, fontName, fs)
-                g.ScaleTransform(0.6, 1)
-                g.DrawString(num, myFont, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                Using myFont As Font = GetFont(boldNormal, fontName, fs), myBrush As New SolidBrush(c2)
+                    g.ScaleTransform(0.6, 1)
+                    g.DrawString(num, myFont, myBrush, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                End Using
             ElseIf s3d = 2 Then
                 Call UpdateParams3Digits2(fs, fx, fy, sd, sc, boldCircle)
-                Dim myFont As Font = GetFont(boldNormal, fontName, fs)
-                g.ScaleTransform(0.5, 1)
-                g.DrawString(num, myFont, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                Using myFont As Font = GetFont(boldNormal, fontName, fs), myBrush As New SolidBrush(c2)
+                    g.ScaleTransform(0.5, 1)
+                    g.DrawString(num, myFont, myBrush, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                End Using
             Else
-                Dim myFont As Font = GetFont(boldNormal, fontName, fs)
-                g.DrawString(num, myFont, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                Using myFont As Font = GetFont(boldNormal, fontName, fs), myBrush As New SolidBrush(c2)
+                    g.DrawString(num, myFont, myBrush, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+                End Using
             End If
         Else
-            Dim myFont As Font = GetFont(boldNormal, fontName, fs)
-            g.DrawString(num, myFont, New SolidBrush(c2), New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+            Using myFont As Font = GetFont(boldNormal, fontName, fs), myBrush As New SolidBrush(c2)
+                g.DrawString(num, myFont, myBrush, New PointF(fx + mr, fy + md), StringFormat.GenericTypographic)
+            End Using
         End If
     End Sub
 
@@ -298,17 +304,22 @@ Partial Public Class MainForm
         tmpGraphics.Dispose()
         tmpGraphics2.Dispose()
         tmpMetafile.Dispose()
-        ' When the flag is set, the range content is removed first, so the picture takes its
-        ' place.
-        If delRng4CircledNum Then
-            rng.Delete()
-        End If
+        myImage.Dispose()
+        p.Dispose()
         Dim tmpInlineShape As Word.InlineShape
-        ' With LinkToFile False and SaveWithDocument True, the picture is stored in the document,
-        ' which is why the temp file can be deleted straight after.
-        tmpInlineShape = rng.InlineShapes.AddPicture(tmpPath, False, True, rng)
-        wp = wdObj.CentimetersToPoints(width)
-        System.IO.File.Delete(tmpPath)
+        Try
+            ' When the flag is set, the range content is removed first, so the picture takes its
+            ' place.
+            If delRng4CircledNum Then
+                rng.Delete()
+            End If
+            ' With LinkToFile False and SaveWithDocument True, the picture is stored in the document,
+            ' which is why the temp file can be deleted straight after.
+            tmpInlineShape = rng.InlineShapes.AddPicture(tmpPath, False, True, rng)
+            wp = wdObj.CentimetersToPoints(width)
+        Finally
+            System.IO.File.Delete(tmpPath)
+        End Try
         Try
             tmpInlineShape.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue
             tmpInlineShape.Width = wp
@@ -450,15 +461,21 @@ Partial Public Class MainForm
         tmpGraphics.Dispose()
         tmpGraphics2.Dispose()
         tmpMetafile.Dispose()
-        If delRng4CircledNum Then
-            rng.Delete()
-        End If
+        myImage.Dispose()
+        p.Dispose()
+        txtBrush.Dispose()
         Dim tmpInlineShape As Word.InlineShape
-        tmpInlineShape = rng.InlineShapes.AddPicture(tmpPath, False, True, rng)
-        ' The width grows by ls while w3 was divided by ls, so the height stays near the normal
-        ' value and only the picture widens.
-        wp = wdObj.CentimetersToPoints(width * ls)
-        System.IO.File.Delete(tmpPath)
+        Try
+            If delRng4CircledNum Then
+                rng.Delete()
+            End If
+            tmpInlineShape = rng.InlineShapes.AddPicture(tmpPath, False, True, rng)
+            ' The width grows by ls while w3 was divided by ls, so the height stays near the normal
+            ' value and only the picture widens.
+            wp = wdObj.CentimetersToPoints(width * ls)
+        Finally
+            System.IO.File.Delete(tmpPath)
+        End Try
         Try
             tmpInlineShape.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue
             tmpInlineShape.Width = wp
@@ -588,13 +605,18 @@ Partial Public Class MainForm
         tmpGraphics.Dispose()
         tmpGraphics2.Dispose()
         tmpMetafile.Dispose()
-        If delRng4CircledNum Then
-            rng.Delete()
-        End If
+        myImage.Dispose()
+        p.Dispose()
         Dim tmpInlineShape As Word.InlineShape
-        tmpInlineShape = rng.InlineShapes.AddPicture(tmpPath, False, True, rng)
-        wp = wdObj.CentimetersToPoints(width * ls)
-        System.IO.File.Delete(tmpPath)
+        Try
+            If delRng4CircledNum Then
+                rng.Delete()
+            End If
+            tmpInlineShape = rng.InlineShapes.AddPicture(tmpPath, False, True, rng)
+            wp = wdObj.CentimetersToPoints(width * ls)
+        Finally
+            System.IO.File.Delete(tmpPath)
+        End Try
         Try
             tmpInlineShape.LockAspectRatio = Microsoft.Office.Core.MsoTriState.msoTrue
             tmpInlineShape.Width = wp
