@@ -281,7 +281,7 @@ jump3:
         ' When N2 = N, levels 1 to N-1 are returned. Otherwise levels N2 to N-1, which is N-N2
         ' items. That is one less than maxLevelNinDoc, the number of items each Select case reads:
         ' N = 5, N2 = 2 returns levels 2 to 4 for Case 4.
-        If N2 = N Then
+        If N2 = N OrElse N2 = 0 Then
             For i As Integer = 1 To N - 1
                 hs = GetThesisHeadingStyle(i)
                 numberMatchString = GetNumberMatchString(hs.numStyle)
