@@ -1012,7 +1012,7 @@ Public Module ModTypeDef
         ''' </summary>
         Public Const ULW_COLORKEY As Integer = &H1
         Public Const ULW_ALPHA As Integer = &H2
-        Public Const ULW_OPAQUE As Integer = &H2
+        Public Const ULW_OPAQUE As Integer = &H4
 
         ''' <summary>
         ''' When adding an extended style, read the current value first and Or the new bit in.
