@@ -8,11 +8,10 @@ Partial Public Class Mru
     ''' </summary>
     Private Sub InitMruXElemWithPrevRecur(ByRef prevXElem As XElement, ByRef curXElem As XElement)
         ' Copies prev onto cur in place: attributes first, then matching children, then leaf text.
-        ' Each attribute of prev is written through cur, so cur must already carry an attribute of
-        ' the same name.
+        ' Each attribute of prev that cur also carries is written through cur; others are dropped.
         If prevXElem.HasAttributes Then
             For Each mAttribute As XAttribute In prevXElem.Attributes
-                curXElem.Attribute(mAttribute.Name).Value = mAttribute.Value
+                If curXElem.Attribute(mAttribute.Name) IsNot Nothing Then curXElem.Attribute(mAttribute.Name).Value = mAttribute.Value
             Next
         End If
         If prevXElem.HasElements Then
@@ -47,7 +46,9 @@ Partial Public Class Mru
                 ' of the same name.
                 For Each ele As XElement In prevXElem.Elements
                     Dim eleCur As XElement = curXElem.Element(ele.Name)
-                    InitMruXElemWithPrevRecur(ele, eleCur)
+                    If Not IsNothing(eleCur) Then
+                        InitMruXElemWithPrevRecur(ele, eleCur)
+                    End If
                 Next
             End If
         Else
