@@ -48,7 +48,9 @@ Public Class PrizeForm
         Dim sizeLvl As Integer
         sizeLvl = TAD.mf.DrawerSize
 
-        SetBitmap(My.Resources.hitprize_bg, sizeLvl)
+        Using bg As Bitmap = My.Resources.hitprize_bg
+            SetBitmap(bg, sizeLvl)
+        End Using
     End Sub
 
     Public Sub SetBitmap(bitmap As Bitmap, sizeLvl As Integer)
@@ -140,25 +142,31 @@ Public Class PrizeForm
             ' Any other prizeType draws no overlay, leaving only the background.
             Select Case prizeType
                 Case 1
-                    gr.DrawImage(My.Resources.hitprize_183vip, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_183vip, pTemp)
                 Case 2
-                    gr.DrawImage(My.Resources.hitprize_365vip, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_365vip, pTemp)
                 Case 3
-                    gr.DrawImage(My.Resources.hitprize_730vip, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_730vip, pTemp)
                 Case 4
-                    gr.DrawImage(My.Resources.hitprize_20000vip, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_20000vip, pTemp)
                 Case 5
-                    gr.DrawImage(My.Resources.hitprize_5rmb, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_5rmb, pTemp)
                 Case 6
-                    gr.DrawImage(My.Resources.hitprize_50rmb, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_50rmb, pTemp)
                 Case 7
-                    gr.DrawImage(My.Resources.hitprize_500rmb, pTemp)
+                    DrawOverlay(gr, My.Resources.hitprize_500rmb, pTemp)
 
             End Select
         End Using
         Return img
 
     End Function
+
+    Private Sub DrawOverlay(gr As Graphics, overlay As Image, pts() As Point)
+        Using overlay
+            gr.DrawImage(overlay, pts)
+        End Using
+    End Sub
 
     Private Function ResizeBitmap(img As Bitmap, newWidth As Integer, newHeight As Integer) As Bitmap
         Dim ResizedImage As New Bitmap(newWidth, newHeight)
@@ -180,10 +188,12 @@ Public Class PrizeForm
         Dim memDc As IntPtr = ModTypeDef.Win32.CreateCompatibleDC(screenDc)
         Dim bitmapHandle As IntPtr = IntPtr.Zero
         Dim oldBitmapHandle As IntPtr = IntPtr.Zero
+        Dim resized As Bitmap = Nothing
 
         Try
             '2018.1.12 Zoom & Rendering
             bitmap = ResizeBitmap(bitmap, width, height)
+            resized = bitmap
 
             '2018.9.13 Rendering
             bitmap = DrawPrize(bitmap, TAD.mf.PrizeType)
@@ -216,6 +226,9 @@ Public Class PrizeForm
             End If
 
             ModTypeDef.Win32.DeleteDC(memDc)
+            If resized IsNot Nothing Then
+                resized.Dispose()
+            End If
         End Try
 
     End Sub
@@ -248,8 +261,9 @@ Public Class PrizeForm
 
 
     Private Sub tsmiDrawPrizeRules_Click(sender As Object, e As EventArgs) Handles tsmiDrawPrizeRules.Click
-        Dim pri As New PrizeRulesForm
-        pri.ShowDialog(Me)
+        Using pri As New PrizeRulesForm
+            pri.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
