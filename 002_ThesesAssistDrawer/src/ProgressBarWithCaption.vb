@@ -31,13 +31,19 @@ Public Class ProgressBarWithCaption
                                 ' The font follows the interface language. The text is always
                                 ' drawn black, whatever ForeColor is.
                                 If MainForm.enVersion Then
-                                    TextRenderer.DrawText(gr, CustomText, New Font("Segoe UI", FontSize, FontStyle.Regular), New Rectangle(0, 0, Me.Width, Me.Height), Color.Black, flags)
+                                    Using captionFont As New Font("Segoe UI", FontSize, FontStyle.Regular)
+                                        TextRenderer.DrawText(gr, CustomText, captionFont, New Rectangle(0, 0, Me.Width, Me.Height), Color.Black, flags)
+                                    End Using
                                 Else
-                                    TextRenderer.DrawText(gr, CustomText, New Font("SimSun", FontSize, FontStyle.Regular), New Rectangle(0, 0, Me.Width, Me.Height), Color.Black, flags)
+                                    Using captionFont As New Font("SimSun", FontSize, FontStyle.Regular)
+                                        TextRenderer.DrawText(gr, CustomText, captionFont, New Rectangle(0, 0, Me.Width, Me.Height), Color.Black, flags)
+                                    End Using
                                 End If
                                 Exit Select
                             Case ProgressBarDisplayText.Percentage
-                                TextRenderer.DrawText(gr, String.Format("{0}%", percent), New Font("Arial", FontSize, FontStyle.Regular), New Rectangle(0, 0, Me.Width, Me.Height), Color.Black, flags)
+                                Using captionFont As New Font("Arial", FontSize, FontStyle.Regular)
+                                    TextRenderer.DrawText(gr, String.Format("{0}%", percent), captionFont, New Rectangle(0, 0, Me.Width, Me.Height), Color.Black, flags)
+                                End Using
                                 Exit Select
                         End Select
                     End Using
