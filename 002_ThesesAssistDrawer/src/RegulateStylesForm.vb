@@ -416,8 +416,8 @@ Partial Public Class RegulateStylesForm
 
     ''' <summary>
     ''' Strips the leading multi-level number and returns its level. The level is the count of
-    ''' digits, not of groups: "1.2.3&lt;Tab&gt;Method&lt;CR&gt;" gives 3 and sets headingText to
-    ''' "Method". "10.1 Title" also gives 3, because every digit counts. When bConsiderMultiLvlNum
+    ''' digit groups: "1.2.3&lt;Tab&gt;Method&lt;CR&gt;" gives 3 and sets headingText to
+    ''' "Method". "10.1 Title" gives 2, because each run of digits counts once. When bConsiderMultiLvlNum
     ''' is off, it returns 0 and headingText is the whole text minus the paragraph mark.
     ''' </summary>
     Private Function GetMultiLvlNumLvl(ByVal paraRng As Word.Range) As Integer
@@ -437,10 +437,12 @@ Partial Public Class RegulateStylesForm
                 For i = 0 To leng - 1
                     t_char = t_Text.Chars(i)
                     If Not IsMultiLvlNumStlChar(t_char) Then Exit For
-                    If IsMultiLvlNumChar(t_char) Then l += 1
+                    If IsMultiLvlNumChar(t_char) AndAlso (i = 0 OrElse Not IsMultiLvlNumChar(t_Text.Chars(i - 1))) Then l += 1
                 Next
                 headingText = t_Text.Substring(i)
                 headingText = headingText.Substring(0, headingText.Length - 1)
+                ' A first number of three or more digits, such as the year in "2020年", is no heading number.
+                If System.Text.RegularExpressions.Regex.IsMatch(t_Text.Substring(0, i), "^\D*\d{3}") Then l = 0
 
                 ' Outline levels stop at 9, so a deeper count is clamped to 9 and still maps to a
                 ' heading.
@@ -544,43 +546,46 @@ Partial Public Class RegulateStylesForm
     End Sub
 
     Private Sub InsertLOT()
+        Dim lot As Word.TableOfFigures
         With docExport
             With docExport.TablesOfFigures
-                .Add(wdObj.Selection.Range, MainForm.CapParsForTab(MainForm.CapParsForTabCur).lbl)
+                lot = .Add(wdObj.Selection.Range, MainForm.CapParsForTab(MainForm.CapParsForTabCur).lbl)
             End With
-            .TablesOfFigures(1).TabLeader = Word.WdTabLeader.wdTabLeaderDots
+            lot.TabLeader = Word.WdTabLeader.wdTabLeaderDots
         End With
     End Sub
 
     Private Sub InsertLOF()
+        Dim lof As Word.TableOfFigures
         With docExport
             With docExport.TablesOfFigures
-                .Add(wdObj.Selection.Range, MainForm.CapParsForFig(MainForm.CapParsForFigCur).lbl)
+                lof = .Add(wdObj.Selection.Range, MainForm.CapParsForFig(MainForm.CapParsForFigCur).lbl)
             End With
-            .TablesOfFigures(1).TabLeader = Word.WdTabLeader.wdTabLeaderDots
+            lof.TabLeader = Word.WdTabLeader.wdTabLeaderDots
         End With
         ' This leaves the selection on a new paragraph after the field. InsertLOT does not do
         ' this.
         wdObj.Selection.TypeParagraph()
     End Sub
     Private Sub InsertTOC()
+        Dim toc As Word.TableOfContents
         With docExport
             With .TablesOfContents
-                .Add(wdObj.Selection.Range)
+                toc = .Add(wdObj.Selection.Range)
             End With
-            .TablesOfContents(1).TabLeader = Word.WdTabLeader.wdTabLeaderDots
+            toc.TabLeader = Word.WdTabLeader.wdTabLeaderDots
         End With
         wdObj.Selection.TypeParagraph()
     End Sub
 
     ''' <summary>
-    ''' The template is opened hidden and must be the active document, because later steps work
+    ''' A new document based on the template is created hidden and must be the active document, because later steps work
     ''' through wdObj.Selection. SaveAs2 writes the copy to pathDocExport, and the window is shown
     ''' only after saving.
     ''' </summary>
     Private Sub RegulateStyles()
 
-        docExport = wdObj.Documents.Open(FileName:=pathTemplateExport, Visible:=False)
+        docExport = wdObj.Documents.Add(Template:=pathTemplateExport, Visible:=False)
         docExport.Activate()
 
         MainForm.UpdateDocLayouts(Me.docExport) '一定要放在设置页眉页脚之前！
@@ -592,7 +597,7 @@ Partial Public Class RegulateStylesForm
 
         RegulateStylesPart3()
 
-        docExport.SaveAs2(pathDocExport)
+        docExport.SaveAs2(pathDocExport, FileFormat:=Word.WdSaveFormat.wdFormatXMLDocument)
         docExport.ActiveWindow.Visible = True
 
     End Sub
@@ -867,10 +872,12 @@ Partial Public Class RegulateStylesForm
             Try
                 If .wdObj.Documents.Count = 0 Then
                     .ShowMsgDrawerNotWorkProperly()
+                    OleMessageFilter.Revoke()
                     Exit Sub
                 End If
             Catch ex As Exception
                 .ShowMsgDrawerNotWorkProperly()
+                OleMessageFilter.Revoke()
                 Exit Sub
             End Try
 
@@ -1029,14 +1036,16 @@ Partial Public Class RegulateStylesForm
 
         OleMessageFilter.Register()
 
-        RegulateStyles()
+        Try
+            RegulateStyles()
 
-        OleMessageFilter.Revoke()
-
-        prgs.Value = prgs.Maximum
-        prgs.CustomText = "完  成"
-        Timer2.Stop()
-        EnableUI()
+            prgs.Value = prgs.Maximum
+            prgs.CustomText = "完  成"
+        Finally
+            OleMessageFilter.Revoke()
+            Timer2.Stop()
+            EnableUI()
+        End Try
 
     End Sub
 
@@ -1150,9 +1159,10 @@ Partial Public Class RegulateStylesForm
 
 #End Region
 
-    Private Sub docImport_Close()
+    Private Sub docImport_Close() Handles docImport.Close
         Control.CheckForIllegalCrossThreadCalls = False
         txtPathImportDoc.Text = ""
+        UncheckButtonsInGrpMark()
         Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 End Class

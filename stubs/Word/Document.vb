@@ -119,7 +119,10 @@ Partial Public Class WdDocument
         SaveAs2()
     End Sub
 
-    Public Sub Close()
+    Public Event Close() Implements Word.Document.Close
+
+    Public Sub CloseDocument()
+        RaiseEvent Close()
         App.DocumentList.Remove(Me)
     End Sub
 

@@ -64,6 +64,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         ReadOnly Property Tables As Tables
         ReadOnly Property TablesOfContents As TablesOfContents
         ReadOnly Property TablesOfFigures As TablesOfFigures
+        Event Close()
     End Interface
 
     <ComImport(), Guid("00020962-0000-0000-C000-000000000046")>

@@ -213,6 +213,7 @@ Namespace Global.Microsoft.Office.Interop.Word
 
     Public Enum WdSaveFormat
         wdFormatTemplate = 1
+        wdFormatXMLDocument = 12
         wdFormatXMLTemplate = 14
         wdFormatXMLTemplateMacroEnabled = 15
     End Enum
