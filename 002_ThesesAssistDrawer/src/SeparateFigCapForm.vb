@@ -371,6 +371,7 @@ Public Class SeparateFigCapForm
     End Sub
     Friend Sub DoSeparateFigCap()
         Dim tbl As Microsoft.Office.Interop.Word.Table
+        Dim layoutError As Exception = Nothing
         With TAD.mf
             If .created4mRibbon Then
                 .wdObj.StatusBar = My.Resources.TadStrings.msgSeparateFigCapOn
@@ -395,20 +396,27 @@ Public Class SeparateFigCapForm
                 .CommitFigCaptionNoUndo()
                 .MultiFigLayouting = False
             Catch ex As Exception
+                .MultiFigLayouting = False
+                layoutError = ex
             Finally
                 ' postTadNoOle runs even when layout fails, and any exception ends here. The
-                ' completion message below is shown in either case.
+                ' message below reports either completion or the error.
                 .postTadNoOle(False)
             End Try
             .InlineShapes4MultiFigCap = Nothing
             If .created4mRibbon Then
-                .wdObj.StatusBar = My.Resources.TadStrings.msgSeparateFigCapComplete
+                .wdObj.StatusBar = If(layoutError Is Nothing, My.Resources.TadStrings.msgSeparateFigCapComplete, layoutError.Message)
             Else
                 .prgsForm.Close()
                 .DisposeFormAndEmptySpace(.prgsForm)
                 Dim msgTitle As String = IIf(.wpsVersion, My.Resources.TadStrings.msgInfoWPS, My.Resources.TadStrings.msgInfoWord)
-                .TadShowMsg(My.Resources.TadStrings.msgSeparateFigCapComplete, msgTitle, _
-                        MessageBoxButtons.OK, MessageBoxIcon.Information, TAD.mf)
+                If layoutError Is Nothing Then
+                    .TadShowMsg(My.Resources.TadStrings.msgSeparateFigCapComplete, msgTitle, _
+                            MessageBoxButtons.OK, MessageBoxIcon.Information, TAD.mf)
+                Else
+                    .TadShowMsg(layoutError.Message, msgTitle, _
+                            MessageBoxButtons.OK, MessageBoxIcon.Error, TAD.mf)
+                End If
             End If
             .ActivateWdObj(.wdObj)
         End With
