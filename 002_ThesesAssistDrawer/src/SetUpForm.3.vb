@@ -74,6 +74,10 @@ Partial Public Class SetUpForm
                 End If
                 btnDelTemplate.Enabled = False
             Else
+                grpFore.Enabled = True
+                grpRemainder.Enabled = True
+                comboPageNumStyle4Fore.Enabled = True
+                chkContentsWithoutPage.Enabled = True
                 btnAddTemplate.Enabled = True
                 btnDelTemplate.Enabled = True
             End If
@@ -94,6 +98,10 @@ Partial Public Class SetUpForm
                 End If
                 btnDelTemplate.Enabled = False
             Else
+                grpFore.Enabled = True
+                grpRemainder.Enabled = True
+                comboPageNumStyle4Fore.Enabled = True
+                chkContentsWithoutPage.Enabled = True
                 btnAddTemplate.Enabled = True
                 btnDelTemplate.Enabled = True
             End If
