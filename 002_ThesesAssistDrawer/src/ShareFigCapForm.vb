@@ -677,7 +677,8 @@ Public Class ShareFigCapForm
         End With
 
         With TAD.mf
-            ' The empty Catch drops any exception, so the code after End Try runs either way.
+            ' The Catch keeps the exception's message, so the code after End Try runs either way.
+            Dim errMsg As String = Nothing
             Try
                 '开始撤销段落
                 Call .preTadNoOle("TAD_ShareFigCap")
@@ -701,6 +702,8 @@ Public Class ShareFigCapForm
                 Call .CommitFigCaption()
                 .MultiFigLayouting = False
             Catch ex As Exception
+                .MultiFigLayouting = False
+                errMsg = ex.Message
             Finally
                 Call .postTadNoOle(False)   '处于cut and paste之前(clipboard必须为空，故tadNoOle要先于ole之前完成)
             End Try
@@ -710,13 +713,17 @@ Public Class ShareFigCapForm
 
             '弹窗通知完成
             If .created4mRibbon = True Then
-                .wdObj.StatusBar = My.Resources.TadStrings.msgShareFigCapComplete
+                .wdObj.StatusBar = IIf(errMsg Is Nothing, My.Resources.TadStrings.msgShareFigCapComplete, errMsg)
             Else
                 .prgsForm.Close()                                         '关闭进度窗体
                 Call .DisposeFormAndEmptySpace(.prgsForm)
                 Dim msgInfo = IIf(.wpsVersion, My.Resources.TadStrings.msgInfoWPS, My.Resources.TadStrings.msgInfoWord)
-                Call .TadShowMsg(My.Resources.TadStrings.msgShareFigCapComplete, msgInfo, _
-                                 MessageBoxButtons.OK, MessageBoxIcon.Information, TAD.mf)
+                If errMsg Is Nothing Then
+                    Call .TadShowMsg(My.Resources.TadStrings.msgShareFigCapComplete, msgInfo, _
+                                     MessageBoxButtons.OK, MessageBoxIcon.Information, TAD.mf)
+                Else
+                    Call .TadShowMsg(errMsg, msgInfo, MessageBoxButtons.OK, MessageBoxIcon.Error, TAD.mf)
+                End If
             End If
 
             '激活到Word窗体
