@@ -54,8 +54,7 @@ Public Class SortRefsForm
             Dim cbArr() As String = cb_str.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
 
             ' The line count must equal the number of entries in the document, and each trimmed
-            ' line must be a key. When the clipboard holds no text, an empty list is returned, not
-            ' Nothing.
+            ' line must be a distinct key. When the clipboard holds no text, Nothing is returned.
             If cbArr.Length <> _bmDict.Count Then
                 Return Nothing
             End If
@@ -65,12 +64,14 @@ Public Class SortRefsForm
 
             For Each refstr4mCb In cbArr
                 refstrValid = refstr4mCb.Trim
-                If _bmDict.Keys.Contains(refstrValid) Then
+                If _bmDict.Keys.Contains(refstrValid) AndAlso Not refList4mCB.Contains(refstrValid) Then
                     refList4mCB.Add(refstrValid)
                 Else
                     Return Nothing
                 End If
             Next
+        Else
+            Return Nothing
         End If
 
         Return refList4mCB
