@@ -178,6 +178,7 @@ Public Class TextBoxSCkeys
         If Not scValid Then : InsertSCkey(oriSCkeyAtSel)
         End If
         scKeys = scKeysTemp
+        UpdateOriSCkeyInfo()
         scKey = ""
         scKeysTemp = ""
         oriKeyCode = Keys.None
