@@ -139,7 +139,7 @@ Public Class UsrCtrl_PlanetWheel
 
     ' 将 CursorPos 设置回轮盘圈在屏幕中的正中心位置
     Friend Sub SetCursorBack2Center()
-        Dim ucPlanetWheelLocInScreen As Point = Me.Location
+        Dim ucPlanetWheelLocInScreen As Point = Point.Empty
         ucPlanetWheelLocInScreen = Me.PointToScreen(ucPlanetWheelLocInScreen)
         ucPlanetWheelLocInScreen.Offset(Me.Width / 2, Me.Height / 2)
         Cursor.Position = ucPlanetWheelLocInScreen
@@ -421,6 +421,7 @@ Public Class UsrCtrl_PlanetWheel
             rect.Inflate(0 - diamToStartDraw, 0 - diamToStartDraw)
             g.DrawArc(pen, rect, 0, 360)
         End If
+        pen.Dispose()
     End Sub
 
     Private Sub tlpSCkeys_VisibleChanged(sender As Object, e As EventArgs)
