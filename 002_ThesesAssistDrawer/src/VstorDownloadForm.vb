@@ -11,6 +11,7 @@ Public Class VstorDownloadForm
 
     Private Sub InitTimer()
         timer.Interval = 1000
+        timer.SynchronizingObject = Me
         AddHandler timer.Elapsed, AddressOf Timer_Elapsed
     End Sub
 
@@ -108,6 +109,10 @@ Public Class VstorDownloadForm
         If e.Cancelled Then
             mf.vstorInstCancelled = True
             Me.Close()
+        ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(My.Resources.TadStrings.msgVstorDownloadWebExcept, My.Resources.TadStrings.msgException, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            mf.vstorInstCancelled = True
+            Me.Close()
         Else
             vstorInstalling = True
             ' Cancel is disabled from here because it would only cancel the download, which has
@@ -147,14 +152,11 @@ Public Class VstorDownloadForm
 
  
     ''' <summary>
-    ''' Elapsed fires on a thread-pool thread because no SynchronizingObject is set, so the
-    ''' cross-thread check is switched off only around the progress update and switched back on
-    ''' afterwards.
+    ''' Elapsed is raised on the UI thread because the form is set as the timer's
+    ''' SynchronizingObject, so the progress update runs there.
     ''' </summary>
     Private Sub Timer_Elapsed(sender As Object, e As System.Timers.ElapsedEventArgs)
-        Control.CheckForIllegalCrossThreadCalls = False
         IncrePrgsWithTimer()
-        Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
 
