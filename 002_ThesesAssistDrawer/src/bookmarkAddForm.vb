@@ -30,8 +30,8 @@ Public Class BookMarkAddForm
             Try
                 serialUsed = .GetBmSerialNum
                 ' Draw serials until prefix plus serial names no existing bookmark. Later
-                ' paragraphs take that serial plus their index: starting at 7, three paragraphs
-                ' get _TadCap7, _TadCap8 and _TadCap9.
+                ' paragraphs take that serial plus their index, drawing again when that name
+                ' exists: starting at 7, three paragraphs get _TadCap7, _TadCap8 and _TadCap9.
                 While (.CheckBmExist(bmNameUsing & serialUsed.ToString))
                     serialUsed = .GetBmSerialNum
                 End While
@@ -44,6 +44,9 @@ Public Class BookMarkAddForm
                 RangeBased = .wdObj.Selection.Range
                 For Each pa In RangeBased.Paragraphs
                     RangeBased2 = pa.Range
+                    While (.CheckBmExist(bmNameUsing & (serialUsed + paraIndex).ToString))
+                        serialUsed = .GetBmSerialNum
+                    End While
                     Dim bmName As String = bmNameUsing & (serialUsed + paraIndex).ToString
                     ' Index 0 collapses to the paragraph start and 1 to its end. Index 2 covers
                     ' the text without the paragraph mark. Any other index keeps the whole
