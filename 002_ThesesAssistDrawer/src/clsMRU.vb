@@ -363,7 +363,7 @@ Public Class clsMRU
         With mruXElem.Element("PageLayout")
             .Element("TopHoriLine").value = PageLayout.TopHoriLine
             .Element("BottomHoriLine").value = PageLayout.BottomHoriLine
-            .Element("TopHoriLineWidth").value = PageLayout.BottomHoriLineWidth
+            .Element("TopHoriLineWidth").value = PageLayout.TopHoriLineWidth
             .Element("BottomHoriLineWidth").value = PageLayout.BottomHoriLineWidth
             .Element("PageNumStyle").Value = PageLayout.PageNumStyle
             .Element("AppendixAdded").Value = PageLayout.AppendixAdded
