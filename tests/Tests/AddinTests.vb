@@ -399,6 +399,21 @@ Public Class AddinTests
         Assert.Equal(n + 1, docs.Count)
         Assert.Contains("{ TOC \o ""1-3""", docs.Last.ToText())
         Assert.Contains("[标题 1]章标题", docs.Last.ToText())
+        ' A thesis template with its table of contents turned off.
+        Member(Member(c, "mf"), "ThesisTemplateSetups")(0).templateComponents.contentsAdded = False
+        Assert.Contains(RunJob(Sub() ClickCom(c, "sbCreateTemplate__btn")), Function(d) d.EndsWith("论文模板创建完成。"))
+        Assert.DoesNotContain("{ TOC \o", docs.Last.ToText())
+    End Sub
+
+    <Fact>
+    Public Sub BookmarkListShowsTheWholeDocument()
+        Dim doc = OpenDoc(Thesis)
+        Dim c = StartedCom()
+        PlaceCursor(doc, "论文抽屉")
+        RunJob(Sub() ClickCom(c, "rbBmShowList"))
+        Dim form = Member(Member(c, "mf"), "bmForm")
+        Assert.Contains("对比", CType(Member(form, "lboBmNames"), ListBox).Items.Cast(Of String))
+        form.Close()
     End Sub
 
     <Fact>

@@ -77,6 +77,15 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
+    Public Sub J8_ParaClearWidensOnlyTheSelectedLetters()
+        Dim w = Open("甲ab乙cd。")
+        w.mf.ParaClear.alphaNumeric = 1
+        SelectText(w.doc, 0, 3)
+        Click(w.mf, "tsmiParaClear")
+        Assert.Equal("甲ａｂ乙cd。", Paras(w.doc)(0))
+    End Sub
+
+    <Fact>
     Public Sub J9_TwoPicturesShareOneCaptionOrGetOneEach()
         For Each item In {"tsmiShareFigCap", "tsmiSeparateFigCap"}
             Dim w = Open("正文。", "{pic 100x50}{pic 100x50}", "")
@@ -163,6 +172,17 @@ Public Class DrawerJobsTests
         toggle()
         Assert.Equal("见[" & ChrW(2) & "][" & ChrW(2) & "][" & ChrW(2) & "]。", Paras(w.doc)(0))
         Assert.StartsWith("乙. 专著", w.doc.Endnotes(2).Range.Text)
+        ' Four citations at the very start of the document: the run's left end is the document's start.
+        w = Open("[{en 甲.}][{en 乙.}][{en 丙.}][{en 丁.}]。")
+        w.mf.RefListPara = False
+        refs = DirectCast(Member(w.mf, "tsmiRefs"), ToolStripMenuItem)
+        SelectText(w.doc, 1, 1)
+        toggle()
+        Assert.Equal("[" & ChrW(2) & "-" & ChrW(2) & "]。", Paras(w.doc)(0))
+        toggle()
+        Assert.Equal("[" & ChrW(2) & "][" & ChrW(2) & "][" & ChrW(2) & "][" & ChrW(2) & "]。", Paras(w.doc)(0))
+        Assert.Equal(0, w.doc.Fields.Count)
+        Assert.StartsWith("丙.", w.doc.Endnotes(3).Range.Text)
     End Sub
 
     <Fact>

@@ -35,6 +35,20 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 旧版设置并入新默认值时，新默认值里已没有的元素与属性被略过，其余照旧值写入。
+    ''' </summary>
+    <Fact>
+    Public Sub OlderSettingsMergeSkipsWhatTheDefaultsDropped()
+        Dim prev = XElement.Parse("<mru><Old a=""1""><x>1</x></Old><PicSize gone=""1"" w=""15""><width>15.5</width></PicSize></mru>")
+        Dim cur = XElement.Parse("<mru><PicSize w=""12""><width>12</width></PicSize></mru>")
+        Dim merge = GetType(ThesesAssistDrawer.Mru).GetMethod("InitMruXElemWithPrevRecur", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        merge.Invoke(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ThesesAssistDrawer.Mru)), {prev, cur})
+        Assert.Equal("15.5", cur.Element("PicSize").Element("width").Value)
+        Assert.Equal("15", cur.Element("PicSize").Attribute("w").Value)
+        Assert.Null(cur.Element("Old"))
+    End Sub
+
     <Fact>
     Public Sub StartAttachesToStandInWord()
         Dim doc = Path.Combine(Path.GetTempPath(), "tad_start_" & Guid.NewGuid().ToString("N") & ".txt")
