@@ -8,7 +8,7 @@ Imports Word = Microsoft.Office.Interop.Word
 Public Class DrawerJobsTests
 
     <Fact>
-    Public Sub J3_ContentsLockRangeThenInsertToc()
+    Public Sub ContentsLockRangeThenInsertToc()
         Dim w = Open("[标题 1]绪论", "研究背景。", "[标题 1]结论", "")
         SelectText(w.doc, 0, w.doc.Content.Paragraphs(3).Range.End)
         Click(w.mf, "tsmiLockRange")
@@ -22,7 +22,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J4_NavigationSelectToggle()
+    Public Sub NavigationSelectToggle()
         Dim w = Open("[标题 1]绪论", "正文。", "[标题 1]结论")
         Click(w.mf, "tsmiNavSelect")
         Assert.True(CBool(Member(w.mf, "NavSelectOn")))
@@ -36,7 +36,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J5_HeadingLevelSelectsItsParagraphs()
+    Public Sub HeadingLevelSelectsItsParagraphs()
         Dim w = Open("摘要", "[标题 1]第1章 绪论", "正文。", "[标题 2]1.1 背景", "[标题 1]第2章 结论")
         SelectText(w.doc, 0, 0)
         Click(w.mf, "tsmiHeadingNumLvl1")
@@ -47,7 +47,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J6_ChapterNumberingChinese()
+    Public Sub ChapterNumberingChinese()
         Dim w = Open("@list 标题 1=第%1章;标题 2=%1.%2", "[标题 1]绪论", "[标题 2]背景")
         SelectText(w.doc, 0, 0)
         Click(w.mf, "tsmiChapNumStyleChinese")
@@ -56,7 +56,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J7_FootnoteFromTheMainFunctions()
+    Public Sub FootnoteFromTheMainFunctions()
         Dim w = Open("正文一句。", "")
         SetMember(w.mf, "NumberStyle", "1, 2, 3, ...")
         SelectText(w.doc, 4, 4)
@@ -65,7 +65,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J8_ParagraphsTopLineAndEmptyParas()
+    Public Sub ParagraphsTopLineAndEmptyParas()
         Dim w = Open("第一段。", "", "", "第二段。")
         SelectText(w.doc, 1, 1)
         Click(w.mf, "tsmiTopLine")
@@ -77,7 +77,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J8_ParaClearWidensOnlyTheSelectedLetters()
+    Public Sub ParaClearWidensOnlyTheSelectedLetters()
         Dim w = Open("甲ab乙cd。")
         w.mf.ParaClear.alphaNumeric = 1
         SelectText(w.doc, 0, 3)
@@ -86,7 +86,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J9_TwoPicturesShareOneCaptionOrGetOneEach()
+    Public Sub TwoPicturesShareOneCaptionOrGetOneEach()
         For Each item In {"tsmiShareFigCap", "tsmiSeparateFigCap"}
             Dim w = Open("正文。", "{pic 100x50}{pic 100x50}", "")
             SelectText(w.doc, 4, 6)
@@ -102,7 +102,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J9_FigureSizeImportedThenApplied()
+    Public Sub FigureSizeImportedThenApplied()
         Dim w = Open("{pic 400x300}", "{pic 100x50}")
         SelectText(w.doc, 0, 1)
         Click(w.mf, "tsmiImportFigSize")
@@ -115,7 +115,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J9_SelectedFigureTakesTheSetWidthWhenAutoSizeIsOn()
+    Public Sub SelectedFigureTakesTheSetWidthWhenAutoSizeIsOn()
         Dim w = Open("{pic 400x300}")
         SetMember(w.mf, "AutoChangePicSize", True)
         SetMember(w.mf, "ChangePicHeight", False)
@@ -132,7 +132,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J10_ThreeLineTable()
+    Public Sub ThreeLineTable()
         Dim w = Open("表前。", "")
         Dim last = w.doc.Content.Paragraphs(2).Range
         SelectText(w.doc, last.Start, last.Start)
@@ -142,7 +142,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J11_EndnotesBecomeTheReferenceList()
+    Public Sub EndnotesBecomeTheReferenceList()
         Dim w = Open("甲文{en 张三. 论文甲[J]. 学报, 2020.}，乙文{en 李四. 专著乙[M]. 北京, 2019.}。")
         SelectText(w.doc, 0, 0)
         Click(w.mf, "tsmiConvertEN2LP")
@@ -156,7 +156,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J12_ConsecutiveEndnoteCitationsMergedThenSplit()
+    Public Sub ConsecutiveEndnoteCitationsMergedThenSplit()
         Dim w = Open("见[{en 甲. 论文[J]. 2020.}][{en 乙. 专著[M]. 2019.}][{en 丙. 报告[R]. 2018.}]。")
         w.mf.RefListPara = False
         Dim refs = DirectCast(Member(w.mf, "tsmiRefs"), ToolStripMenuItem)
@@ -186,7 +186,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J12_ListParagraphCitationsMergedThenSplit()
+    Public Sub ListParagraphCitationsMergedThenSplit()
         Dim w = Open("@list 列表段落=[%1]", "见{REF _Ref1 \n \h|[1]}{REF _Ref2 \n \h|[2]}{REF _Ref3 \n \h|[3]}。",
                      "[列表段落]{bm _Ref1}甲{/bm _Ref1}", "[列表段落]{bm _Ref2}乙{/bm _Ref2}", "[列表段落]{bm _Ref3}丙{/bm _Ref3}")
         w.doc.Fields.Update()
@@ -207,7 +207,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J13_RightClickSwitchesTheReferenceFormat()
+    Public Sub RightClickSwitchesTheReferenceFormat()
         Dim w = Open("参考文献：", "", "")
         Dim fmt = DirectCast(Member(w.mf, "tsmiRefFormat"), ToolStripMenuItem)
         Dim rightDown = Sub() GetType(ToolStripItem).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).
@@ -226,7 +226,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J14_FieldCodesShownAndHidden()
+    Public Sub FieldCodesShownAndHidden()
         Dim w = Open("图{SEQ 图 \* ARABIC|1}")
         Click(w.mf, "tsmiFieldsShowCode")
         Assert.True(w.doc.ActiveWindow.View.ShowFieldCodes)
@@ -235,7 +235,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J15_FooterTotalPages()
+    Public Sub FooterTotalPages()
         Dim w = Open("第 页", "---page---", "{bm _LastPage/}第二页。")
         SelectText(w.doc, 2, 2)
         Click(w.mf, "tsmiFooterPageTotal")
@@ -243,7 +243,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J17_BookmarkInsertedFromTheList()
+    Public Sub BookmarkInsertedFromTheList()
         Dim w = Open("见", "")
         Member(w.mf, "bmList").Add(New String() {"书签甲", "文字甲"})
         SelectText(w.doc, 1, 1)
@@ -253,7 +253,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J18_CaptionFormatUpdated()
+    Public Sub CaptionFormatUpdated()
         Dim w = Open("正文。")
         Dim fig = Member(w.mf, "CapParsForFig")(0)
         Assert.Equal(1, Click(w.mf, "tsmiUpdateCaptionFormat"))
@@ -261,7 +261,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J19_StyleAddedToTheGallery()
+    Public Sub StyleAddedToTheGallery()
         Dim w = Open("[正文]普通段落。")
         SelectText(w.doc, 1, 1)
         StyleOf(w.doc, "正文").QuickStyle = False
@@ -270,7 +270,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J20_QuickCaptionUnderAFigure()
+    Public Sub QuickCaptionUnderAFigure()
         Dim w = Open("{pic 200x100}", "")
         SelectText(w.doc, 0, 1)
         Click(w.mf, "tsmiQuickCap")
@@ -278,7 +278,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J21_RecordThenReturnToTheLocation()
+    Public Sub RecordThenReturnToTheLocation()
         Dim w = Open("第一段。", "第二段。", "第三段。")
         SelectText(w.doc, 2, 2)
         Click(w.mf, "btnRecordLoc")
@@ -288,7 +288,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J21_ReturnToTheLocationBeforeAJump()
+    Public Sub ReturnToTheLocationBeforeAJump()
         Dim w = Open("甲{REF _TadItm1 \r \h|[1]}。", "[标题 1]{bm _RefsStartLoc/}参考文献", "[参考文献]{bm _TadItm1}李四. 专著乙.{/bm _TadItm1}", "{bm _RefsEndLoc/}")
         Dim item = w.doc.Content.Paragraphs(3).Range.Start + 2
         SelectText(w.doc, item, item)
@@ -299,7 +299,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J23_CheckBoxInserted()
+    Public Sub CheckBoxInserted()
         Dim w = Open("同意")
         SelectText(w.doc, 2, 2)
         Click(w.mf, "tsmiInsertCheckBox")
@@ -307,7 +307,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J26_DrawerMaterialAndRecentCommand()
+    Public Sub DrawerMaterialAndRecentCommand()
         Dim w = Open("a  b", "")
         Click(w.mf, "tsmiCopper")
         Assert.Equal(3, CInt(Member(w.mf, "DrawerMat")))
@@ -323,7 +323,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J21_AutoRefInsertedWhenSelectionMoves()
+    Public Sub AutoRefInsertedWhenSelectionMoves()
         Dim w = Open("[标题 1]绪论", "正文见。")
         SetMember(w.mf, "created4mRibbon", True)
         Dim p = w.doc.Content.Text.IndexOf("见"c) + 1
@@ -337,7 +337,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J13_TypeLabelsPopUpOnASelectedPlaceholder()
+    Public Sub TypeLabelsPopUpOnASelectedPlaceholder()
         Dim w = Open("张三. 论文排版[{MACROBUTTON NoMacro 文献类型标识|文献类型标识}].")
         SetMember(w.mf, "AutoPopRefTypeOptions", True)
         w.doc.Fields(1).Select()
@@ -357,7 +357,7 @@ Public Class DrawerJobsTests
     End Sub
 
     <Fact>
-    Public Sub J10_CellsThenRowsSwitchedWhenSelectionMoves()
+    Public Sub CellsThenRowsSwitchedWhenSelectionMoves()
         Dim w = Open("| 甲 | 乙 |", "| 丙 | 丁 |")
         SetMember(w.mf, "created4mRibbon", True)
         Dim tbl = w.doc.Tables(1)
