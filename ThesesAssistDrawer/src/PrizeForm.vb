@@ -5,11 +5,11 @@ Public Class PrizeForm
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            ' Sets WS_EX_LAYERED (&H80000). UpdateLayeredWindow in SetBitmap has no effect on a
+            ' Sets WS_EX_LAYERED. UpdateLayeredWindow in SetBitmap has no effect on a
             ' window without this style.
             Dim cp As CreateParams = MyBase.CreateParams
             '9.14 增加此行
-            cp.ExStyle = cp.ExStyle Or &H80000
+            cp.ExStyle = cp.ExStyle Or ModTypeDef.Win32.WS_EX_LAYERED
             Return cp
         End Get
     End Property
@@ -208,14 +208,14 @@ Public Class PrizeForm
             ' Draws at the form's current position, so AdjustMyLoc must run before this.
             Dim topPos As New ModTypeDef.Win32.Point(Me.Left, Me.Top)
             Dim blend As New ModTypeDef.Win32.BLENDFUNCTION()
-            blend.BlendOp = 0
+            blend.BlendOp = ModTypeDef.Win32.AC_SRC_OVER
             blend.BlendFlags = 0
             blend.SourceConstantAlpha = CByte(opacity)
-            blend.AlphaFormat = 1
+            blend.AlphaFormat = ModTypeDef.Win32.AC_SRC_ALPHA
 
-            ' Flag 2 and AlphaFormat 1 blend each pixel by its own alpha. That is why only 32bpp
+            ' ULW_ALPHA and AC_SRC_ALPHA blend each pixel by its own alpha. That is why only 32bpp
             ' ARGB input is accepted.
-            ModTypeDef.Win32.UpdateLayeredWindow(Me.Handle, screenDc, topPos, size, memDc, pointSource, 0, blend, 2)
+            ModTypeDef.Win32.UpdateLayeredWindow(Me.Handle, screenDc, topPos, size, memDc, pointSource, 0, blend, ModTypeDef.Win32.ULW_ALPHA)
         Finally
             ModTypeDef.Win32.ReleaseDC(IntPtr.Zero, screenDc)
             If bitmapHandle <> IntPtr.Zero Then
