@@ -396,10 +396,10 @@ Partial Public Class MainForm
         ' other bit is kept.
         If enabled Then
             ' Set the mouse-through style
-            ModTypeDef.Win32.SetWindowLong(Me.Handle, GWL_EXSTYLE, style Or MOUSEEVENTF_MIDDLEDOWN)
+            ModTypeDef.Win32.SetWindowLong(Me.Handle, GWL_EXSTYLE, style Or ModTypeDef.Win32.WS_EX_TRANSPARENT)
         Else
             ' Remove the mouse-through style
-            ModTypeDef.Win32.SetWindowLong(Me.Handle, GWL_EXSTYLE, style And Not MOUSEEVENTF_MIDDLEDOWN)
+            ModTypeDef.Win32.SetWindowLong(Me.Handle, GWL_EXSTYLE, style And Not ModTypeDef.Win32.WS_EX_TRANSPARENT)
         End If
 
     End Sub

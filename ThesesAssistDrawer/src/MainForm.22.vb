@@ -15,8 +15,6 @@ Partial Public Class MainForm
 
 #Region "常量"
 
-    Private Const MOUSEEVENTF_MIDDLEDOWN As Integer = &H20
-
 #Region "尾注注释"
 
     Friend snEndnoteText As String

@@ -195,7 +195,7 @@ Partial Public Class MainForm
             autoInsertRngForm = New FormAlphaChannel
             With autoInsertRngForm
                 .Show()
-                .SetBitmap(My.Resources.z_SelInsRng_32, 255, MOUSEEVENTF_MIDDLEDOWN, MOUSEEVENTF_MIDDLEDOWN)
+                .SetBitmap(My.Resources.z_SelInsRng_32, 255, &H20, &H20)
                 TadMoveFormWithMouse(autoInsertRngForm)
             End With
 
@@ -241,7 +241,7 @@ Partial Public Class MainForm
                 autoInsertRefForm = New FormAlphaChannel
                 With autoInsertRefForm
                     .Show()
-                    .SetBitmap(IIf(wpsVersion, My.Resources.z_RecInsRef_wps32, My.Resources.z_RecInsRef_word32), 255, MOUSEEVENTF_MIDDLEDOWN, MOUSEEVENTF_MIDDLEDOWN)
+                    .SetBitmap(IIf(wpsVersion, My.Resources.z_RecInsRef_wps32, My.Resources.z_RecInsRef_word32), 255, &H20, &H20)
                     TadMoveFormWithMouse(autoInsertRefForm)
                 End With
 
