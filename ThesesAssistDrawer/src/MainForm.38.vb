@@ -36,13 +36,13 @@ Partial Public Class MainForm
         AddinPreTad("TAD_InsertLOT")
         ' Lists of tables and of figures share InsertTOF and differ only in the caption label
         ' passed in.
-        InsertTOF(GetLblo5TabCapCur())
+        InsertTOF(GetLblOfTabCapCur())
         AddinPostTad(False)
     End Sub
 
     Public Sub AddinInsertLOF()
         AddinPreTad("TAD_InsertLOF")
-        InsertTOF(GetLblo5FigCapCur())
+        InsertTOF(GetLblOfFigCapCur())
         AddinPostTad(False)
     End Sub
 
@@ -524,14 +524,14 @@ Partial Public Class MainForm
                     End If
                     rng1.Collapse(Direction:=WdCollapseDirection.wdCollapseStart)
                     rng1.MoveEnd(Unit:=WdUnits.wdCharacter, Count:=1)
-                    rng2 = GetRang4Jump(rng1)
+                    rng2 = GetRng4Jump(rng1)
                     ' If the character at the cursor has no jump target, the one just before it is
                     ' tried. For example, a cursor at position 10 first tests 10 to 11, then 9 to
                     ' 10, so a cursor placed right after a reference mark still jumps.
                     If IsNothing(rng2) Then
                         rng1.MoveStart(Unit:=WdUnits.wdCharacter, Count:=-1)
                         rng1.MoveEnd(Unit:=WdUnits.wdCharacter, Count:=-1)
-                        rng2 = GetRang4Jump(rng1)
+                        rng2 = GetRng4Jump(rng1)
                     End If
                 End If
                 If Not IsNothing(rng2) Then

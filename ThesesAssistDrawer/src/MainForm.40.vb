@@ -335,11 +335,11 @@ Partial Public Class MainForm
             ' enVersion, they are added only with abstractChsAdded, tables first, and progress
             ' advances once.
             If Not enVersion Then
-                CT_AddLisfOfFigures(pageNumStyle4Fore, contentsWithoutPage)
-                CT_AddLisfOfTables(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfFigures(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfTables(pageNumStyle4Fore, contentsWithoutPage)
             ElseIf abstractChsAdded Then
-                CT_AddLisfOfTables(pageNumStyle4Fore, contentsWithoutPage)
-                CT_AddLisfOfFigures(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfTables(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfFigures(pageNumStyle4Fore, contentsWithoutPage)
                 UpdateStatusBar(actionOn, maximum, prgs)
                 prgsForm.IncrePrgs()
             End If
@@ -385,11 +385,11 @@ Partial Public Class MainForm
                 prgsForm.IncrePrgs()
             End If
             If Not enVersion Then
-                CT_AddLisfOfFigures(pageNumStyle4Fore, contentsWithoutPage)
-                CT_AddLisfOfTables(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfFigures(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfTables(pageNumStyle4Fore, contentsWithoutPage)
             ElseIf abstractChsAdded Then
-                CT_AddLisfOfTables(pageNumStyle4Fore, contentsWithoutPage)
-                CT_AddLisfOfFigures(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfTables(pageNumStyle4Fore, contentsWithoutPage)
+                CT_AddListOfFigures(pageNumStyle4Fore, contentsWithoutPage)
                 prgsForm.IncrePrgs()
             End If
             wdObj.Selection.InsertBreak(Word.WdBreakType.wdSectionBreakNextPage)

@@ -206,21 +206,21 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Floating shapes (Word only): the caption goes into a text box under or over the selected
-    ''' shape, and the box is added to capOper so that the caller can group the pair.
+    ''' shape, and the box is added to captionShapes so that the caller can group the pair.
     ''' </summary>
     Private Sub CreateCaptionsForShaWord(capPars() As ModTypeDef.CaptionParamsForFigAndTab, capParsCur As Integer,
-                                         capOper As List(Of Word.Shape))
+                                         captionShapes As List(Of Word.Shape))
         Dim cp As ModTypeDef.CaptionParamsForFigAndTab = capPars(capParsCur)
         PrepareCaptionStyle(wdObj.ActiveDocument, cp)
         Dim tb As Word.Shape = AddCaptionTextBox(cp.pos, 1)
         TypeCaption(cp, "", "", GetTrailing(cp.numTrailing))
         FormatCaptionPara(tb.TextFrame.TextRange.Paragraphs(1), cp.styleName)
         SetShapeFormat4TabCapConti(tb)
-        capOper.Add(tb)
+        captionShapes.Add(tb)
     End Sub
 
     Private Sub CreateDoubleCaptionsForShaWord(capPars() As ModTypeDef.CaptionParamsForFigAndTab, bilin As ModTypeDef.BilinForFigAndTab,
-                                               capOper As List(Of Word.Shape))
+                                               captionShapes As List(Of Word.Shape))
         Dim idx1 As Integer = bilin.idxLbl1
         Dim idx2 As Integer = (idx1 + 1) Mod 2
         PrepareCaptionStyle(wdObj.ActiveDocument, capPars(idx1))
@@ -238,7 +238,7 @@ Partial Public Class MainForm
             End If
         End With
         SetShapeFormat4TabCapConti(tb)
-        capOper.Add(tb)
+        captionShapes.Add(tb)
     End Sub
 
     ''' <summary>
@@ -298,11 +298,11 @@ Partial Public Class MainForm
         End With
     End Sub
 
-    Private Function GetLblo5FigCapCur() As String
+    Private Function GetLblOfFigCapCur() As String
         Return CapParsForFig(CapParsForFigCur).lbl
     End Function
 
-    Private Function GetLblo5TabCapCur() As String
+    Private Function GetLblOfTabCapCur() As String
         Return CapParsForTab(CapParsForTabCur).lbl
     End Function
 

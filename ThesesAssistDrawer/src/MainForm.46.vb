@@ -447,12 +447,12 @@ Partial Public Class MainForm
         CT_GotoEnd()
     End Sub
 
-    Private Sub CT_AddLisfOfFigures(pageNumStyle4Fore As Integer, contentsWithoutPage As Boolean)
-        CT_AddListOfCaptions(pageNumStyle4Fore, contentsWithoutPage, If(enVersion, "List of Figures", "插图清单"), GetLblo5FigCapCur())
+    Private Sub CT_AddListOfFigures(pageNumStyle4Fore As Integer, contentsWithoutPage As Boolean)
+        CT_AddListOfCaptions(pageNumStyle4Fore, contentsWithoutPage, If(enVersion, "List of Figures", "插图清单"), GetLblOfFigCapCur())
     End Sub
 
-    Private Sub CT_AddLisfOfTables(pageNumStyle4Fore As Integer, contentsWithoutPage As Boolean)
-        CT_AddListOfCaptions(pageNumStyle4Fore, contentsWithoutPage, If(enVersion, "List of Tables", "附表清单"), GetLblo5TabCapCur())
+    Private Sub CT_AddListOfTables(pageNumStyle4Fore As Integer, contentsWithoutPage As Boolean)
+        CT_AddListOfCaptions(pageNumStyle4Fore, contentsWithoutPage, If(enVersion, "List of Tables", "附表清单"), GetLblOfTabCapCur())
     End Sub
 
     Private Sub CT_AddListOfCaptions(pageNumStyle4Fore As Integer, contentsWithoutPage As Boolean, title As String, lbl As String)
@@ -476,13 +476,13 @@ Partial Public Class MainForm
     ''' <summary>
     ''' The body section: page numbers restart at 1 in the footer or header with the chosen text
     ''' around them, the chapter title goes on the other side, the rules are set, then each chapter
-    ''' gets its headings down to headingLvl with sample text. With bl (chapter-relative page
-    ''' numbers) each chapter is a section that restarts the count.
+    ''' gets its headings down to headingLvl with sample text. With pageNumPerChapter each chapter is
+    ''' a section that restarts the count.
     ''' </summary>
     Private Sub CT_AddChapSec(pageNumLoc As Integer, topHoriLine As Boolean, bottomHoriLine As Boolean,
                               topHoriLineWidth As Integer, bottomHoriLineWidth As Integer,
                               headingNumIncluded As Boolean, chapterCount As Integer, headingLvl As Integer,
-                              bl As Boolean, pageNumStyle4Remainder As Integer, typeText As String,
+                              pageNumPerChapter As Boolean, pageNumStyle4Remainder As Integer, typeText As String,
                               Optional actionOn As String = "", Optional maximum As Integer = 0, Optional ByRef prgs As Integer = 0)
         Dim ts As ModTypeDef.TemplateSetup = ThesisTemplateSetups(CurTemplateSetupID)
         Dim hs() As ModTypeDef.ThesisHeadingStyle = GetHeadingStyles(ts)
@@ -526,7 +526,7 @@ Partial Public Class MainForm
 
         For i As Integer = 1 To chapterCount
             If i > 1 Then
-                If bl Then
+                If pageNumPerChapter Then
                     wdSlctn.InsertBreak(Word.WdBreakType.wdSectionBreakNextPage)
                     CT_ActivateFooterHeader4PageNum(pageNumLoc)
                     wdSlctn.HeaderFooter.PageNumbers.RestartNumberingAtSection = True
@@ -548,11 +548,11 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' References start on a new page between the _RefsStartLoc and _RefsEndLoc bookmarks the
-    ''' reference tools look for; with bl they are a section of their own restarting the count.
+    ''' reference tools look for; with pageNumPerChapter they are a section of their own restarting the count.
     ''' </summary>
-    Private Sub CT_AddRefs(pageNumLoc As Integer, bl As Boolean)
+    Private Sub CT_AddRefs(pageNumLoc As Integer, pageNumPerChapter As Boolean)
         Dim ts As ModTypeDef.TemplateSetup = ThesisTemplateSetups(CurTemplateSetupID)
-        CT_NewBackPart(pageNumLoc, bl)
+        CT_NewBackPart(pageNumLoc, pageNumPerChapter)
         CT_TypeTitle(If(enVersion, "References", "参考文献"), True)
         With wdObj.Selection
             Dim st As Integer = .Start
@@ -566,9 +566,9 @@ Partial Public Class MainForm
         End With
     End Sub
 
-    Private Sub CT_AddAppendix(pageNumLoc As Integer, bl As Boolean)
+    Private Sub CT_AddAppendix(pageNumLoc As Integer, pageNumPerChapter As Boolean)
         Dim ts As ModTypeDef.TemplateSetup = ThesisTemplateSetups(CurTemplateSetupID)
-        CT_NewBackPart(pageNumLoc, bl)
+        CT_NewBackPart(pageNumLoc, pageNumPerChapter)
         With wdObj.Selection
             .Document.Bookmarks.Add("_AppendicesStart", .Range)
             CT_TypePara(ts.appendixHeadStyle.styleName, If(enVersion, "Appendix Title", "附录标题"))
@@ -576,9 +576,9 @@ Partial Public Class MainForm
         End With
     End Sub
 
-    Private Sub CT_NewBackPart(pageNumLoc As Integer, bl As Boolean)
+    Private Sub CT_NewBackPart(pageNumLoc As Integer, pageNumPerChapter As Boolean)
         CT_GotoEnd()
-        If bl Then
+        If pageNumPerChapter Then
             wdObj.Selection.InsertBreak(Word.WdBreakType.wdSectionBreakNextPage)
             CT_ActivateFooterHeader4PageNum(pageNumLoc)
             wdObj.Selection.HeaderFooter.PageNumbers.RestartNumberingAtSection = True

@@ -649,7 +649,7 @@ Partial Public Class MainForm
     ''' The text of the note whose reference (or circled number, ahead of the hidden reference) is
     ''' at rng, or Nothing.
     ''' </summary>
-    Private Function GetRang4Jump(ByVal rng As Word.Range) As Word.Range
+    Private Function GetRng4Jump(ByVal rng As Word.Range) As Word.Range
         Dim r As Word.Range = rng.Duplicate
         If r.InlineShapes.Count <> 0 Then r.MoveEnd(Word.WdUnits.wdCharacter, 3)
         If r.Footnotes.Count <> 0 Then Return r.Footnotes(1).Range

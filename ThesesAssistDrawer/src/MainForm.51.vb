@@ -462,14 +462,14 @@ Partial Public Class MainForm
     Private Sub tsmiInsertLOF_Click(sender As Object, e As EventArgs) Handles tsmiInsertLOF.Click
         MarkMenuItemUsed(sender)
         preTad("TAD_InsertLOF")
-        InsertTOF(GetLblo5FigCapCur())
+        InsertTOF(GetLblOfFigCapCur())
         postTad(True)
     End Sub
 
     Private Sub tsmiInsertLOT_Click(sender As Object, e As EventArgs) Handles tsmiInsertLOT.Click
         MarkMenuItemUsed(sender)
         preTad("TAD_InsertLOT")
-        InsertTOF(GetLblo5TabCapCur())
+        InsertTOF(GetLblOfTabCapCur())
         postTad(True)
     End Sub
 

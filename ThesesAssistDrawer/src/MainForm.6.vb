@@ -86,7 +86,7 @@ Partial Public Class MainForm
                 End With
             ElseIf selRng.ShapeRange.Count <> 0 AndAlso Not wpsVersion Then
                 Dim shapeCol As New List(Of Word.Shape)
-                Dim capOper As New List(Of Word.Shape)
+                Dim captionShapes As New List(Of Word.Shape)
                 With selRng.ShapeRange
                     For Each fig As Word.Shape In selRng.ShapeRange
                         If AutoChangePicSize Then
@@ -106,13 +106,13 @@ Partial Public Class MainForm
                         ' The caption routines place the caption relative to the selected shape.
                         fig.Select()
                         If BilinForFig.isBilin Then
-                            CreateDoubleCaptionsForShaWord(CapParsForFig, BilinForFig, capOper)
+                            CreateDoubleCaptionsForShaWord(CapParsForFig, BilinForFig, captionShapes)
                         Else
-                            CreateCaptionsForShaWord(CapParsForFig, CapParsForFigCur, capOper)
+                            CreateCaptionsForShaWord(CapParsForFig, CapParsForFigCur, captionShapes)
                         End If
                     Next
                 End With
-                ' shapeCol and capOper are paired by index. capOper must hold one caption shape
+                ' shapeCol and captionShapes are paired by index. captionShapes must hold one caption shape
                 ' for each entry of shapeCol, in the same order, or a shape gets grouped with the
                 ' wrong caption or the index runs past the list. Select(True) starts a new
                 ' selection and Select(False) adds the caption to it, so each group holds exactly
@@ -122,7 +122,7 @@ Partial Public Class MainForm
                 With wdObj.Selection
                     For i = 0 To shaNum - 1
                         shapeCol(i).Select(True)
-                        capOper(i).Select(False)
+                        captionShapes(i).Select(False)
                         .ShapeRange.Group()
                     Next
                 End With

@@ -294,7 +294,7 @@ Partial Public Class SetUpForm
     Private Sub InitPrgsLoadStyles()
         prgsLoadStyles = New ProgressBarWithCaption
         ' A due time of -1 creates the timer stopped.
-        timer = New Threading.Timer(AddressOf bn, Nothing, -1, 500)
+        timer = New Threading.Timer(AddressOf OnLoadStylesTimer, Nothing, -1, 500)
         pnlBelowTabControl.Controls.Add(prgsLoadStyles)
         With prgsLoadStyles
             .Maximum = 12

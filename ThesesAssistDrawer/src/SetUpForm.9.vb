@@ -588,7 +588,7 @@ Partial Public Class SetUpForm
     ''' <summary>
     ''' “载入样式”进度条的定时器回调（线程池线程）；IncrePrgsLoadStyles 自行关闭跨线程检查。
     ''' </summary>
-    Private Sub bn(ByVal state As Object)
+    Private Sub OnLoadStylesTimer(ByVal state As Object)
         IncrePrgsLoadStyles()
     End Sub
 #End Region
