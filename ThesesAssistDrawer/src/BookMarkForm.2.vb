@@ -30,10 +30,10 @@ Partial Public Class BookMarkForm
 
     Private Sub GotoBm(bookMark As String)
         If Not mf.CheckBmExist(bookMark) Then
-            Dim strTitle As Object = IIf(mf.wpsVersion, My.Resources.TadStrings.msgBookmarkNotExistWPS, _
+            Dim strText As Object = IIf(mf.wpsVersion, My.Resources.TadStrings.msgBookmarkNotExistWPS, _
                                          My.Resources.TadStrings.msgBookmarkNotExistWord) & vbCrLf & vbCrLf & bookMark
             Dim strPrompt As Object = IIf(mf.wpsVersion, My.Resources.TadStrings.msgPromptWPS, My.Resources.TadStrings.msgPromptWord)
-            mf.TadShowMsg(strTitle, strPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
+            mf.TadShowMsg(strText, strPrompt, MessageBoxButtons.OK, MessageBoxIcon.Information, Me)
             Return
         End If
         With mf

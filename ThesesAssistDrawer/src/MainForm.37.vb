@@ -20,8 +20,8 @@ Partial Public Class MainForm
             CommitDelRefs()
         Catch ex As Exception
             ' The message title names whichever host, WPS or Word, the add-in is running in.
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -32,8 +32,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_SameRefsAddSuffix")
             CommitSameRefsAddSuffix()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -44,8 +44,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_SameRefsDelSuffix")
             CommitSameRefsDelSuffix()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -64,8 +64,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_SameRefsMerge")
             CommitSameRefsMerge()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -81,8 +81,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_SameRefsMergeNoDel")
             CommitSameRefsMergeNoDel()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -95,8 +95,8 @@ Partial Public Class MainForm
             AddinPreTadNoUndo()
             CommitReturnRefCRLoc()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTadNoUndo(False)
         End Try
@@ -115,8 +115,8 @@ Partial Public Class MainForm
         Try
             CommitPasteDataInTable()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         End Try
         AddinPostTad(False)
     End Sub
@@ -133,8 +133,8 @@ Partial Public Class MainForm
         Try
             CreateTabCapConti()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         End Try
         AddinPostTad(False)
     End Sub
@@ -210,8 +210,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_Convert2ThreeLineTable")
             Convert2ThreeLineTable()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -222,8 +222,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_CreateThreeLineTable")
             CreateThreeLineTable()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             AddinPostTad(False)
         End Try
@@ -234,8 +234,8 @@ Partial Public Class MainForm
             AddinPreTad("TAD_ConsecToggleMerge")
             CommitConsecToggleMerge()
         Catch ex As Exception
-            Dim msg As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, msg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
+            Dim caption As String = If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Nothing)
         Finally
             ' This is the only command here that passes True to AddinPostTad.
             AddinPostTad(True)

@@ -123,9 +123,9 @@ Partial Public Class MainForm
 
             ' IIf reads both resource strings and returns Object; wpsVersion only chooses which
             ' one becomes the message caption.
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
 
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
 
         End Try
 
@@ -140,9 +140,9 @@ Partial Public Class MainForm
             Process.Start("https://www.thesis-links.example/studio/help/cnki.html")
         Catch ex As Exception
 
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
 
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
 
         End Try
 
@@ -159,9 +159,9 @@ Partial Public Class MainForm
             Process.Start(urlHome & "/ai_chat/chat.asp")
         Catch ex As Exception
 
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
 
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
 
         End Try
 
@@ -175,9 +175,9 @@ Partial Public Class MainForm
 
         Catch ex As Exception
 
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
 
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
 
         End Try
 
@@ -297,8 +297,8 @@ Partial Public Class MainForm
                 InsertRefFormatMonographDetail()
             End If
         Catch ex As Exception
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         Finally
             postTad(True)
         End Try
@@ -319,8 +319,8 @@ Partial Public Class MainForm
                 InsertRefFormatPaperCollectionDetail()
             End If
         Catch ex As Exception
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         Finally
             postTad(True)
         End Try
@@ -864,8 +864,8 @@ Partial Public Class MainForm
                 AppendHeading1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         End Try
         postTad(True)
 
@@ -941,8 +941,8 @@ Partial Public Class MainForm
         Try
             AddFieldPageNum()
         Catch ex As Exception
-            Dim app As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, app, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
+            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
         End Try
         postTad(True)
 
