@@ -119,10 +119,10 @@ Public Class UsrCtrl_Planet
             Dim psk As New ModTypeDef.ParsedSCkey With {.modifiers = New List(Of UShort), .keys = New List(Of UShort)}
             For Each part As String In grp.Split("+"c)
                 Select Case part
-                    Case "Ctrl" : psk.modifiers.Add(&H11US)
-                    Case "Shift" : psk.modifiers.Add(&H10US)
-                    Case "Alt" : psk.modifiers.Add(&H12US)
-                    Case "Win" : psk.modifiers.Add(&H5BUS)
+                    Case "Ctrl" : psk.modifiers.Add(CUShort(Keys.ControlKey))
+                    Case "Shift" : psk.modifiers.Add(CUShort(Keys.ShiftKey))
+                    Case "Alt" : psk.modifiers.Add(CUShort(Keys.Menu))
+                    Case "Win" : psk.modifiers.Add(CUShort(Keys.LWin))
                     Case "" ' the "+" key itself leaves empty parts around it
                     Case Else
                         If Not IsNothing(TAD.mf) AndAlso TAD.mf.dicKeyCode.ContainsValue(part) Then
