@@ -744,7 +744,7 @@ Public Class WdContentControls
         Dim sp = If(Has(Range), AsSpan(Range), CType(R, Span))
         Dim kind = IntArg(Type, 0)
         Dim c As New NamedSpan With {.Kind = kind, .Name = ""}
-        If kind = 8 Then
+        If kind = Word.WdContentControlType.wdContentControlCheckBox Then
             Dim p = sp.S
             If sp.E > sp.S Then sp.St.Delete(sp.S, sp.E)
             sp.St.Insert(p, ChrW(&H2610).ToString)

@@ -424,7 +424,7 @@ Partial Public Class WdDocument
         For i = 0 To Main.Length - 1
             If Main.Txt(i) = ChrW(12) Then
                 Dim b = TryCast(Main.Tag(i), BreakTag)
-                If b IsNot Nothing AndAlso b.Kind <> 7 Then
+                If b IsNot Nothing AndAlso b.Kind <> Word.WdBreakType.wdPageBreak Then
                     If b.Section Is Nothing Then b.Section = New SectionData
                     r.Add(Tuple.Create(b.Section, s, i + 1))
                     s = i + 1
@@ -471,9 +471,9 @@ Partial Public Class WdDocument
         Dim cpl = 39.0, lpp = 44.0
         Dim setLimits = Sub()
                             Dim su = secs(secIdx).Item1.Setup
-                            Dim land = CInt(su("Orientation")) = 1
-                            Dim w = CSng(If(land, su("PageHeight"), su("PageWidth"))) - CSng(su("LeftMargin")) - CSng(su("RightMargin"))
-                            Dim h = CSng(If(land, su("PageWidth"), su("PageHeight"))) - CSng(su("TopMargin")) - CSng(su("BottomMargin"))
+                            Dim landscape = CInt(su("Orientation")) = Word.WdOrientation.wdOrientLandscape
+                            Dim w = CSng(If(landscape, su("PageHeight"), su("PageWidth"))) - CSng(su("LeftMargin")) - CSng(su("RightMargin"))
+                            Dim h = CSng(If(landscape, su("PageWidth"), su("PageHeight"))) - CSng(su("TopMargin")) - CSng(su("BottomMargin"))
                             cpl = Math.Max(10, w / 10.5)
                             lpp = Math.Max(5, Math.Floor(h / 15.6))
                         End Sub

@@ -115,8 +115,7 @@ Public Class WdFind
         If Has(Wrap) Then Spec.Wrap = CInt(Wrap)
         If Has(Format) Then formatFlag = CBool(Format)
         If Has(ReplaceWith) Then repl.Text = CStr(ReplaceWith)
-        Dim mode = IntArg(Replace, 0)
-        Return Run(mode)
+        Return Run(IntArg(Replace, 0))
     End Function
 
     ''' <summary>
@@ -130,26 +129,26 @@ Public Class WdFind
         Dim scopes As New List(Of Tuple(Of Integer, Integer))
         Dim isLast = st Is lastSt AndAlso s = lastS AndAlso e = lastE
         Dim ownScope = e > s AndAlso Not isLast
-        If mode = 2 AndAlso Spec.Wrap = 1 Then
+        If mode = Word.WdReplace.wdReplaceAll AndAlso Spec.Wrap = CInt(Word.WdFindWrap.wdFindContinue) Then
             scopes.Add(Tuple.Create(0, st.Length))
         ElseIf ownScope Then
             scopes.Add(Tuple.Create(s, e))
-            If Spec.Wrap = 1 AndAlso Spec.Forward Then
+            If Spec.Wrap = CInt(Word.WdFindWrap.wdFindContinue) AndAlso Spec.Forward Then
                 scopes.Add(Tuple.Create(e, st.Length))
                 scopes.Add(Tuple.Create(0, s))
-            ElseIf Spec.Wrap = 1 Then
+            ElseIf Spec.Wrap = CInt(Word.WdFindWrap.wdFindContinue) Then
                 scopes.Add(Tuple.Create(0, s))
                 scopes.Add(Tuple.Create(e, st.Length))
             End If
         ElseIf Spec.Forward Then
             scopes.Add(Tuple.Create(e, st.Length))
-            If Spec.Wrap = 1 Then scopes.Add(Tuple.Create(0, e))
+            If Spec.Wrap = CInt(Word.WdFindWrap.wdFindContinue) Then scopes.Add(Tuple.Create(0, e))
         Else
             scopes.Add(Tuple.Create(0, s))
-            If Spec.Wrap = 1 Then scopes.Add(Tuple.Create(s, st.Length))
+            If Spec.Wrap = CInt(Word.WdFindWrap.wdFindContinue) Then scopes.Add(Tuple.Create(s, st.Length))
         End If
         Dim clip = If(rr.Doc.App.ClipText, "")
-        If mode = 2 Then
+        If mode = Word.WdReplace.wdReplaceAll Then
             Dim any = False
             For Each sc In scopes
                 Dim found As List(Of System.Text.RegularExpressions.Match) = Nothing
@@ -169,7 +168,7 @@ Public Class WdFind
             If ms.Count = 0 Then Continue For
             Dim idx = If(Spec.Forward, 0, ms.Count - 1)
             Dim a = ms(idx).Item1, b = ms(idx).Item2
-            If mode = 1 Then
+            If mode = Word.WdReplace.wdReplaceOne Then
                 Dim txt = ReplacementText(repl.Text, found(idx), Spec.Wildcards, clip)
                 st.Replace(a, b, txt)
                 b = a + txt.Length

@@ -268,7 +268,7 @@ Public Class WdParagraphFormat
         Set(value As Single)
             T.SetProp("LineSpacing", value)
             Dim rule = GetI("LineSpacingRule")
-            If rule <= 2 Then T.SetProp("LineSpacingRule", 5)
+            If rule <= 2 Then T.SetProp("LineSpacingRule", CInt(Word.WdLineSpacing.wdLineSpaceMultiple))
         End Set
     End Property
 

@@ -95,7 +95,7 @@ Public Class WdRange
     End Function
 
     Public Sub Collapse(Optional ByRef Direction As Object = Nothing) Implements Word.Range.Collapse
-        If IntArg(Direction, 1) = 0 Then
+        If IntArg(Direction, Word.WdCollapseDirection.wdCollapseStart) = Word.WdCollapseDirection.wdCollapseEnd Then
             If E >= St.Length AndAlso E > S AndAlso St.Ch(E - 1) = WdStory.CR Then SetPos(E - 1, E - 1) Else SetPos(E, E)
         Else
             SetPos(S, S)
@@ -348,8 +348,8 @@ Public Class WdRange
     Public Property CharacterWidth As Word.WdCharacterWidth Implements Word.Range.CharacterWidth
         Get
             Dim t = St.RawText(S, E)
-            If t.Any(Function(c) AscW(c) >= &HFF01 AndAlso AscW(c) <= &HFF5E) Then Return CType(7, Word.WdCharacterWidth)
-            Return CType(6, Word.WdCharacterWidth)
+            If t.Any(Function(c) AscW(c) >= &HFF01 AndAlso AscW(c) <= &HFF5E) Then Return Word.WdCharacterWidth.wdWidthFullWidth
+            Return Word.WdCharacterWidth.wdWidthHalfWidth
         End Get
         Set(value As Word.WdCharacterWidth)
             For i = S To E - 1

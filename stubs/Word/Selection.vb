@@ -221,23 +221,23 @@ Public Class WdSelection
     End Function
 
     Public Function MoveRight(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.MoveRight
-        Return Move(IntArg(Unit, 1), IntArg(Count, 1), IntArg(Extend, 0) = 1)
+        Return Move(IntArg(Unit, 1), IntArg(Count, 1), IntArg(Extend, 0) = Word.WdMovementType.wdExtend)
     End Function
 
     Public Function MoveLeft(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.MoveLeft
-        Return -Move(IntArg(Unit, 1), -IntArg(Count, 1), IntArg(Extend, 0) = 1)
+        Return -Move(IntArg(Unit, 1), -IntArg(Count, 1), IntArg(Extend, 0) = Word.WdMovementType.wdExtend)
     End Function
 
     Public Function MoveUp(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.MoveUp
         Dim u = IntArg(Unit, Nav.ULine)
-        If u = Nav.ULine Then Return -MoveLines(-IntArg(Count, 1), IntArg(Extend, 0) = 1)
-        Return -Move(u, -IntArg(Count, 1), IntArg(Extend, 0) = 1)
+        If u = Nav.ULine Then Return -MoveLines(-IntArg(Count, 1), IntArg(Extend, 0) = Word.WdMovementType.wdExtend)
+        Return -Move(u, -IntArg(Count, 1), IntArg(Extend, 0) = Word.WdMovementType.wdExtend)
     End Function
 
     Public Function MoveDown(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.MoveDown
         Dim u = IntArg(Unit, Nav.ULine)
-        If u = Nav.ULine Then Return MoveLines(IntArg(Count, 1), IntArg(Extend, 0) = 1)
-        Return Move(u, IntArg(Count, 1), IntArg(Extend, 0) = 1)
+        If u = Nav.ULine Then Return MoveLines(IntArg(Count, 1), IntArg(Extend, 0) = Word.WdMovementType.wdExtend)
+        Return Move(u, IntArg(Count, 1), IntArg(Extend, 0) = Word.WdMovementType.wdExtend)
     End Function
 
     Public Function MoveEnd(Optional ByRef Unit As Object = Nothing, Optional ByRef Count As Object = Nothing) As Integer Implements Word.Selection.MoveEnd
@@ -270,14 +270,14 @@ Public Class WdSelection
     Public Function HomeKey(Optional ByRef Unit As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.HomeKey
         Dim q = KeyTarget(IntArg(Unit, Nav.ULine), False)
         Dim n = If(q <> R.S, 1, 0)
-        If IntArg(Extend, 0) = 1 Then SetPos(q, R.E) Else SetRange(R.St, q, q)
+        If IntArg(Extend, 0) = Word.WdMovementType.wdExtend Then SetPos(q, R.E) Else SetRange(R.St, q, q)
         Return n
     End Function
 
     Public Function EndKey(Optional ByRef Unit As Object = Nothing, Optional ByRef Extend As Object = Nothing) As Integer Implements Word.Selection.EndKey
         Dim q = KeyTarget(IntArg(Unit, Nav.ULine), True)
         Dim n = If(q <> R.E, 1, 0)
-        If IntArg(Extend, 0) = 1 Then SetPos(R.S, q) Else SetRange(R.St, q, q)
+        If IntArg(Extend, 0) = Word.WdMovementType.wdExtend Then SetPos(R.S, q) Else SetRange(R.St, q, q)
         Return n
     End Function
 
@@ -300,7 +300,7 @@ Public Class WdSelection
 
 #Region "Insertions"
     Public Sub InsertBreak(Optional ByRef Type As Object = Nothing) Implements Word.Selection.InsertBreak
-        Dim kind = IntArg(Type, 7)
+        Dim kind = IntArg(Type, Word.WdBreakType.wdPageBreak)
         ' A section break goes just before the selection, which it keeps; other breaks replace it.
         Dim keep = If(kind >= 2 AndAlso kind <= 5, R.E - R.S, 0)
         If R.E > R.S AndAlso keep = 0 Then R.St.Delete(R.S, R.E)
@@ -311,8 +311,8 @@ Public Class WdSelection
             SetRange(st, p + 1, p + 1)
             Return
         End If
-        Dim tag As New BreakTag With {.Kind = If(kind = 7, 7, kind)}
-        If kind <> 7 AndAlso st Is Doc.Main Then
+        Dim tag As New BreakTag With {.Kind = kind}
+        If kind <> Word.WdBreakType.wdPageBreak AndAlso st Is Doc.Main Then
             Dim secs = Doc.SectionSpans()
             Dim idx = Doc.SectionIndexOf(p) - 1
             Dim cur = secs(idx).Item1

@@ -8,10 +8,10 @@ Public Class WdShape
     Friend X As Single, Y As Single
     Friend Lock As Integer
     Friend FillRgb As Integer = &HFFFFFF
-    Friend LineVisible As Integer = -1
+    Friend LineVisible As Integer = CInt(Microsoft.Office.Core.MsoTriState.msoTrue)
     Friend LineRgb As Integer
     Friend LineWeight As Single = 0.75F
-    Friend WrapType As Integer = 3
+    Friend WrapType As Integer = CInt(Word.WdWrapType.wdWrapNone)
     Friend MarginBottom0 As Single = 3.6F
     Friend VAnchor As Integer = 1
     Friend Members As New List(Of WdShape)

@@ -456,7 +456,7 @@ Public Class WdCells
 
     Public Property VerticalAlignment As Word.WdCellVerticalAlignment Implements Word.Cells.VerticalAlignment
         Get
-            If items.Count = 0 Then Return CType(0, Word.WdCellVerticalAlignment)
+            If items.Count = 0 Then Return Word.WdCellVerticalAlignment.wdCellAlignVerticalTop
             Dim v = Wrap(items(0)).VAlign
             Return CType(If(items.All(Function(c) Wrap(c).VAlign = v), v, PropTarget.Undefined), Word.WdCellVerticalAlignment)
         End Get

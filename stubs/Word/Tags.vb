@@ -4,9 +4,9 @@ Public Class InlineShapeData
     Public Height As Single = 100
     Public OrigWidth As Single = 100
     Public OrigHeight As Single = 100
-    Public LockAspect As Integer = -1
+    Public LockAspect As Integer = CInt(Microsoft.Office.Core.MsoTriState.msoTrue)
     Public FileName As String = ""
-    Public Type As Integer = 3
+    Public Type As Integer = CInt(Word.WdInlineShapeType.wdInlineShapePicture)
     Public Function Clone() As InlineShapeData
         Return DirectCast(MemberwiseClone(), InlineShapeData)
     End Function
@@ -64,7 +64,7 @@ End Class
 
 ''' <summary>On ChrW(12): a page break (Kind 7) or a section break (Kind 2 next page, 3 continuous, 4 even, 5 odd) ending Section.</summary>
 Public Class BreakTag
-    Public Kind As Integer = 7
+    Public Kind As Integer = CInt(Word.WdBreakType.wdPageBreak)
     Public Section As SectionData
 End Class
 

@@ -83,7 +83,7 @@ Partial Public Class WdDocument
                 ElseIf head = "br" Then
                     Add(ChrW(11)) : i = j + 1
                 ElseIf head = "page" OrElse head = "section" Then
-                    Add(ChrW(12), New BreakTag With {.Kind = If(head = "page", 7, 2)}) : i = j + 1
+                    Add(ChrW(12), New BreakTag With {.Kind = If(head = "page", CInt(Word.WdBreakType.wdPageBreak), CInt(Word.WdBreakType.wdSectionBreakNextPage))}) : i = j + 1
                 ElseIf head.StartsWith("bm ") AndAlso head.EndsWith("/") Then
                     Marks.Add(Tuple.Create(head.Substring(3, head.Length - 4).Trim, Pos, Pos, 0)) : i = j + 1
                 ElseIf head.StartsWith("bm ") Then
@@ -160,7 +160,7 @@ Partial Public Class WdDocument
                 Continue For
             End If
             If line = "---page---" OrElse line = "---section---" Then
-                b.Add(ChrW(12), New BreakTag With {.Kind = If(line = "---page---", 7, 2)})
+                b.Add(ChrW(12), New BreakTag With {.Kind = If(line = "---page---", CInt(Word.WdBreakType.wdPageBreak), CInt(Word.WdBreakType.wdSectionBreakNextPage))})
                 If line = "---section---" Then secIdx += 1
                 b.Add(WdStory.CR)
                 Continue For
@@ -282,7 +282,7 @@ Partial Public Class WdDocument
                     sb.Append(If(sn = NormalStyleName, "{p}", "{p " & sn & "}"))
                 Case ChrW(12)
                     Dim bt = TryCast(st.Tag(i), BreakTag)
-                    sb.Append(If(bt Is Nothing OrElse bt.Kind = 7, "{page}", "{section}"))
+                    sb.Append(If(bt Is Nothing OrElse bt.Kind = Word.WdBreakType.wdPageBreak, "{page}", "{section}"))
                 Case "{"c : sb.Append("{{")
                 Case "}"c : sb.Append("}}")
                 Case Else : sb.Append(c)
