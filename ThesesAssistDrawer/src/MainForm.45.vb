@@ -435,8 +435,7 @@ Partial Public Class MainForm
                     Exit For
                 Next
             Else
-                Dim prompt = IIf(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord)
-                TadShowMsg(IIf(wpsVersion, TadStrings.tttImportPicSizeWPS, TadStrings.tttImportPicSizeWord), prompt, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
+                TadShowMsg(IIf(wpsVersion, TadStrings.tttImportPicSizeWPS, TadStrings.tttImportPicSizeWord), If(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
                 Exit Sub
             End If
         End With
@@ -491,8 +490,7 @@ Partial Public Class MainForm
 
     Private Sub Convert2ThreeLineTable()
         If wdObj.Selection.Tables.Count = 0 Then
-            Dim prompt = IIf(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord)
-            TadShowMsg(TadStrings.msgSelNotInTabCells, prompt, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
+            TadShowMsg(TadStrings.msgSelNotInTabCells, If(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
             Exit Sub
         End If
         For Each tbl As Word.Table In wdObj.Selection.Tables
@@ -562,8 +560,7 @@ Partial Public Class MainForm
         If curBmLockRange <> "" AndAlso CheckBmExist(curBmLockRange) Then
             wdObj.ActiveDocument.Bookmarks(curBmLockRange).Select()
         Else
-            Dim prompt = IIf(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord)
-            TadShowMsg(TadStrings.ttt4LockRange & IIf(enVersion, "none", "无"), prompt, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
+            TadShowMsg(TadStrings.ttt4LockRange & IIf(enVersion, "none", "无"), If(wpsVersion, TadStrings.msgPromptWPS, TadStrings.msgPromptWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Nothing)
         End If
     End Sub
 #End Region

@@ -319,8 +319,7 @@ Partial Public Class MainForm
         Try
             ClearParaInRange(rng)
         Catch exc As Exception
-            Dim msgPrompt = IIf(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(exc.Message, CType(msgPrompt, String), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
+            TadShowMsg(exc.Message, If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
         End Try
     End Sub
 
@@ -332,8 +331,7 @@ Partial Public Class MainForm
                 ClearParaInRange(.Document.Range(st, .End))
             End With
         Catch exc As Exception
-            Dim msgPrompt = IIf(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord)
-            TadShowMsg(exc.Message, CType(msgPrompt, String), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
+            TadShowMsg(exc.Message, If(wpsVersion, TadStrings.msgExceptionWPS, TadStrings.msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Asterisk, Me)
         End Try
     End Sub
 
