@@ -34,11 +34,9 @@ Public Class ImportSettingsForm
     End Sub
 
     ''' <summary>
-    ''' Runs on a worker thread and updates the list and search controls on the UI thread. The
-    ''' cross-thread check is off for that time and switched back on at the end.
+    ''' Runs on a worker thread and updates the list and search controls on the UI thread.
     ''' </summary>
     Private Sub ThreadInitTadSettings()
-        Control.CheckForIllegalCrossThreadCalls = False
         Dim sRet As String = GetTadSettings()
         Try
             Me.Invoke(New MethodInvoker(Sub()
@@ -57,7 +55,6 @@ Public Class ImportSettingsForm
                                         End Sub))
         Catch ex As InvalidOperationException
         End Try
-        Control.CheckForIllegalCrossThreadCalls = True
     End Sub
 
     ''' <summary>
@@ -78,11 +75,7 @@ Public Class ImportSettingsForm
                 Using wrpstreamGetTadSettingsList As IO.Stream = wrpGetTadSettingsList.GetResponseStream()
                     wrpstreamGetTadSettingsList.ReadTimeout = 10000
                     Using srGetTadSettingsList As New IO.StreamReader(wrpstreamGetTadSettingsList)
-                        Dim sTadSettingsList As String = srGetTadSettingsList.ReadToEnd()
-                        srGetTadSettingsList.Close()
-                        wrpstreamGetTadSettingsList.Close()
-                        wrpGetTadSettingsList.Close()
-                        Return sTadSettingsList
+                        Return srGetTadSettingsList.ReadToEnd()
                     End Using
                 End Using
             End Using

@@ -175,15 +175,10 @@ Partial Public Class MainForm
         End Try
     End Function
     Private Function CheckRegistry4WpsAddInTAD() As Boolean
-        Try
-            ' A missing key gives Nothing and so False. Only NullReferenceException is turned into
-            ' False; any other exception reaches the caller.
-            Using key4TadConnect As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Word\Addins\WpsAddIn_TAD.WpsAddIn2016")
-                Return key4TadConnect IsNot Nothing
-            End Using
-        Catch ex As NullReferenceException
-            Return False
-        End Try
+        ' A missing key gives Nothing and so False; any exception reaches the caller.
+        Using key4TadConnect As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Word\Addins\WpsAddIn_TAD.WpsAddIn2016")
+            Return key4TadConnect IsNot Nothing
+        End Using
     End Function
 
     ''' <summary>

@@ -300,7 +300,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageTotal()
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         End Try
         AddinPostTad(False)
@@ -311,7 +311,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageNum()
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         End Try
         AddinPostTad(False)
@@ -322,7 +322,7 @@ Partial Public Class MainForm
         Try
             AppendAppendixHeadSwitchFields4Header()
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         End Try
         AddinPostTad(False)
@@ -333,7 +333,7 @@ Partial Public Class MainForm
         Try
             AppendHeadingSwitchFields4Header()
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         End Try
         AddinPostTad(False)
@@ -350,7 +350,7 @@ Partial Public Class MainForm
                 AppendAppendixHead1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         End Try
         AddinPostTad(False)
@@ -365,7 +365,7 @@ Partial Public Class MainForm
                 AppendHeading1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         End Try
         AddinPostTad(False)
@@ -538,7 +538,7 @@ Partial Public Class MainForm
                 InsertRefFormatOtherRefDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -554,7 +554,7 @@ Partial Public Class MainForm
                 InsertRefFormatElectronicResourceDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -570,7 +570,7 @@ Partial Public Class MainForm
                 InsertRefFormatNewspaperSubDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -586,7 +586,7 @@ Partial Public Class MainForm
                 InsertRefFormatJournalSubDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -602,7 +602,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographSubDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -618,7 +618,7 @@ Partial Public Class MainForm
                 InsertRefFormatStandardDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -634,7 +634,7 @@ Partial Public Class MainForm
                 InsertRefFormatPatentDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -650,7 +650,7 @@ Partial Public Class MainForm
                 InsertRefFormatReportDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -666,7 +666,7 @@ Partial Public Class MainForm
                 InsertRefFormatDissertationDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -682,7 +682,7 @@ Partial Public Class MainForm
                 InsertRefFormatPaperCollectionDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)
@@ -698,7 +698,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographDetail()
             End If
         Catch ex As Exception
-            TadShowMsg(ex.Message, If(wpsVersion, msgExceptionWPS, msgExceptionWord), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, Me)
+            ShowTadException(ex)
 
         Finally
             AddinPostTad(False)

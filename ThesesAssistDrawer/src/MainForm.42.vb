@@ -297,8 +297,7 @@ Partial Public Class MainForm
                 InsertRefFormatMonographDetail()
             End If
         Catch ex As Exception
-            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -319,8 +318,7 @@ Partial Public Class MainForm
                 InsertRefFormatPaperCollectionDetail()
             End If
         Catch ex As Exception
-            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            ShowTadException(ex)
         Finally
             postTad(True)
         End Try
@@ -864,8 +862,7 @@ Partial Public Class MainForm
                 AppendHeading1Fields4HeaderWord(True)
             End If
         Catch ex As Exception
-            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            ShowTadException(ex)
         End Try
         postTad(True)
 
@@ -941,8 +938,7 @@ Partial Public Class MainForm
         Try
             AddFieldPageNum()
         Catch ex As Exception
-            Dim caption As Object = IIf(wpsVersion, My.Resources.TadStrings.msgExceptionWPS, My.Resources.TadStrings.msgExceptionWord)
-            TadShowMsg(ex.Message, caption, MessageBoxButtons.OK, MessageBoxIcon.Error, Me)
+            ShowTadException(ex)
         End Try
         postTad(True)
 

@@ -119,12 +119,8 @@ Partial Public Class WdDocument
         SaveAs2()
     End Sub
 
+    ' Raised by Word when the document closes; the stand-in has no way to close a document.
     Public Event Close() Implements Word.Document.Close
-
-    Public Sub CloseDocument()
-        RaiseEvent Close()
-        App.DocumentList.Remove(Me)
-    End Sub
 
     Public ReadOnly Property Sections As Word.Sections Implements Word.Document.Sections
         Get
